@@ -352,8 +352,7 @@ Catch_DrawErr:
         On Error GoTo Catch_ProfileDisplayErr
 
         ' Arrays of line-profile type are not drawn here and still report success.
-        If ArrayType = eResultType.LineProfile Then Return 0
-        If ArrayType = eResultType.LineProfileDynamicalDesorption Then Return 0
+        If ArrayType = ArrayTypes.AT_LINE_PROFILE Then Return 0
 
         Dim tempY1, tempY0 As Double
         Dim LineY As Integer

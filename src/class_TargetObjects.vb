@@ -98,6 +98,35 @@ Public Function ChangeProperties(ByVal dgrid As DataGridView)
     Return DataGridChanged
 End Function
 
+''' <summary>
+''' Writes the rows that ChangeProperties reads back, then the subclass rows.
+''' </summary>
+Public Function DisplayProperties(ByRef dgrid As DataGridView)
+    With dgrid
+        .Rows.Clear()
+        .Rows.Add(9)
+        .Rows(0).Cells(0).Value = "type"
+        .Rows(0).Cells(1).Value = TypeName
+        .Rows(1).Cells(0).Value = "name"
+        .Rows(1).Cells(1).Value = ObjectName
+        .Rows(2).Cells(0).Value = "material"
+        .Rows(2).Cells(1).Value = MaterialsInTarget(ObjectMaterial).Name
+        .Rows(3).Cells(0).Value = "center x (nm)"
+        .Rows(3).Cells(1).Value = Center_X
+        .Rows(4).Cells(0).Value = "center y (nm)"
+        .Rows(4).Cells(1).Value = Center_Y
+        .Rows(5).Cells(0).Value = "center z (nm)"
+        .Rows(5).Cells(1).Value = Center_Z
+        .Rows(6).Cells(0).Value = "phi (deg)"
+        .Rows(6).Cells(1).Value = Phi / cDeg2rad
+        .Rows(7).Cells(0).Value = "theta (deg)"
+        .Rows(7).Cells(1).Value = Theta / cDeg2rad
+        .Rows(8).Cells(0).Value = "psi (deg)"
+        .Rows(8).Cells(1).Value = Psi / cDeg2rad
+    End With
+    Return DisplayMoreProperties(dgrid)
+End Function
+
 Public Function GetProperties() As String
     'hier should be a common read of propertiesm ordered by object type
     'each object type specific LINE contains 

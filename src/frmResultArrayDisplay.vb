@@ -115,8 +115,8 @@ Public Class frmResultArrayDisplay
         ElseIf e.KeyCode = Keys.ShiftKey Then
             If ClickState = ClickStates.Normal Then
                 If Not IsNothing(HostArray) Then
-                    ' A line profile can start only for NormalData or SNMFresult arrays.
-                    If HostArray.DataType = class_ResultArray.DataTypes.NormalData Or HostArray.DataType = class_ResultArray.DataTypes.SNMFresult Then 'works only for a certian number of data types
+                    ' A line profile can start only for normal or dynamic composition arrays.
+                    If HostArray.DataType = class_ResultArray.DataTypes.DT_Normal Or HostArray.DataType = class_ResultArray.DataTypes.DT_DynamicComposition Then 'works only for a certian number of data types
                         SetClickState(ClickStates.LineProfileInit)
                     End If
                 End If

@@ -20,6 +20,10 @@ Module modGeneral
     ''' This is the Avogadro constant, per mole.
     ''' </summary>
     Public Const CONST_NA As Double = 6.02214179E+23
+    ''' <summary>
+    ''' Converts degrees to radians.
+    ''' </summary>
+    Public Const cDeg2rad As Double = Math.PI / 180
     Public ColorScaleUpperColor As Color
     Public ColorScaleLowerColor As Color
     ''' <summary>

@@ -88,9 +88,9 @@ Module modProject
             If Savedialog.ShowDialog() = DialogResult.OK Then
                 success = True
                 Project.FileName = Savedialog.FileName
-                ' HomeDir is everything before the last backslash, so "C:\sim\a.irad" gives
+                ' HomeDir is everything before the last separator, so "C:\sim\a.irad" gives
                 ' "C:\sim".
-                Project.HomeDir = Left(Project.FileName, InStrRev(Project.FileName, "\") - 1)
+                Project.HomeDir = GetDirectoryFromFileName(Project.FileName)
                 Project.FileNameIsSet = True
             Else
                 DebugMessage("SaveAs aborted", True)
@@ -586,7 +586,7 @@ Module modProject
 
             My.Computer.FileSystem.CopyFile(Atmp, GetConfigSetting("TargetstructureFileName", Project.ConfigFile), True)
             My.Computer.FileSystem.CopyFile(Amats, GetConfigSetting("MaterialsFileName", Project.ConfigFile), True)
-            My.Computer.FileSystem.CopyFile(Acomps, GetConfigSetting("CompositionFileName", Project.ConfigFile), True)
+            My.Computer.FileSystem.CopyFile(Acomps, TargetStructure.CompositionFileName, True)
             SaveClick()
             DebugMessage("OK", True)
             Exit Sub
@@ -722,7 +722,7 @@ L0:
         End With
     End Sub
 
-    Sub CopyProjectSettingFromDialog(ByVal Pr As AProject)
+    Sub CopyProjectSettingFromDialog(ByRef Pr As AProject)
         With frmProjectSettings
             Pr.Name = .txtProjectName.Text
             Pr.FileName = .txtProjectFilename.Text

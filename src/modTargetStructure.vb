@@ -651,14 +651,14 @@ write_err:
 
     Sub CalculateCameraPositionAndDirection(ByVal HeightAngle As Double, ByVal AziAngle As Double, ByVal Distance As Double, ByVal Scaling As Double, ByRef Canv As My3DCanvasDrawing)
         Dim K2, K As Double
-        Dim MX, MY, MZ As Double
+        Dim MX, MYsize, MZ As Double
 
         MX = TargetStructure.CellSizeX * TargetStructure.CellCountX
-        MY = TargetStructure.CellSizeY * TargetStructure.CellCountY
+        MYsize = TargetStructure.CellSizeY * TargetStructure.CellCountY
         MZ = TargetStructure.CellSizeZ * TargetStructure.CellCountZ
 
-        K2 = (MY + MZ) / 2
-        K = (MY + MZ + MX) / 3
+        K2 = (MYsize + MZ) / 2
+        K = (MYsize + MZ + MX) / 3
         ' Both inputs run from 0 to 100: HeightAngle maps to 0..π, AziAngle to 0..2π. Example: 35
         ' becomes 0.35π ≈ 1.10 rad.
         HeightAngle = Math.PI * HeightAngle / 100
@@ -684,7 +684,7 @@ write_err:
 
         ' Moves the orbit centre from the origin to the box centre.
         Canv.Camera.Position(0) += MX / 2
-        Canv.Camera.Position(1) += MY / 2
+        Canv.Camera.Position(1) += MYsize / 2
         Canv.Camera.Position(2) += MZ / 2
 
         ' Example: Scaling 0 and K = 100 give (1 + 0) / 10 × 5 = 0.5. Larger boxes get a smaller
@@ -1084,7 +1084,7 @@ write_err:
         Dim BoxPen2 As New Pen(Color.Gray)
         Dim i As Integer
         Dim k, z As Double
-        Dim MX, MY, MZ As Integer
+        Dim MX, MYsize, MZ As Integer
         Dim myCoordList(3, 2) As Double
         Dim ScalingFactor As Double = 1.0
 

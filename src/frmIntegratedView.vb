@@ -1,0 +1,3 @@
+Public Class frmIntegratedView
+
+End Class
