@@ -42,8 +42,8 @@ Friend Module ProgramHost
     Private Sub Start()
         SyncLock Started
             If MainForm IsNot Nothing Then Return
-            ' A fresh user: settings point at the simulator stand-in, the licence is not yet accepted.
-            DeleteSettings()
+            ' Settings point at the simulator stand-in; the licence is not yet accepted.
+            If GetSetting("iraUI", "Settings", "LicenseAccepted", "") <> "" Then DeleteSetting("iraUI", "Settings", "LicenseAccepted")
             Dim programDir As String = Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location)
             SaveSetting("iraUI", "Settings", "iradinaWorkingDirectory", WorkDir)
             SaveSetting("iraUI", "Settings", "MaterialDataBaseFileName", Path.Combine(programDir, "MatDB.in"))
@@ -54,13 +54,6 @@ Friend Module ProgramHost
             t.Start()
             Started.WaitOne()
         End SyncLock
-    End Sub
-
-    Public Sub DeleteSettings()
-        Try
-            DeleteSetting("iraUI")
-        Catch
-        End Try
     End Sub
 
     Private Sub RunProgram()
@@ -83,13 +76,11 @@ Friend Module ProgramHost
                 CType(f, frmFirstStart).cmdOK.PerformClick()
             ElseIf TypeOf f Is frmWelcome Then
                 CType(f, frmWelcome).cmdStartNew.PerformClick()
-            ElseIf f.GetType.Assembly IsNot GetType(frmMain).Assembly Then
-                ' Message and input boxes: the queued answer, else the default button.
-                If DialogAnswers.Count > 0 Then
-                    f.DialogResult = DialogAnswers.Dequeue()
-                ElseIf f.AcceptButton IsNot Nothing Then
-                    f.AcceptButton.PerformClick()
-                End If
+            ElseIf DialogAnswers.Count > 0 Then
+                ' The queued answer, else (message and input boxes) the default button.
+                f.DialogResult = DialogAnswers.Dequeue()
+            ElseIf f.GetType.Assembly IsNot GetType(frmMain).Assembly AndAlso f.AcceptButton IsNot Nothing Then
+                f.AcceptButton.PerformClick()
             End If
         Next
     End Sub

@@ -1,8 +1,139 @@
+''' <summary>The start sequence and the main window's jobs.</summary>
 Public Class StartTests
     <Fact>
-    Public Sub StartFormOpensWithItsChildWindows()
-        Dim shown = OnUI(Function() Forms.frmMain.Visible AndAlso Forms.frmIonBeam.Visible AndAlso Forms.frmSimPars.MdiParent Is Forms.frmMain)
-        Assert.True(shown)
+    Public Sub StartFormOpensWithItsChildWindowsBehindTheLicence()
+        Assert.True(OnUI(Function() Forms.frmMain.Visible AndAlso Forms.frmSimPars.MdiParent Is Forms.frmMain), "main window")
         Assert.Equal("1", GetSetting("iraUI", "Settings", "LicenseAccepted", ""))
+        ' The start sequence filled elements, the material database and the dynamic check.
+        Assert.Equal("Silicon", OnUI(Function() PSE_ZtoName(14)))
+        Assert.Equal(7, OnUI(Function() MatDBCounter))
+        Assert.Equal(7, OnUI(Function() Forms.frmMaterials.MatDBContextMenu.Items.Count))
+        Assert.True(OnUI(Function() class_dynamic.DYNAMIC), "dynamic")
+    End Sub
+
+    <Fact>
+    Public Sub NewProjectAsksForANameAndClearsTheMaterials()
+        OnUI(Sub()
+                 AddNewTargetMaterial("Old material")
+                 Forms.frmMain.NewToolStripMenuItem.PerformClick()
+                 Assert.Equal(0, MatInTargetCounter)
+                 Assert.Equal("iraUI: New project", Forms.frmMain.Text)
+                 Assert.True(Forms.frmRunIradina.Visible)
+             End Sub)
+    End Sub
+
+    Private Function SaveTo(ByVal fileName As String, ByVal singleFile As Boolean) As Boolean
+        Directory.CreateDirectory(Path.GetDirectoryName(fileName))
+        Settings.SingleFileMode = singleFile
+        Project.FileName = fileName
+        Project.FileNameIsSet = True
+        SetConfigSetting("MaterialsFileName", "", Project.ConfigFile)
+        SetConfigSetting("TargetstructureFileName", "", Project.ConfigFile)
+        TargetStructure.CompositionFileName = ""
+        SetConfigSetting("OutputFileBaseName", Path.GetDirectoryName(fileName) & "/out", Project.ConfigFile)
+        Return SaveClick(False)
+    End Function
+
+    <Theory>
+    <InlineData(False, "irad")>
+    <InlineData(True, "ircpr")>
+    Public Sub SavedProjectOpensBackIntoTheDialogs(ByVal singleFile As Boolean, ByVal extension As String)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "iraUI-start-" & extension)
+        Dim fileName As String = Path.Combine(dir, "demo." & extension)
+        OnUI(Sub()
+                 ClearAllMaterials()
+                 AddNewTargetMaterial("Saved material")
+                 Forms.frmIonBeam.txtIonEnergy.Text = "123"
+                 Assert.True(SaveTo(fileName, singleFile))
+                 If singleFile Then
+                     Assert.True(IsCombinedProjectFile(fileName))
+                 Else
+                     Assert.True(File.Exists(Path.Combine(dir, "new_project_mat.in")))
+                     Assert.True(File.Exists(Path.Combine(dir, "new_project_struct.in")))
+                     Assert.True(File.Exists(Path.Combine(dir, "new_project_compo.in")))
+                 End If
+                 ClearAllMaterials()
+                 Forms.frmIonBeam.txtIonEnergy.Text = "1"
+                 ' Open and "Open last project" both end in LoadProject.
+                 Project.FileName = GetSetting("iraUI", "project", "lastfilename", "")
+                 Assert.Equal(fileName, Project.FileName)
+                 LoadProject(Project)
+                 Assert.Equal("123", Forms.frmIonBeam.txtIonEnergy.Text)
+                 Assert.Equal(1, MatInTargetCounter)
+                 Assert.Equal("Saved material", MaterialsInTarget(0).Name)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProjectPropertiesReachTheProjectAndMoveItsFiles()
+        Dim fileName As String = Path.Combine(Path.GetTempPath(), "iraUI-props", "props.irad")
+        OnUI(Sub()
+                 Assert.True(SaveTo(fileName, False))
+                 LoadProjectSettingToDialog(Project)
+                 Forms.frmProjectSettings.Show()
+                 Forms.frmProjectSettings.txtProjectName.Text = "Renamed"
+                 Forms.frmProjectSettings.cmdOK.PerformClick()
+                 Assert.Equal("Renamed", Project.Name)
+                 Assert.Equal("iraUI: Renamed", Forms.frmMain.Text)
+                 MoveAllFilesToProjectDir()
+                 Assert.True(File.Exists(fileName & "_compo.in"))
+                 Assert.Equal(fileName & "_compo.in", TargetStructure.CompositionFileName)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAreTakenFromTheDialogAndKept()
+        OnUI(Sub()
+                 DisplaySettings()
+                 Forms.frmSettings.chkAutoLoadResults.Checked = True
+                 Forms.frmSettings.cmbOutputFilter.SelectedIndex = 3
+                 Forms.frmSettings.radTea.Checked = True
+                 TakeOverSettings()
+                 SaveSettings()
+                 Settings.AutoLoadResults = False
+                 Settings.IradinaOutputFilter = 0
+                 Settings.Drink = Drinks.Coffee
+                 LoadSettings()
+                 Assert.True(Settings.AutoLoadResults)
+                 Assert.Equal(3, Settings.IradinaOutputFilter)
+                 Assert.Equal(Drinks.Tea, Settings.Drink)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarOptionsChangeTheToolbar()
+        OnUI(Sub()
+                 Dim main = Forms.frmMain
+                 main.ToolStripHideText.PerformClick()
+                 Assert.Equal(main.ToolStripHideText.Checked, Settings.HideToolBarText)
+                 Assert.Equal(If(Settings.HideToolBarText, ToolStripItemDisplayStyle.Image, ToolStripItemDisplayStyle.ImageAndText), main.ToolStrip.Items(0).DisplayStyle)
+                 main.ToolStripUseSmallSymbols.PerformClick()
+                 Assert.Equal(If(Settings.UseSmallSymbols, ToolStripItemImageScaling.SizeToFit, ToolStripItemImageScaling.None), main.tsbRunButton.ImageScaling)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AboutDebugWindowAndItsCommands()
+        OnUI(Sub()
+                 DialogAnswers.Enqueue(DialogResult.OK)
+                 Forms.frmMain.AboutToolStripMenuItem.PerformClick()
+                 Assert.Contains(GUI_Version, Forms.frmInfo.lblVersion.Text)
+
+                 Forms.frmMain.DebugToolStripMenuItem.PerformClick()
+                 Assert.True(DebugMessagesOn AndAlso Forms.frmDebug.Visible)
+                 HandleCommandLine("catcherrorstate")
+                 Assert.Contains("Catch errors: True", Forms.frmDebug.txtDebugField.Text)
+                 HandleCommandLine("oldresultanalyzer")
+                 Assert.True(Forms.frmAnalyzeResults.Visible AndAlso Forms.frmAnalyzeResults.MdiParent Is Forms.frmMain)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheMainWindowAsksAndCancelKeepsItOpen()
+        OnUI(Sub()
+                 DialogAnswers.Enqueue(DialogResult.Cancel)
+                 Forms.frmMain.Close()
+                 Assert.True(Forms.frmMain.Visible)
+             End Sub)
     End Sub
 End Class
