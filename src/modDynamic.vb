@@ -166,7 +166,7 @@ Public MustInherit Class class_dynamic
                 ' i.
                 .Items.Add(i & ": " & DynamicAlgorithmNames(ListOfDynamicAlgorithms(i).AlgorithmType))
             Next
-            .SelectedItem = 0
+            .SelectedIndex = 0
         End With
 
         ' Initialize datagrid with fields (select first algorithm)

@@ -449,7 +449,7 @@ Module modProject
         frmIonBeam.dgridCosines.Rows.Item(2).Cells(1).Value = GetConfigSetting("ion_vz", ConfigFile)
         Dim DummyInt As Integer = CInt(Val(GetConfigSetting("ion_distribution", ConfigFile)))
         ' Values outside the tested range leave the current selection unchanged.
-        If DummyInt >= 0 And DummyInt < frmIonBeam.cmbIonDistribution.Items.Count - 1 Then frmIonBeam.cmbIonDistribution.SelectedIndex = DummyInt
+        If DummyInt >= 0 And DummyInt < frmIonBeam.cmbIonDistribution.Items.Count Then frmIonBeam.cmbIonDistribution.SelectedIndex = DummyInt
 
         frmIonBeam.dgridEntry.Rows.Item(0).Cells(1).Value = GetConfigSetting("enter_x", ConfigFile)
         frmIonBeam.dgridEntry.Rows.Item(1).Cells(1).Value = GetConfigSetting("enter_y", ConfigFile)
@@ -462,11 +462,11 @@ Module modProject
         'frmSimpars -------------------------------------------------------------
         frmSimPars.txtMaxNoIons.Text = GetConfigSetting("max_no_ions", ConfigFile)
         DummyInt = CInt(Val(GetConfigSetting("simulation_type", ConfigFile)))
-        If DummyInt >= 0 And DummyInt < frmSimPars.cmbSimulationType.Items.Count - 1 Then frmSimPars.cmbSimulationType.SelectedIndex = DummyInt
+        If DummyInt >= 0 And DummyInt < frmSimPars.cmbSimulationType.Items.Count Then frmSimPars.cmbSimulationType.SelectedIndex = DummyInt
         DummyInt = CInt(Val(GetConfigSetting("straggling_model", ConfigFile)))
-        If DummyInt >= 0 And DummyInt < frmSimPars.cmbStraggling.Items.Count - 1 Then frmSimPars.cmbStraggling.SelectedIndex = DummyInt
+        If DummyInt >= 0 And DummyInt < frmSimPars.cmbStraggling.Items.Count Then frmSimPars.cmbStraggling.SelectedIndex = DummyInt
         DummyInt = CInt(Val(GetConfigSetting("flight_length_type", ConfigFile)))
-        If DummyInt >= 0 And DummyInt < frmSimPars.cmbFlightLengthModel.Items.Count - 1 Then frmSimPars.cmbFlightLengthModel.SelectedIndex = DummyInt
+        If DummyInt >= 0 And DummyInt < frmSimPars.cmbFlightLengthModel.Items.Count Then frmSimPars.cmbFlightLengthModel.SelectedIndex = DummyInt
         frmSimPars.txtConstantFlightLength.Text = GetConfigSetting("flight_length_constant", ConfigFile)
         frmSimPars.chkDetailedSputtering.Checked = (Val(GetConfigSetting("detailed_sputtering", ConfigFile)) <> 0)
         frmSimPars.txtMinEnergy.Text = GetConfigSetting("min_energy", ConfigFile)
@@ -485,9 +485,9 @@ Module modProject
         frmSimPars.txtSeed2.Text = GetConfigSetting("seed2", ConfigFile)
         frmSimPars.txtMultipleCollisions.Text = GetConfigSetting("multiple_collisions", ConfigFile)
         DummyInt = CInt(Val(GetConfigSetting("scattering_calculation", ConfigFile)))
-        If DummyInt >= 0 And DummyInt < frmSimPars.cmbScatteringCalculation.Items.Count - 1 Then frmSimPars.cmbScatteringCalculation.SelectedIndex = DummyInt
+        If DummyInt >= 0 And DummyInt < frmSimPars.cmbScatteringCalculation.Items.Count Then frmSimPars.cmbScatteringCalculation.SelectedIndex = DummyInt
         DummyInt = CInt(Val(GetConfigSetting("transport_type", ConfigFile)))
-        If DummyInt >= 0 And DummyInt < frmSimPars.cmbTransportType.Items.Count - 1 Then frmSimPars.cmbTransportType.SelectedIndex = DummyInt
+        If DummyInt >= 0 And DummyInt < frmSimPars.cmbTransportType.Items.Count Then frmSimPars.cmbTransportType.SelectedIndex = DummyInt
 
         frmRunIradina.chkWaitToFinish.Checked = (Val(GetConfigSetting("GUI_chkWaitIradina", ConfigFile)) <> 0)
         frmRunIradina.chkPauseFinish.Checked = (Val(GetConfigSetting("GUI_chkWaitClose", ConfigFile)) <> 0)
@@ -528,7 +528,7 @@ Module modProject
             Application.DoEvents()
 
             class_dynamic.dynamic_ion_step = CInt(Val(GetConfigSetting("dynamic_ion_step", ConfigFile)))
-            class_dynamic.dynamic_proj_factor = CInt(Val(GetConfigSetting("dynamic_proj_factor", ConfigFile)))
+            class_dynamic.dynamic_proj_factor = Val(GetConfigSetting("dynamic_proj_factor", ConfigFile))
             class_dynamic.dynamic_store_step = CInt(Val(GetConfigSetting("dynamic_store_step", ConfigFile)))
 
             class_dynamic.ReadAllAdditionalConfigFileSettings()
@@ -666,7 +666,7 @@ L0:
         If TargetStructure.SpecialGeometry Then
             If frmSimPars.chkUseDynamic.Checked Then
                 ErrorFound = False
-                ErrorText = ErrorText & "The dynamic iradina version and special geometries should be used together! This will not work as expected." & vbCrLf & vbCrLf
+                ErrorText = ErrorText & "The dynamic iradina version and special geometries should not be used together! This will not work as expected." & vbCrLf & vbCrLf
             End If
         End If
 
