@@ -515,8 +515,8 @@ THEEND:
         ' Scans the first dot-separated part from the right and collects every digit, even across
         ' other characters. The digits become the energy at the first "E" met after at least one
         ' digit. Examples: "runE250x" gives "250" and "E2a5" gives "25". Without such an "E",
-        ' Energy keeps the config value or the caller's value.
-        Do While j > 0
+        ' Energy keeps the config value or the caller's value; single-energy projects skip the scan.
+        Do While j > 0 And (ExternalProject Or Project.EnergiesCount > 1)
             If Char.IsDigit(Mid(head, j, 1)) Then
                 foundNumber = True
                 tmp = Mid(head, j, 1) & tmp
@@ -755,9 +755,9 @@ HATTAKATT:
             ' new one is built from the first energy's file.
             If Not UseLastEnergySumArray Or IsNothing(LastCreatedEnergySumArray) Then
                 Sum = CreateAndLoadNewResultArray(Files(0), .ListOfTypes(Indices(0)), False, _
-                                                  .dGridAvailableFiles.Rows(SelectedArrayIndex).Cells("Material").Value, _
-                                                  .dGridAvailableFiles.Rows(SelectedArrayIndex).Cells("Element").Value, _
-                                                  .dGridAvailableFiles.Rows(SelectedArrayIndex).Cells("Arraytype").Value, "sum")
+                                                  .dGridAvailableFiles.Rows(matIndex).Cells("Material").Value, _
+                                                  .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value, _
+                                                  .dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value, "sum")
                 Sum.FileName = ""
                 Sum.MyWindow.Text = Sum.ArrayName
             Else

@@ -292,6 +292,7 @@ LoadErr:
         ResultImage.MaxPoint.X = Cell_Size(X1) * Cell_Count(X1)
         ResultImage.MaxPoint.Y = Cell_Size(Y1) * Cell_Count(Y1)
         ResultImage.CreateCoordScaling()
+        ColorMap.ClearHistogram()
 
         For index_y As Integer = 0 To Cell_Count(Y1) - 1
             tempPos.Y = Cell_Size(Y1) * index_y
@@ -319,6 +320,8 @@ LoadErr:
                             ' negatives included, map to 0.
                             tempDataVal = Math.Log10(tempDataVal + 1)
                         End If
+                        ' The log value is placed on the colour map's linear DataMin..DataMax range.
+                        tempDataVal = DataMin + (tempDataVal - MinDataValue) / (MaxDataValue - MinDataValue) * (DataMax - DataMin)
                     End If
 
                     tempPen.Color = ColorMap.DataValueToColor(tempDataVal)
@@ -331,10 +334,10 @@ LoadErr:
         Next
 
         InitColorScaleValues(MinDataValue, MaxDataValue)
+        ResultPlaneHasBeenDisplayed = True
         ColorizeScale(True, True)
 
         Application.DoEvents()
-        ResultPlaneHasBeenDisplayed = True
 
         DebugMessage("Field plotted", True, False)
 
@@ -440,7 +443,7 @@ Catch_DrawErr:
                     LineY = LinePos / Cell_Size(1) - 0.5
                     SelectedLine = LineY
 
-                    If LineY < Cell_Count(1) And LineY > 0 Then
+                    If LineY < Cell_Count(1) And LineY >= 0 Then
                         For Xpos As Integer = 0 To Cell_Count(0) - 2
                             tempY0 = DataArray(XYZ_to_Index(Xpos, LineY, SelectedThirdIndex))
                             tempY1 = DataArray(XYZ_to_Index(Xpos + 1, LineY, SelectedThirdIndex))

@@ -95,6 +95,8 @@ Public Class class_ResultArray_Paths
         MaxEnergy = Energy * 1000
         ' A cap below 0.1 is replaced by 1 so the colour map still has a usable range.
         If MaxEnergy < 0.1 Then MaxEnergy = 1
+        ' The colour map gets the range 0..MaxEnergy unless it already has one.
+        If ColorMap.DataWidth = 0 Then ColorMap.InitDefaultColorScale("", 0, MaxEnergy)
 
         'Now read data
         objReader = New System.IO.StreamReader(FileName)

@@ -293,7 +293,7 @@ Public Class class_SegmentedColorMap
         DebugMessage("Colorizing scale ... ", False)
         Dim i As Integer
         Dim f As Double
-        Dim Col As Integer
+        Dim Col As Double
         Dim penScale As Pen = New Pen(Color.Black, 1.0)
         Dim LastY As Double = 0
         Dim penHistogram As Pen = New Pen(Color.Green)
@@ -303,7 +303,7 @@ Public Class class_SegmentedColorMap
         ' The loop includes i = Width, so f reaches 1 and the bin reaches 255.
         For i = 0 To PicBox.BMP.Width
             f = i / PicBox.BMP.Width ' fraction 0 <= f < 1
-            Col = CInt(Me.DataMin + (f * (Me.DataWidth)))
+            Col = Me.DataMin + (f * (Me.DataWidth))
             penScale.Color = Me.GetColor(Col)
             PicBox.bGraphics.DrawLine(penScale, i, 0, i, HistColumn)
             ' Scaled so the largest bin reaches the top. For example, height 100, maximum

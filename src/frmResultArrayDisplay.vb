@@ -110,7 +110,7 @@ Public Class frmResultArrayDisplay
             ' States change only from Normal, so key auto-repeat while a drag runs does not
             ' restart it.
             If ClickState = ClickStates.Normal Then SetClickState(ClickStates.ZoomInit)
-        ElseIf e.KeyCode = Keys.Alt Then
+        ElseIf e.KeyCode = Keys.Menu Then
             If ClickState = ClickStates.Normal Then SetClickState(ClickStates.ZoomOutInit)
         ElseIf e.KeyCode = Keys.ShiftKey Then
             If ClickState = ClickStates.Normal Then

@@ -1,0 +1,88 @@
+Imports System.Diagnostics
+Imports System.Drawing
+
+''' <summary>
+''' Result jobs on files that the simulator stand-in wrote for a project the program loaded.
+''' </summary>
+Public Class ResultTests
+    ''' <summary>Writes a 10x4x3 project (Si in x &lt; 5, SiO2 behind), loads it with the program's
+    ''' LoadProject and runs the stand-in once per energy as Runner.bat does. Returns the output base.</summary>
+    Private Function MakeRun(ByVal name As String, ByVal energies As String, Optional ByVal extra As String = "", Optional ByVal exe As String = "iradina.exe") As String
+        Dim d = Path.Combine(Path.GetTempPath(), "iraui-res-" & name)
+        If Directory.Exists(d) Then Directory.Delete(d, True)
+        Directory.CreateDirectory(Path.Combine(d, "out"))
+        Dim b = Path.Combine(d, "out", name.ToUpper & "1"), cfg = Path.Combine(d, "p.in")
+        File.WriteAllText(Path.Combine(d, "struct.in"), "cell_count_x=10" & vbLf & "cell_count_y=4" & vbLf & "cell_count_z=3" & vbLf & "cell_size_x=4" & vbLf & "cell_size_y=2" & vbLf & "cell_size_z=2" & vbLf & "CompositionFileName=" & Path.Combine(d, "comp.in") & vbLf)
+        File.WriteAllText(Path.Combine(d, "mat.in"), "[Si]" & vbLf & "Density=5e22" & vbLf & "ElementCount=1" & vbLf & "ElementsZ=14" & vbLf & "ElementsM=28.0855" & vbLf & "ElementsConc=1" & vbLf & "ElementsDispEnergy=15" & vbLf &
+                          "[SiO2]" & vbLf & "Density=6e22" & vbLf & "ElementCount=2" & vbLf & "ElementsZ=8,14" & vbLf & "ElementsM=15.999,28.0855" & vbLf & "ElementsConc=2,1" & vbLf & "ElementsDispEnergy=20,15" & vbLf)
+        Dim comp As New System.Text.StringBuilder
+        For x = 0 To 9 : For y = 0 To 3 : For z = 0 To 2
+                    comp.AppendLine(x & vbTab & y & vbTab & z & vbTab & If(x < 5, 0, 1))
+                Next : Next : Next
+        File.WriteAllText(Path.Combine(d, "comp.in"), comp.ToString)
+        Dim e = Split(energies, ",")
+        Dim text = "max_no_ions=200" & vbLf & "ionZ=5" & vbLf & "ionM=11" & vbLf & "ion_vx=1" & vbLf & "seed1=3" & vbLf & "ionE0=" & Val(e(0)) * 1000 & vbLf & "OutputFileBaseName=" & b & vbLf &
+            "MaterialsFileName=" & Path.Combine(d, "mat.in") & vbLf & "TargetstructureFileName=" & Path.Combine(d, "struct.in") & vbLf &
+            "GUI_UseMultipleEnergies=" & If(e.Length > 1, 1, 0) & vbLf & "GUI_MultiEnergies=" & energies & vbLf & extra
+        File.WriteAllText(cfg, text)
+        OnUI(Sub()
+                 Project.FileName = cfg
+                 LoadProject(Project)
+             End Sub)
+        For Each en In e
+            Dim c = cfg, runText = text
+            If e.Length > 1 Then
+                c = cfg & "E" & en
+                File.WriteAllText(c, runText.Replace("ionE0=" & Val(e(0)) * 1000, "ionE0=" & Val(en) * 1000).Replace("OutputFileBaseName=" & b, "OutputFileBaseName=" & b & "E" & en))
+            End If
+            If exe = "diradina.exe" Then Stub("iradina.exe", "-c " & c & " -conv ira_elem_input.temp") : c = "ira_elem_input.temp"
+            Stub(exe, "-c " & c)
+        Next
+        Return b
+    End Function
+
+    Private Sub Stub(ByVal exe As String, ByVal args As String)
+        Dim p = Process.Start(New ProcessStartInfo(Path.Combine(WorkDir, exe), args) With {.UseShellExecute = False, .WorkingDirectory = WorkDir, .RedirectStandardOutput = True})
+        p.StandardOutput.ReadToEnd() : p.WaitForExit()
+        Assert.Equal(0, p.ExitCode)
+    End Sub
+
+    ''' <summary>Update in the loader, select the row of a file and load it as a user does.</summary>
+    Private Function LoadRow(ByVal fileName As String) As class_ResultArray
+        With Forms.frmResultLoader
+            .cmdUpdate.PerformClick()
+            Dim n = class_ResultArray.NextFreeArray
+            .dGridAvailableFiles.ClearSelection()
+            For Each r As DataGridViewRow In .dGridAvailableFiles.Rows
+                r.Selected = (r.Cells("Filename").Value = fileName)
+            Next
+            .cmdLoadSelectedResults.PerformClick()
+            Return If(class_ResultArray.NextFreeArray > n, class_ResultArray.ListOfResultArrays(n), Nothing)
+        End With
+    End Function
+
+    Private Function FileValues(ByVal f As String) As Double()
+        Return File.ReadAllLines(f).Select(Function(l) Val(l.Split(" "c)(3))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub LoaderListsFilesAndLoadsSelectedRowsIntoWindows()
+        Dim b = MakeRun("eloader", "5")
+        OnUI(Sub()
+                 Dim a = LoadRow("ELOADER1.int.z14.m28.086.mat1.elem1")
+                 Dim row = Forms.frmResultLoader.dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Filename").Value = "ELOADER1.int.z14.m28.086.mat1.elem1")
+                 ' single-energy project: energy from ionE0, not from the "1" of the base name
+                 Assert.Equal({"5", "Interstitials", "SiO2", "Silicon"}, {row.Cells("Energy").Value, row.Cells("Arraytype").Value, row.Cells("Material").Value, row.Cells("Element").Value})
+                 Dim v = FileValues(b & ".int.z14.m28.086.mat1.elem1")
+                 Assert.Equal(v, CType(a, class_ResultArray_NormalData).DataArray)
+                 Assert.True(a.MyWindow.Visible)
+                 Assert.Equal(class_ResultArray.ArrayTypes.AT_INTERSTITIALS, a.ArrayType)
+                 ' nothing selected: nothing is loaded
+                 Dim n = class_ResultArray.NextFreeArray
+                 Forms.frmResultLoader.dGridAvailableFiles.ClearSelection()
+                 Forms.frmResultLoader.cmdLoadSelectedResults.PerformClick()
+                 Assert.Equal(n, class_ResultArray.NextFreeArray)
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
+End Class
