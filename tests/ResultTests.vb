@@ -85,4 +85,80 @@ Public Class ResultTests
                  a.MyWindow.Close()
              End Sub)
     End Sub
+    '''<summary>Colour of the display pixel at the centre of cell (x, y) of the shown XY plane.</summary>
+    Private Function CellColor(ByVal a As class_ResultArray_NormalData, ByVal x As Integer, ByVal y As Integer) As Color
+        Dim t As PointF
+        a.ResultImage.ConvertCoordsToTarget(New PointF((x + 0.5) * a.Cell_Size(0), (y + 0.5) * a.Cell_Size(1)), t)
+        Return a.ResultImage.BMP.GetPixel(CInt(t.X), CInt(t.Y))
+    End Function
+
+    Private Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    Private Function MouseAt(ByVal a As class_ResultArray_NormalData, ByVal x As Double, ByVal y As Double) As MouseEventArgs
+        Dim t As PointF
+        a.ResultImage.ConvertCoordsToTarget(New PointF(x, y), t)
+        Return New MouseEventArgs(MouseButtons.Left, 1, CInt(t.X), CInt(t.Y), 0)
+    End Function
+
+    <Fact>
+    Public Sub DisplayWindowShowsFileValuesAsColoursPointInfoAndColourBar()
+        Dim b = MakeRun("display", "5")
+        OnUI(Sub()
+                 Dim a As class_ResultArray_NormalData = LoadRow("DISPLAY1.vac.sum")
+                 Dim v = FileValues(b & ".vac.sum"), k = Array.IndexOf(v, v.Max)
+                 ' the slice holding the largest value, shown with the toolbox's Display plane
+                 a.SelectedThirdIndex = k Mod 3
+                 Forms.frmResultDisplayToolBox.cmdDisplayPlane.PerformClick()
+                 Assert.Equal(a.ColorMap.ColorLast.ToArgb, CellColor(a, k \ 12, (k \ 3) Mod 4).ToArgb)
+                 Dim z = Array.IndexOf(v, 0.0)
+                 a.SelectedThirdIndex = z Mod 3
+                 Forms.frmResultDisplayToolBox.cmdDisplayPlane.PerformClick()
+                 Assert.Equal(a.ColorMap.Colors(0).ToArgb, CellColor(a, z \ 12, (z \ 3) Mod 4).ToArgb)
+                 ' point info under the mouse
+                 Raise(a.MyWindow.picDisplay, "OnMouseMove", MouseAt(a, 4 * (k \ 12) + 2, 2 * ((k \ 3) Mod 4) + 1))
+                 a.SelectedThirdIndex = k Mod 3
+                 Raise(a.MyWindow.picDisplay, "OnMouseMove", MouseAt(a, 4 * (k \ 12) + 2, 2 * ((k \ 3) Mod 4) + 1))
+                 Assert.EndsWith(v(k).ToString("g4"), Forms.frmResultDisplayToolBox.lblPointData.Text)
+                 Assert.Equal(v.Max.ToString("g4"), Forms.frmResultDisplayToolBox.lblMax.Text)
+                 ' the colour bar of a newly loaded array is drawn; each slice's histogram counts its 40 cells
+                 Dim bar As Bitmap = Forms.frmResultDisplayToolBox.picBoxHistogram.Image
+                 Dim barCols As New HashSet(Of Integer)
+                 For x = 0 To bar.Width - 1 : barCols.Add(bar.GetPixel(x, bar.Height - 2).ToArgb) : Next
+                 Assert.Contains(a.ColorMap.Colors(0).ToArgb, barCols)
+                 Assert.True(barCols.Count > 20, "colour bar has " & barCols.Count & " colours")
+                 Assert.Equal(40, a.ColorMap.ColorHistogram.Sum)
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ToolboxLogScaleAltZoomOutRenameAndProperties()
+        Dim b = MakeRun("toolbox", "5")
+        OnUI(Sub()
+                 Dim a As class_ResultArray_NormalData = LoadRow("TOOLBOX1.vac.sum")
+                 Forms.frmResultDisplayToolBox.chkLogScale.Checked = True
+                 Dim cols As New HashSet(Of Integer)
+                 For x = 0 To 9 : For y = 0 To 3 : cols.Add(CellColor(a, x, y).ToArgb) : Next : Next
+                 Assert.True(cols.Count > 5, "log scale gives " & cols.Count & " colours")
+                 Forms.frmResultDisplayToolBox.chkLogScale.Checked = False
+                 ' zoom in with Ctrl + drag, out with Alt + drag
+                 Raise(a.MyWindow, "OnKeyDown", New KeyEventArgs(Keys.ControlKey Or Keys.Control))
+                 Raise(a.MyWindow.picDisplay, "OnMouseDown", MouseAt(a, 4, 2))
+                 Raise(a.MyWindow.picDisplay, "OnMouseUp", MouseAt(a, 20, 6))
+                 Assert.NotEqual(1.0F, a.ResultImage.ZoomTopRight.X - a.ResultImage.ZoomBottomLeft.X)
+                 Raise(a.MyWindow, "OnKeyDown", New KeyEventArgs(Keys.Menu Or Keys.Alt))
+                 Raise(a.MyWindow.picDisplay, "OnMouseDown", MouseAt(a, 10, 4))
+                 Raise(a.MyWindow.picDisplay, "OnMouseUp", MouseAt(a, 12, 4))
+                 Assert.Equal(1.0F, a.ResultImage.ZoomTopRight.X - a.ResultImage.ZoomBottomLeft.X)
+                 ' F2 cancelled gives "none"; F4 shows the toolbox
+                 DialogAnswers.Enqueue(DialogResult.Cancel)
+                 Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.F2))
+                 Assert.Equal("none", a.MyWindow.Text)
+                 Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.F4))
+                 Assert.True(Forms.frmResultDisplayToolBox.Visible)
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
 End Class
