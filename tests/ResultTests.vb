@@ -108,6 +108,12 @@ Public Class ResultTests
         OnUI(Sub()
                  Dim a As class_ResultArray_NormalData = LoadRow("DISPLAY1.vac.sum")
                  Dim v = FileValues(b & ".vac.sum"), k = Array.IndexOf(v, v.Max)
+                 ' the colour bar of a newly loaded array is drawn
+                 Dim bar As Bitmap = Forms.frmResultDisplayToolBox.picBoxHistogram.Image
+                 Dim barCols As New HashSet(Of Integer)
+                 For x = 0 To bar.Width - 1 : barCols.Add(bar.GetPixel(x, bar.Height - 2).ToArgb) : Next
+                 Assert.Contains(a.ColorMap.Colors(0).ToArgb, barCols)
+                 Assert.True(barCols.Count > 20, "colour bar has " & barCols.Count & " colours")
                  ' the slice holding the largest value, shown with the toolbox's Display plane
                  a.SelectedThirdIndex = k Mod 3
                  Forms.frmResultDisplayToolBox.cmdDisplayPlane.PerformClick()
@@ -122,12 +128,7 @@ Public Class ResultTests
                  Raise(a.MyWindow.picDisplay, "OnMouseMove", MouseAt(a, 4 * (k \ 12) + 2, 2 * ((k \ 3) Mod 4) + 1))
                  Assert.EndsWith(v(k).ToString("g4"), Forms.frmResultDisplayToolBox.lblPointData.Text)
                  Assert.Equal(v.Max.ToString("g4"), Forms.frmResultDisplayToolBox.lblMax.Text)
-                 ' the colour bar of a newly loaded array is drawn; each slice's histogram counts its 40 cells
-                 Dim bar As Bitmap = Forms.frmResultDisplayToolBox.picBoxHistogram.Image
-                 Dim barCols As New HashSet(Of Integer)
-                 For x = 0 To bar.Width - 1 : barCols.Add(bar.GetPixel(x, bar.Height - 2).ToArgb) : Next
-                 Assert.Contains(a.ColorMap.Colors(0).ToArgb, barCols)
-                 Assert.True(barCols.Count > 20, "colour bar has " & barCols.Count & " colours")
+                 ' each slice's histogram counts its 40 cells
                  Assert.Equal(40, a.ColorMap.ColorHistogram.Sum)
                  a.MyWindow.Close()
              End Sub)
