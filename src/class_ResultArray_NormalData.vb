@@ -225,6 +225,7 @@ LoadErr:
     End Sub
 
     Function CalcRGBBasedColor(ByVal R As Double, ByVal G As Double, ByVal B As Double, ByVal Max As Double) As Color
+        Return Color.FromArgb(CInt(255 * R / Max), CInt(255 * G / Max), CInt(255 * B / Max))
     End Function
 
     Public Overrides Function DisplayPlane()

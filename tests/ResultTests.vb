@@ -162,4 +162,134 @@ Public Class ResultTests
                  a.MyWindow.Close()
              End Sub)
     End Sub
+    <Fact>
+    Public Sub LineProfilesAndExportsWriteTheFileValues()
+        Dim b = MakeRun("profile", "5")
+        Dim d = Path.GetDirectoryName(b)
+        OnUI(Sub()
+                 Dim a As class_ResultArray_NormalData = LoadRow("PROFILE1.vac.sum")
+                 Dim v = FileValues(b & ".vac.sum"), red = Color.Red.ToArgb
+                 Dim reds = Function() Enumerable.Range(0, a.ResultImage.BMP.Width).Count(Function(x) Enumerable.Range(0, a.ResultImage.BMP.Height).Any(Function(y) a.ResultImage.BMP.GetPixel(x, y).ToArgb = red))
+                 ' simple profile on a click into the first row of the plane
+                 Settings.PlotSimpleLineProfileOnClick = True
+                 Raise(a.MyWindow.picDisplay, "OnMouseClick", MouseAt(a, 10, 1))
+                 Settings.PlotSimpleLineProfileOnClick = False
+                 Assert.True(reds() > a.ResultImage.BMP.Width \ 2, "profile drawn over " & reds() & " columns")
+                 ' exports of line (row y = 0 of slice z = 0), plane and 3D array
+                 a.ExportLineProfile(Path.Combine(d, "line.txt"))
+                 a.ExportPlane(Path.Combine(d, "plane.txt"))
+                 a.Export3DArray(Path.Combine(d, "all.txt"))
+                 Assert.Equal(Enumerable.Range(0, 10).Select(Function(x) v(x * 12)), File.ReadAllLines(Path.Combine(d, "line.txt")).Select(Function(l) Val(l)))
+                 Dim plane = File.ReadAllLines(Path.Combine(d, "plane.txt")).Select(Function(l) l.Split(vbTab(0))).ToArray()
+                 Assert.Equal(40, plane.Length)
+                 Assert.All(plane, Sub(f) Assert.Equal(v(Val(f(0)) * 12 + Val(f(1)) * 3), Val(f(2))))
+                 Assert.Equal(v, File.ReadAllLines(Path.Combine(d, "all.txt")).Select(Function(l) Val(l.Split(vbTab(0))(3))))
+                 ' two-point profile (toolbox button, drag) along row y = 1 into a line-profile window
+                 Forms.frmResultDisplayToolBox.cmdCreateLineProfile.PerformClick()
+                 Raise(a.MyWindow.picDisplay, "OnMouseDown", MouseAt(a, 1, 3))
+                 Raise(a.MyWindow.picDisplay, "OnMouseUp", MouseAt(a, 39, 3))
+                 Dim lp = class_ResultArray.ListOfResultArrays(class_ResultArray.NextFreeArray - 1)
+                 Assert.IsType(Of class_ResultArray_LineProfile)(lp)
+                 lp.ExportLineProfile(Path.Combine(d, "lp.txt"))
+                 Dim row = Enumerable.Range(0, 10).Select(Function(x) v(x * 12 + 3)).ToArray()
+                 Dim lpv = File.ReadAllLines(Path.Combine(d, "lp.txt")).Where(Function(l) Not l.StartsWith("#")).Select(Function(l) Val(l.Split(vbTab(0))(1))).ToArray()
+                 Assert.Equal(100, lpv.Length)
+                 Assert.Equal(row(0), lpv(0))
+                 Assert.Equal(row.Max, lpv.Max)
+                 lp.MyWindow.Close()
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ArrayMathGivesTheArithmeticAndDrawsLargeValues()
+        Dim b = MakeRun("math", "5")
+        OnUI(Sub()
+                 Dim a1 As class_ResultArray_NormalData = LoadRow("MATH1.vac.sum")
+                 Dim a2 As class_ResultArray_NormalData = LoadRow("MATH1.ions.total")
+                 a1.MyWindow.ArrayMathToolStripMenuItem.PerformClick()
+                 With Forms.frmToolBoxArrayMath
+                     .cmbArrayA.SelectedItem = .cmbArrayA.Items.Cast(Of String).First(Function(t) Val(t) = a1.myIndex)
+                     .cmbArrayB.SelectedItem = .cmbArrayB.Items.Cast(Of String).First(Function(t) Val(t) = a2.myIndex)
+                     .cmbOperation.SelectedIndex = class_ResultArray.MathOperations.AplusBtimesC
+                     .txtFactor.Text = "1e9"
+                     .cmdCalculate.PerformClick()
+                 End With
+                 Dim r As class_ResultArray_NormalData = class_ResultArray.ListOfResultArrays(class_ResultArray.NextFreeArray - 1)
+                 Assert.Equal(a1.DataArray.Zip(a2.DataArray, Function(x, y) x + y * 1000000000.0), r.DataArray)
+                 Assert.Equal(class_ResultArray.ArrayTypes.AT_CALCULATED, r.ArrayType)
+                 ' values past 2.1e9 still give a colour bar
+                 Dim bar As Bitmap = r.ColorScaleSystem.BMP
+                 Assert.True(Enumerable.Range(0, bar.Width).Select(Function(x) bar.GetPixel(x, bar.Height - 2).ToArgb).Distinct.Count > 20)
+                 r.MyWindow.Close() : a2.MyWindow.Close() : a1.MyWindow.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EnergySumWeightsEachEnergyAndKeepsTheRowLabels()
+        Dim b = MakeRun("esum", "5,10")
+        OnUI(Sub()
+                 With Forms.frmResultLoader
+                     .cmdUpdate.PerformClick()
+                     ' sorted, so grid rows and file indices differ
+                     .dGridAvailableFiles.Sort(.dGridAvailableFiles.Columns("FileName"), System.ComponentModel.ListSortDirection.Descending)
+                     .dGridAvailableFiles.ClearSelection()
+                     .dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Filename").Value = "ESUM1E5.int.z8.m15.999.mat1.elem0").Selected = True
+                     .cmdLoadSelectedResults.PerformClick()
+                 End With
+                 Dim one = class_ResultArray.ListOfResultArrays(class_ResultArray.NextFreeArray - 1)
+                 one.MyWindow.ArrayMathToolStripMenuItem.PerformClick()
+                 Forms.frmToolBoxArrayMath.dGridEnergy.Rows(0).Cells(1).Value = "2"
+                 Forms.frmToolBoxArrayMath.dGridEnergy.Rows(1).Cells(1).Value = "3"
+                 Forms.frmToolBoxArrayMath.cmdCreateNewArray.PerformClick()
+                 Dim s As class_ResultArray_NormalData = class_ResultArray.LastCreatedEnergySumArray
+                 Dim f5 = FileValues(b & "E5.int.z8.m15.999.mat1.elem0"), f10 = FileValues(b & "E10.int.z8.m15.999.mat1.elem0")
+                 Assert.Equal(f5.Zip(f10, Function(x, y) 2 * x + 3 * y), s.DataArray)
+                 Assert.Equal({"SiO2", "Oxygen"}, {s.MaterialName, s.ElementName})
+                 s.MyWindow.Close() : one.MyWindow.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IonPathsAreDrawnInColoursOfTheirEnergy()
+        Dim b = MakeRun("paths", "5", "store_ion_paths=1" & vbLf & "store_path_limit=20" & vbLf)
+        OnUI(Sub()
+                 Dim a = LoadRow("PATHS1.ionpaths")
+                 Assert.IsType(Of class_ResultArray_Paths)(a)
+                 Dim bmp = a.ResultImage.BMP, cols As New HashSet(Of Integer)
+                 For x = 0 To bmp.Width - 1 Step 2 : For y = 0 To bmp.Height - 1 Step 2 : cols.Add(bmp.GetPixel(x, y).ToArgb) : Next : Next
+                 Assert.True(cols.Count > 5, "paths drawn in " & cols.Count & " colours")
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CompositionStepsDataTypesAndMissingStep()
+        Dim b = MakeRun("dyn", "5", "dynamic_ion_step=50" & vbLf & "GUI_dynamic_activated=1" & vbLf, "diradina.exe")
+        OnUI(Sub()
+                 Forms.frmResultLoader.cmdUpdate.PerformClick()
+                 Dim a As class_ResultArray_DynamicComposition = LoadRow(Forms.frmResultLoader.dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Arraytype").Value = "Composition").Cells("Filename").Value)
+                 Dim col = Function(n As Integer, c As Integer) File.ReadAllLines(b & ".composition." & n.ToString("00000")).Select(Function(l) Val(l.Split(" "c)(c))).ToArray()
+                 Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.Home))
+                 Assert.Equal(col(1, 2), a.DataArray)
+                 Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.End))
+                 Assert.Equal(4, a.SelectedCompositionStep)
+                 Assert.Equal(col(4, 2), a.DataArray)
+                 ' a missing step keeps the shown data; the wheel goes on to the step before
+                 File.Delete(b & ".composition.00003")
+                 Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.Left))
+                 Assert.Equal(col(4, 2), a.DataArray)
+                 Raise(a.MyWindow, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 0, 0, 120))
+                 Assert.Equal(col(2, 2), a.DataArray)
+                 ' partial density of the element in column 4 (the second listed)
+                 a.CM_Element_MenuStrips(3).PerformClick()
+                 Assert.Equal(col(2, 2).Zip(col(2, 4), Function(x, y) x * y), a.DataArray)
+                 ' multi-element RGB: red channel from the second listed element
+                 a.CM_ElementRGBMenuStrips(0, 1).PerformClick()
+                 a.CM_Element_MenuStrips(1).PerformClick()
+                 Dim red = CellColor(a, 9, 0).R
+                 Assert.Equal(CInt(255 * col(2, 2)(108) * col(2, 4)(108) / a.DataMax), CInt(red))
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
 End Class
