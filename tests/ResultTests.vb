@@ -220,7 +220,7 @@ Public Class ResultTests
                  Assert.Equal(class_ResultArray.ArrayTypes.AT_CALCULATED, r.ArrayType)
                  ' values past 2.1e9 still give a colour bar
                  Dim bar As Bitmap = r.ColorScaleSystem.BMP
-                 Assert.True(Enumerable.Range(0, bar.Width).Select(Function(x) bar.GetPixel(x, bar.Height - 2).ToArgb).Distinct.Count > 20)
+                 Assert.True(Enumerable.Range(0, bar.Width).Select(Function(x) bar.GetPixel(x, bar.Height - 2).ToArgb).Distinct.Count > bar.Width \ 2)
                  r.MyWindow.Close() : a2.MyWindow.Close() : a1.MyWindow.Close()
              End Sub)
     End Sub
@@ -228,13 +228,17 @@ Public Class ResultTests
     <Fact>
     Public Sub EnergySumWeightsEachEnergyAndKeepsTheRowLabels()
         Dim b = MakeRun("esum", "5,10")
+        Dim pick As DataGridViewRow = Nothing
         OnUI(Sub()
                  With Forms.frmResultLoader
                      .cmdUpdate.PerformClick()
                      ' sorted, so grid rows and file indices differ
                      .dGridAvailableFiles.Sort(.dGridAvailableFiles.Columns("FileName"), System.ComponentModel.ListSortDirection.Descending)
                      .dGridAvailableFiles.ClearSelection()
-                     .dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Filename").Value = "ESUM1E5.int.z8.m15.999.mat1.elem0").Selected = True
+                     ' an oxygen file whose file index is the row of another element
+                     Dim rows = .dGridAvailableFiles.Rows
+                     pick = rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("FileName").Value Like "ESUM1E5.*.z8.*" AndAlso rows(r.Cells("Index").Value).Cells("Element").Value <> "Oxygen")
+                     pick.Selected = True
                      .cmdLoadSelectedResults.PerformClick()
                  End With
                  Dim one = class_ResultArray.ListOfResultArrays(class_ResultArray.NextFreeArray - 1)
@@ -243,7 +247,7 @@ Public Class ResultTests
                  Forms.frmToolBoxArrayMath.dGridEnergy.Rows(1).Cells(1).Value = "3"
                  Forms.frmToolBoxArrayMath.cmdCreateNewArray.PerformClick()
                  Dim s As class_ResultArray_NormalData = class_ResultArray.LastCreatedEnergySumArray
-                 Dim f5 = FileValues(b & "E5.int.z8.m15.999.mat1.elem0"), f10 = FileValues(b & "E10.int.z8.m15.999.mat1.elem0")
+                 Dim f = Mid(pick.Cells("FileName").Value, 8), f5 = FileValues(b & "E5" & f), f10 = FileValues(b & "E10" & f)
                  Assert.Equal(f5.Zip(f10, Function(x, y) 2 * x + 3 * y), s.DataArray)
                  Assert.Equal({"SiO2", "Oxygen"}, {s.MaterialName, s.ElementName})
                  s.MyWindow.Close() : one.MyWindow.Close()
