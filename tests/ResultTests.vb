@@ -296,4 +296,23 @@ Public Class ResultTests
                  a.MyWindow.Close()
              End Sub)
     End Sub
+    <Fact>
+    Public Sub OldResultAnalyzerLoadsAndShowsTheResults()
+        Dim b = MakeRun("old", "5")
+        OnUI(Sub()
+                 HandleCommandLine("oldresultanalyzer")
+                 With Forms.frmAnalyzeResults
+                     .cmdLoadResults.PerformClick()
+                     Dim v = FileValues(b & ".ions.total")
+                     ' field 0 holds the implanted ions; its export writes the file's numbers
+                     modResults.Export3DArray(0, 0, b & ".old.txt")
+                     Assert.Equal(v, File.ReadAllLines(b & ".old.txt").Select(Function(l) Val(l.Split(vbTab(0))(3))))
+                     .dGridFields.CurrentCell = .dGridFields.Rows(0).Cells(0)
+                     .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
+                     .cmdShowPlane.PerformClick()
+                     Assert.NotNull(.picBoxResults.Image)
+                     .Close()
+                 End With
+             End Sub)
+    End Sub
 End Class
