@@ -21,7 +21,7 @@ Public Class ResultTests
                 Next : Next : Next
         File.WriteAllText(Path.Combine(d, "comp.in"), comp.ToString)
         Dim e = Split(energies, ",")
-        Dim text = "max_no_ions=200" & vbLf & "ionZ=5" & vbLf & "ionM=11" & vbLf & "ion_vx=1" & vbLf & "seed1=3" & vbLf & "ionE0=" & Val(e(0)) * 1000 & vbLf & "OutputFileBaseName=" & b & vbLf &
+        Dim text = "GUI_ProjectName=" & name & vbLf & "max_no_ions=200" & vbLf & "ionZ=5" & vbLf & "ionM=11" & vbLf & "ion_vx=1" & vbLf & "seed1=3" & vbLf & "ionE0=" & Val(e(0)) * 1000 & vbLf & "OutputFileBaseName=" & b & vbLf &
             "MaterialsFileName=" & Path.Combine(d, "mat.in") & vbLf & "TargetstructureFileName=" & Path.Combine(d, "struct.in") & vbLf &
             "GUI_UseMultipleEnergies=" & If(e.Length > 1, 1, 0) & vbLf & "GUI_MultiEnergies=" & energies & vbLf & extra
         File.WriteAllText(cfg, text)
