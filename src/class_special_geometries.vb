@@ -154,10 +154,10 @@ Public MustInherit Class class_special_geometries
         SelectedGeometry = MyGeomIndex
         TheSpecialGeometry = Me
         If MyGeomIndex = 0 Then
+            TargetStructure.SpecialGeometry = False
         Else
             TargetStructure.SpecialGeometry = True
         End If
-        TargetStructure.SpecialGeometry = False
     End Sub
     Public Overridable Function UpdateSettings() As Integer
 
@@ -169,10 +169,10 @@ Public MustInherit Class class_special_geometries
         ControlTabPage.BringToFront()
         frmTargetStructure.tabGeometries.SelectTab(ControlTabPage)
         If MyGeomIndex = 0 Then
+            TargetStructure.SpecialGeometry = False
         Else
             TargetStructure.SpecialGeometry = True
         End If
-        TargetStructure.SpecialGeometry = False
     End Sub
     ''' <summary>
     ''' The base constructor runs before the subclass constructor body, so an overriding

@@ -144,7 +144,7 @@ Public Class frmIonBeam
     End Sub
 
     ''' <summary>
-    ''' Inverse of CalculateCosinesFromAngles: polar = acos(x) and azimuth = atan(z / y), both in
+    ''' Inverse of CalculateCosinesFromAngles: polar = acos(x) and azimuth = atan2(z, y), both in
     ''' degrees. Example: x 0.866025 gives a polar angle of 30.000000.
     ''' </summary>
     Public Sub CalculateAnglesFromCosines()
@@ -154,7 +154,7 @@ Public Class frmIonBeam
         i = 180.0# / Math.PI * Math.Acos(Val(dgridCosines.Rows(0).Cells(1).Value))
         txtPolarAngle.Text = i.ToString("f6")
 
-        i = 180.0# / Math.PI * Math.Atan(dgridCosines.Rows(2).Cells(1).Value / Val(dgridCosines.Rows(1).Cells(1).Value))
+        i = 180.0# / Math.PI * Math.Atan2(dgridCosines.Rows(2).Cells(1).Value, Val(dgridCosines.Rows(1).Cells(1).Value))
         txtAzimutalAngle.Text = i.ToString("f6")
 
         UpdateAllSettings()

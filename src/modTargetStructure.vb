@@ -626,8 +626,8 @@ write_err:
             imax = .ColumnCount - 1
             jmax = .RowCount - 1
 
-            If imax < 1 Then Exit Sub
-            If jmax < 1 Then Exit Sub
+            If imax < 0 Then Exit Sub
+            If jmax < 0 Then Exit Sub
             If imax > UBound(TempTargetPlane, 1) Then imax = UBound(TempTargetPlane, 1)
             If jmax > UBound(TempTargetPlane, 2) Then jmax = UBound(TempTargetPlane, 2)
 
@@ -846,22 +846,22 @@ write_err:
             ' These outline edges are drawn before the blocks so that solid cells can cover them.
             ' The matching edges after the loop are drawn on top.
             z1 = (Plane_at_Z + 0.5) * TargetStructure.CellSizeZ
-            DrawLineOnCamera(SortArray1(0), SortArray1(1), z1, SortArray2(0), SortArray1(1), z1, Canv, BlackColor, LineWidth)
-            DrawLineOnCamera(SortArray1(0), SortArray1(1), z1, istart(0), SortArray2(1), z1, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray1(0) * TargetStructure.CellSizeX, SortArray1(1) * TargetStructure.CellSizeY, z1, SortArray2(0) * TargetStructure.CellSizeX, SortArray1(1) * TargetStructure.CellSizeY, z1, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray1(0) * TargetStructure.CellSizeX, SortArray1(1) * TargetStructure.CellSizeY, z1, SortArray1(0) * TargetStructure.CellSizeX, SortArray2(1) * TargetStructure.CellSizeY, z1, Canv, BlackColor, LineWidth)
         End If
 
         ' draw the Y-Plane
         If Plane_at_Y >= 0 Then
             y1 = (Plane_at_Y + 0.5) * TargetStructure.CellSizeY
-            DrawLineOnCamera(SortArray1(0), y1, SortArray1(2), SortArray2(0), y1, SortArray1(2), Canv, BlackColor, LineWidth)
-            DrawLineOnCamera(SortArray1(0), y1, SortArray1(2), SortArray1(0), y1, SortArray2(2), Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray1(0) * TargetStructure.CellSizeX, y1, SortArray1(2) * TargetStructure.CellSizeZ, SortArray2(0) * TargetStructure.CellSizeX, y1, SortArray1(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray1(0) * TargetStructure.CellSizeX, y1, SortArray1(2) * TargetStructure.CellSizeZ, SortArray1(0) * TargetStructure.CellSizeX, y1, SortArray2(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
         End If
 
         ' Draw the X-Plane
         If Plane_at_X >= 0 Then
             x1 = (Plane_at_X + 0.5) * TargetStructure.CellSizeX
-            DrawLineOnCamera(x1, SortArray1(1), SortArray1(2), x1, SortArray2(1), SortArray1(2), Canv, BlackColor, LineWidth)
-            DrawLineOnCamera(x1, SortArray1(1), SortArray1(2), x1, SortArray1(1), SortArray2(2), Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(x1, SortArray1(1) * TargetStructure.CellSizeY, SortArray1(2) * TargetStructure.CellSizeZ, x1, SortArray2(1) * TargetStructure.CellSizeY, SortArray1(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(x1, SortArray1(1) * TargetStructure.CellSizeY, SortArray1(2) * TargetStructure.CellSizeZ, x1, SortArray1(1) * TargetStructure.CellSizeY, SortArray2(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
         End If
 
         For x = istart(0) To iend(0) Step istep(0)
@@ -890,20 +890,20 @@ write_err:
         ' Draw the Z-Plane
         If Plane_at_Z >= 0 Then
             ' The remaining outline edges are drawn after the blocks so they stay visible.
-            DrawLineOnCamera(SortArray2(0), SortArray2(1), z1, SortArray2(0), SortArray1(1), z1, Canv, BlackColor, LineWidth)
-            DrawLineOnCamera(SortArray2(0), SortArray2(1), z1, SortArray1(0), SortArray2(1), z1, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray2(0) * TargetStructure.CellSizeX, SortArray2(1) * TargetStructure.CellSizeY, z1, SortArray2(0) * TargetStructure.CellSizeX, SortArray1(1) * TargetStructure.CellSizeY, z1, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray2(0) * TargetStructure.CellSizeX, SortArray2(1) * TargetStructure.CellSizeY, z1, SortArray1(0) * TargetStructure.CellSizeX, SortArray2(1) * TargetStructure.CellSizeY, z1, Canv, BlackColor, LineWidth)
         End If
 
         ' draw the Y-Plane
         If Plane_at_Y >= 0 Then
-            DrawLineOnCamera(SortArray2(0), y1, SortArray2(2), SortArray2(0), y1, SortArray1(2), Canv, BlackColor, LineWidth)
-            DrawLineOnCamera(SortArray2(0), y1, SortArray2(2), SortArray1(0), y1, SortArray2(2), Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray2(0) * TargetStructure.CellSizeX, y1, SortArray2(2) * TargetStructure.CellSizeZ, SortArray2(0) * TargetStructure.CellSizeX, y1, SortArray1(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(SortArray2(0) * TargetStructure.CellSizeX, y1, SortArray2(2) * TargetStructure.CellSizeZ, SortArray1(0) * TargetStructure.CellSizeX, y1, SortArray2(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
         End If
 
         ' Draw the X-Plane
         If Plane_at_X >= 0 Then
-            DrawLineOnCamera(x1, SortArray2(1), SortArray2(2), x1, SortArray2(1), SortArray1(2), Canv, BlackColor, LineWidth)
-            DrawLineOnCamera(x1, SortArray2(1), SortArray2(2), x1, SortArray1(1), SortArray2(2), Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(x1, SortArray2(1) * TargetStructure.CellSizeY, SortArray2(2) * TargetStructure.CellSizeZ, x1, SortArray2(1) * TargetStructure.CellSizeY, SortArray1(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
+            DrawLineOnCamera(x1, SortArray2(1) * TargetStructure.CellSizeY, SortArray2(2) * TargetStructure.CellSizeZ, x1, SortArray1(1) * TargetStructure.CellSizeY, SortArray2(2) * TargetStructure.CellSizeZ, Canv, BlackColor, LineWidth)
         End If
     End Sub
 
