@@ -12,7 +12,11 @@ Public Class TargetTests
     Private Shared ReadOnly Pending As New List(Of Tuple(Of Type, Action(Of Form)))
     Private Shared Clicker As Timer
     Private Shared Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
-        Pending.Add(Tuple.Create(Of Type, Action(Of Form))(GetType(T), Sub(f) act(CType(f, T))))
+        ' The dialog is let go of its owner, whose disposal at exit would otherwise stumble on it.
+        Pending.Add(Tuple.Create(Of Type, Action(Of Form))(GetType(T), Sub(f)
+                                                                         act(CType(f, T))
+                                                                         f.Owner = Nothing
+                                                                     End Sub))
         If Clicker IsNot Nothing Then Return
         Clicker = New Timer With {.Interval = 50}
         AddHandler Clicker.Tick, Sub()
@@ -193,6 +197,7 @@ Public Class TargetTests
         OnUI(Sub()
                  TwoMaterialsAndGrid(8, 8, 8)
                  Dim t = Forms.frmTargetStructure
+                 t.tabGeometries.SelectedTab = t.tabGeometryStandard
                  With t.dgridCells
                      .Rows(0).Cells(1).Value = "4"
                      .Rows(1).Cells(1).Value = ""
@@ -375,6 +380,7 @@ Public Class TargetTests
                  ' The nanoparticle has its own index; back on the standard tab the flag is cleared.
                  geo(2).TabPageEnterHandler(geo(2).ControlTabPage, EventArgs.Empty)
                  Assert.Equal(2, class_special_geometries.SelectedGeometry)
+                 Forms.frmTargetStructure.tabGeometries.SelectedTab = Forms.frmTargetStructure.tabGeometryStandard
                  geo(0).TabPageEnterHandler(Nothing, EventArgs.Empty)
                  Assert.False(TargetStructure.SpecialGeometry)
                  d = SaveAndOpen()
