@@ -318,6 +318,7 @@ Public Class TargetTests
                      Assert.True(.ObjectIsActive)
                  End With
                  Assert.False(class_TargetObjects.ListOfTargetObjects(0).ObjectIsActive)
+                 Assert.Equal({4}, f.lstObjectList.CheckedIndices.Cast(Of Integer).ToArray)
                  ' A vacuum block spans the whole target.
                  MaterialsInTarget(0).IsVacuum = True
                  f.cmdCreateVac.PerformClick()
