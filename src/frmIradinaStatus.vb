@@ -49,6 +49,11 @@ Public Class frmIradinaStatus
                 Case "end"
                     'Finished
                     ReturnStr = "Finished."
+                    If Settings.AutoLoadResults Then
+                        frmResultLoader.MdiParent = frmMain
+                        frmResultLoader.Show()
+                        frmResultLoader.cmdUpdate_Click(Me, New EventArgs)
+                    End If
                     IradinaHasFinished(0)
 
             End Select
@@ -117,8 +122,7 @@ GenerateStatusStringQuit:
             End If
 
 
-            ' Integer percentage of ions done in the current run. Only this clamped value is used
-            ' for the overall bar below.
+            ' Integer percentage of ions done in the current run, clamped to the bar's range.
             tmpPercentage = RunningStatus.Ions / maxIons * 100
 
             'Constrain to Min/Max
@@ -130,7 +134,7 @@ GenerateStatusStringQuit:
                 tmpPercentage = ProgressBar.Minimum
             End If
 
-            ProgressBar.Value = (RunningStatus.Ions / maxIons) * 100
+            ProgressBar.Value = tmpPercentage
 
             ' Overall progress across all energies, with EnergyIndex counting from zero. Example:
             ' index 1, 500 of 1000 ions, 4 energies gives (1 + 0.5) * 100 / 4 = 37.5, stored as

@@ -487,6 +487,8 @@ L0:
     ' This is the hidden shell that stays open; Runner.bat is later sent to it through standard
     ' input.
     IraProcess = New System.Diagnostics.Process
+    ' Output lines are handled on the UI thread, where the progress window's default instance lives.
+    IraProcess.SynchronizingObject = frmMain
     DebugMessageDetail("Process handler created. Init parameters.", True)
 
     With IraProcess.StartInfo
@@ -505,8 +507,7 @@ L0:
     DebugMessageDetail("Attempting to start shell process.", True)
     IraProcess.Start()
     DebugMessageDetail("Process started. Init reading of output stream.", True)
-    ' From here on, every output line raises OutputDataReceived on a thread-pool thread, not the
-    ' UI thread.
+    ' From here on, every output line raises OutputDataReceived, passed to the UI thread.
     IraProcess.BeginOutputReadLine()
     DebugMessageDetail("Shell output stream is being read. Connecting to input stream...", True)
     iraStreamWriter = IraProcess.StandardInput
@@ -518,8 +519,7 @@ L0:
      ByVal outLine As System.Diagnostics.DataReceivedEventArgs) Handles IraProcess.OutputDataReceived
     On Error Resume Next
     DebugMessageDetail("Enter mutex for ira-output handling...", True)
-    ' The handler can run on several threads at once. Every exit path below must call
-    ' ReleaseMutex, or the next line would block.
+    ' Every exit path below must call ReleaseMutex, or the next line would block.
     CommHandleMutex.WaitOne()
 
     DebugMessageDetail("Read data from iradina:", True)
