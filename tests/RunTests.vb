@@ -10,6 +10,8 @@ Public Class RunTests
                  Settings.RunIradinaInSeparateTerminal = False
                  Settings.AutoLoadResults = False
                  Settings.IradinaOutputFilter = 0
+                 Settings.Drink = 0
+                 Forms.frmIradinaStatus.lblStatus.Text = ""
                  ClearAllMaterials()
                  For m = 0 To mats - 1
                      Forms.frmMaterials.MatDBContextMenu.Items(m).PerformClick()
@@ -42,13 +44,22 @@ Public Class RunTests
         Return t
     End Function
 
+    ''' <summary>Whether the result loader is shown and lists the file.</summary>
+    Private Function Listed(ByVal name As String) As Boolean
+        Return OnUI(Function() Forms.frmResultLoader.Visible AndAlso
+                        Forms.frmResultLoader.dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("Filename").Value) = name))
+    End Function
+
     <Fact>
     Public Sub RunSingleEnergyEndsWithResults()
         Dim d = Setup(2, "")
-        OnUI(Sub() Forms.frmRunIradina.cmdRunSimulation.PerformClick())
+        OnUI(Sub()
+                 Settings.AutoLoadResults = True
+                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+             End Sub)
         Assert.Equal("Finished.", WaitStatus("Finished."))
-        Assert.True(File.Exists(Path.Combine(d, "out", "run.ions.total")))
         Assert.True(File.Exists(Path.Combine(d, "out", "run.vac.z8.m15.999.mat1.elem1")))
+        Assert.True(Listed("run.ions.total"))
         Assert.Contains("Ions completed: 200 of 200", OnUI(Function() Forms.frmIradinaStatus.txtIraOutput.Text))
     End Sub
 
@@ -64,5 +75,127 @@ Public Class RunTests
         Assert.False(OnUI(Function() iraIsRunning))
         Assert.NotNull(OnUI(Function() Forms.frmIradinaStatus.PictureBoxDrink.Image))
         Assert.Equal("", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
+    End Sub
+
+    <Fact>
+    Public Sub RunMultipleEnergiesLoadsResultsAndSkipsExisting()
+        Dim d = Setup(1, "10,50")
+        OnUI(Sub()
+                 Settings.AutoLoadResults = True
+                 Forms.frmMain.tsbRunButton.PerformClick()
+             End Sub)
+        Dim bat = File.ReadAllText(Path.Combine(WorkDir, "Runner.bat"))
+        Assert.Contains("iradina.exe -c """ & Path.Combine(d, "p.iradE10") & """ -p 0 -g IGE10", bat)
+        Assert.Contains("iradina.exe -c """ & Path.Combine(d, "p.iradE50") & """ -p 0 -g IGE50", bat)
+        Assert.Equal("Finished.", WaitStatus("Finished."))
+        Assert.True(File.Exists(Path.Combine(d, "out", "runE10.ions.total")))
+        Assert.True(Listed("runE50.ions.total"))
+        ' Again with "Skip energies whose files exist": nothing left to run.
+        OnUI(Sub()
+                 Forms.frmRunIradina.chkNoExistingEnergies.Checked = True
+                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+             End Sub)
+        Assert.DoesNotContain("iradina.exe", File.ReadAllText(Path.Combine(WorkDir, "Runner.bat")))
+    End Sub
+
+    <Fact>
+    Public Sub PriorityAndStopActOnTheRunningSimulator()
+        ' The program finds and kills the simulator by name: wait until no other session's runs.
+        For i = 1 To 300
+            If Process.GetProcessesByName("iradina").Length = 0 Then Exit For
+            Thread.Sleep(200)
+        Next
+        Setup(1, "", "20000000")
+        OnUI(Sub()
+                 Forms.frmSimPars.txtDisplayInterval.Text = "100000"
+                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+             End Sub)
+        Assert.StartsWith("Running.", WaitStatus("Running."))
+        Dim pid = OnUI(Function() Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)
+        Dim p = Process.GetProcessesByName("iradina").Single
+        Assert.Equal(p.Id, pid)
+        OnUI(Sub() Forms.frmIradinaStatus.BelowNormalToolStripMenuItem.PerformClick())
+        Assert.Equal(ProcessPriorityClass.BelowNormal, Process.GetProcessById(pid).PriorityClass)
+        OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
+        Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
+        Assert.True(p.WaitForExit(5000))
+        OnUI(Sub() Forms.frmSimPars.txtDisplayInterval.Text = "100")
+    End Sub
+
+    <Fact>
+    Public Sub RunInSeparateTerminalFollowsStateFile()
+        Dim d = Setup(2, "")
+        OnUI(Sub()
+                 Settings.RunIradinaInSeparateTerminal = True
+                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+             End Sub)
+        Assert.Equal("Finished.", WaitStatus("Finished."))
+        Assert.True(File.Exists(Path.Combine(d, "out", "run.ions.total")))
+    End Sub
+
+    <Fact>
+    Public Sub SafetyCheckRules()
+        Dim d = Setup(1, "")
+        Dim reason = ""
+        OnUI(Sub()
+                 SaveProject(Project)
+                 SetConfigSetting("OutputFileBaseName", Path.Combine(d, "missing", "run"), Project.ConfigFile)
+                 SetConfigSetting("ion_vx", "0", Project.ConfigFile)
+                 SetConfigSetting("transport_type", "0", Project.ConfigFile)
+                 SetConfigSetting("flight_length_type", "3", Project.ConfigFile)
+                 Assert.False(ParameterSafetyCheck(Project, reason))
+             End Sub)
+        Assert.Contains("Ion velocity in x direction is very small", reason)
+        Assert.Contains("output directory does not exist", reason)
+        Assert.Contains("Transport type 0 (Full steps) cannot be used", reason)
+        ' The run is stopped when the user answers No to the warning; a wrong working directory
+        ' is reported too.
+        Dim old = OnUI(Function() Settings.iradinaWorkingDirectory)
+        OnUI(Sub()
+                 Settings.iradinaWorkingDirectory = d
+                 reason = ""
+                 Assert.False(CheckExistingFiles(reason))
+                 Settings.iradinaWorkingDirectory = old
+                 File.Delete(Path.Combine(WorkDir, "Runner.bat"))
+                 DialogAnswers.Enqueue(DialogResult.No)
+                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+             End Sub)
+        Assert.Contains("Iradina executable file not found", reason)
+        Assert.False(File.Exists(Path.Combine(WorkDir, "Runner.bat")))
+    End Sub
+
+    <Fact>
+    Public Sub OutputFilterLevels()
+        Dim kept = OnUI(Function()
+                            Dim r = ""
+                            AnalyzeOutPutFromIradina("x") : AnalyzeOutPutFromIradina("x") ' the shell's two banner lines
+                            For Each level In {0, 1, 2, 3}
+                                Settings.IradinaOutputFilter = level
+                                For Each l In {"Ions completed: 1 of 9", "Error: x"}
+                                    r &= If(AnalyzeOutPutFromIradina(l), "-", "+")
+                                Next
+                            Next
+                            Settings.IradinaOutputFilter = 0
+                            Return r
+                        End Function)
+        Assert.Equal("++-+-+--", kept)
+    End Sub
+
+    <Fact>
+    Public Sub StatusFileAndProgressBars()
+        Dim f = Path.Combine(WorkDir, "ir_state.dat")
+        File.WriteAllText(f, "1.0" & vbLf & "E: 20" & vbLf & "sim" & vbLf)
+        Assert.Equal(-1, OnUI(Function() ReadIradinaStatusFile()))
+        File.WriteAllText(f, "1.0" & vbLf & "E: 20" & vbLf & "sim" & vbLf & "300" & vbLf)
+        OnUI(Sub()
+                 RunningStatus.Ions = 0
+                 RunningStatus.MaxIons = 200
+                 Forms.frmIradinaStatus.ProgressBar.Value = 0
+                 Assert.Equal(0, ReadIradinaStatusFile())
+                 Forms.frmIradinaStatus.UpdateIonProgressbar()
+             End Sub)
+        File.Delete(f)
+        Assert.Equal(300, OnUI(Function() RunningStatus.Ions))
+        Assert.Equal(100, OnUI(Function() Forms.frmIradinaStatus.ProgressBar.Value))
     End Sub
 End Class
