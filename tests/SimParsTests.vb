@@ -63,6 +63,7 @@ Public Class SimParsTests
             Dim r = OnUI(Function()
                              Dim f = Forms.frmSimPars, g = f.dGridDynamicParameters
                              SetConfigSetting("ion_vx", "1", Project.ConfigFile)
+                             Forms.frmIonBeam.dgridCosines.Rows(0).Cells(1).Value = "1"
                              f.chkUseDynamic.Checked = True
                              f.chkCombineSameElements.Checked = (a Mod 2 = 1)
                              f.cmbSelectDynamicAlgorithm.SelectedIndex = a

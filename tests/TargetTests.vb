@@ -2,6 +2,10 @@ Imports System.Reflection
 
 ''' <summary>Target definition jobs: ion beam, periodic table, materials, cell grid, grid editor, objects, 3D view, special geometries.</summary>
 Public Class TargetTests
+    ''' <summary>Each test starts with the child windows shown, as after a start or a new project.</summary>
+    Public Sub New()
+        OnUI(Sub() ShowWindows())
+    End Sub
 
     ''' <summary>Runs a form's own (private) event handler, as the control would on a key or mouse event.</summary>
     Private Shared Sub Raise(ByVal target As Object, ByVal handler As String, ByVal sender As Object, ByVal e As EventArgs)
