@@ -68,10 +68,12 @@ Public Class class_SegmentedColorMap
         Dim frm As New frmColorMapEditor(Me)
 
         Dim erg As DialogResult
+        ' The presets write into this map, so Cancel puts the old points and colours back.
+        Dim OldPoints() As Double = Me.DataPoints, OldColors() As Color = Me.Colors
 
         Me.ColorScaleToForm(frm)
         erg = frm.ShowDialog()
-        If erg = Windows.Forms.DialogResult.OK Then Me.ColorScaleFromForm(frm)
+        If erg = Windows.Forms.DialogResult.OK Then Me.ColorScaleFromForm(frm) Else InitColorMapFromDataPointsAndColors(OldPoints, OldColors)
         Return erg
     End Function
 

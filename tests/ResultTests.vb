@@ -85,6 +85,30 @@ Public Class ResultTests
                  a.MyWindow.Close()
              End Sub)
     End Sub
+    <Fact>
+    Public Sub ColourMapEditorOkAppliesAPresetAndCancelKeepsTheOldMap()
+        MakeRun("cmap", "5")
+        OnUI(Sub()
+                 Dim a = LoadRow("CMAP1.vac.sum"), old = a.ColorMap.Colors.ToArray(), ok = False
+                 ' while the editor is open: the rainbow preset, then Cancel (first) or OK
+                 Dim t As New Windows.Forms.Timer With {.Interval = 50}
+                 AddHandler t.Tick, Sub()
+                                        Dim f = Application.OpenForms.OfType(Of frmColorMapEditor).FirstOrDefault
+                                        If f Is Nothing Then Return
+                                        f.RainbowJetToolStripMenuItem.PerformClick()
+                                        If ok Then f.cmdOK.PerformClick() Else f.cmdCancel.PerformClick()
+                                    End Sub
+                 t.Start()
+                 Forms.frmResultDisplayToolBox.cmdCustomScale.PerformClick()
+                 Assert.Equal(old, a.ColorMap.Colors)
+                 ok = True
+                 Forms.frmResultDisplayToolBox.cmdCustomScale.PerformClick()
+                 t.Stop()
+                 Assert.Equal(7, a.ColorMap.Colors.Length)
+                 a.MyWindow.Close()
+             End Sub)
+    End Sub
+
     '''<summary>Colour of the display pixel at the centre of cell (x, y) of the shown XY plane.</summary>
     Private Function CellColor(ByVal a As class_ResultArray_NormalData, ByVal x As Integer, ByVal y As Integer) As Color
         Dim t As PointF
