@@ -300,7 +300,8 @@ Public Class class_SegmentedColorMap
         Dim LastY As Double = 0
         Dim penHistogram As Pen = New Pen(Color.Green)
         Dim HistColumn As Integer = PicBox.BMP.Height
-        Dim Scaling As Double = HistColumn / Me.ColorHistogram.Max
+        ' Paths fill no histogram; an empty one gives a flat line instead of NaN.
+        Dim Scaling As Double = HistColumn / Math.Max(Me.ColorHistogram.Max, 1)
         Dim tmpY As Double
         ' The loop includes i = Width, so f reaches 1 and the bin reaches 255.
         For i = 0 To PicBox.BMP.Width

@@ -287,6 +287,10 @@ Public Class ResultTests
                  Dim bmp = a.ResultImage.BMP, cols As New HashSet(Of Integer)
                  For x = 0 To bmp.Width - 1 Step 2 : For y = 0 To bmp.Height - 1 Step 2 : cols.Add(bmp.GetPixel(x, y).ToArgb) : Next : Next
                  Assert.True(cols.Count > 5, "paths drawn in " & cols.Count & " colours")
+                 ' the colour bar is drawn although paths fill no histogram
+                 Dim bar As Bitmap = Forms.frmResultDisplayToolBox.picBoxHistogram.Image, barCols As New HashSet(Of Integer)
+                 For x = 0 To bar.Width - 1 : barCols.Add(bar.GetPixel(x, 2).ToArgb) : Next
+                 Assert.True(barCols.Count > 20, "colour bar has " & barCols.Count & " colours")
                  a.MyWindow.Close()
              End Sub)
     End Sub
