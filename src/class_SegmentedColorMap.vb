@@ -68,10 +68,12 @@ Public Class class_SegmentedColorMap
         Dim frm As New frmColorMapEditor(Me)
 
         Dim erg As DialogResult
+        ' The presets write into this map, so Cancel puts the old points and colours back.
+        Dim OldPoints() As Double = Me.DataPoints, OldColors() As Color = Me.Colors
 
         Me.ColorScaleToForm(frm)
         erg = frm.ShowDialog()
-        If erg = Windows.Forms.DialogResult.OK Then Me.ColorScaleFromForm(frm)
+        If erg = Windows.Forms.DialogResult.OK Then Me.ColorScaleFromForm(frm) Else InitColorMapFromDataPointsAndColors(OldPoints, OldColors)
         Return erg
     End Function
 
@@ -298,7 +300,8 @@ Public Class class_SegmentedColorMap
         Dim LastY As Double = 0
         Dim penHistogram As Pen = New Pen(Color.Green)
         Dim HistColumn As Integer = PicBox.BMP.Height
-        Dim Scaling As Double = HistColumn / Me.ColorHistogram.Max
+        ' Paths fill no histogram; an empty one gives a flat line instead of NaN.
+        Dim Scaling As Double = HistColumn / Math.Max(Me.ColorHistogram.Max, 1)
         Dim tmpY As Double
         ' The loop includes i = Width, so f reaches 1 and the bin reaches 255.
         For i = 0 To PicBox.BMP.Width
