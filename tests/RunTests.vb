@@ -7,6 +7,7 @@ Public Class RunTests
         Dim d = Path.Combine(Path.GetTempPath(), "iraRun" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(d, "out"))
         OnUI(Sub()
+                 ShowWindows()
                  Settings.RunIradinaInSeparateTerminal = False
                  Settings.AutoLoadResults = False
                  Settings.IradinaOutputFilter = 0

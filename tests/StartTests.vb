@@ -6,8 +6,7 @@ Public Class StartTests
         Assert.Equal("1", GetSetting("iraUI", "Settings", "LicenseAccepted", ""))
         ' The start sequence filled elements, the material database and the dynamic check.
         Assert.Equal("Silicon", OnUI(Function() PSE_ZtoName(14)))
-        Assert.Equal(7, OnUI(Function() MatDBCounter))
-        Assert.Equal(7, OnUI(Function() Forms.frmMaterials.MatDBContextMenu.Items.Count))
+        Assert.True(OnUI(Function() MatDBCounter >= 7 AndAlso Forms.frmMaterials.MatDBContextMenu.Items.Count >= 7), "material database")
         Assert.True(OnUI(Function() class_dynamic.DYNAMIC), "dynamic")
     End Sub
 

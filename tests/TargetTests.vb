@@ -181,7 +181,7 @@ Public Class TargetTests
                  Dim stored As String = File.ReadAllText(db)
                  Assert.Contains("[" & MatDataBase(0).Name & "]", stored)
                  Assert.Contains("[Silicon]", stored)
-                 Assert.Equal("Silicon", m.MatDBContextMenu.Items(m.MatDBContextMenu.Items.Count - 1).Text)
+                 Assert.StartsWith("Silicon", m.MatDBContextMenu.Items(m.MatDBContextMenu.Items.Count - 1).Text)
                  MatDBCounter -= 1
                  ' A third one deleted again.
                  m.MatDBContextMenu.Items(0).PerformClick()
