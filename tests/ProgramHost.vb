@@ -31,12 +31,18 @@ Friend Module ProgramHost
     ''' <summary>Runs the action on the program's UI thread and returns its result.</summary>
     Public Function OnUI(Of T)(ByVal action As Func(Of T)) As T
         Start()
-        Return MainForm.Invoke(action)
+        Try
+            Return MainForm.Invoke(action)
+        Finally
+            DialogAnswers.Clear() ' an answer whose box never came is not left for the next test
+        End Try
     End Function
 
     Public Sub OnUI(ByVal action As Action)
-        Start()
-        MainForm.Invoke(action)
+        OnUI(Function()
+                 action()
+                 Return True
+             End Function)
     End Sub
 
     Private Sub Start()

@@ -83,6 +83,7 @@ Public Class StartTests
     <Fact>
     Public Sub SettingsAreTakenFromTheDialogAndKept()
         OnUI(Sub()
+                 Dim before = Settings
                  DisplaySettings()
                  Forms.frmSettings.chkAutoLoadResults.Checked = True
                  Forms.frmSettings.cmbOutputFilter.SelectedIndex = 3
@@ -96,6 +97,8 @@ Public Class StartTests
                  Assert.True(Settings.AutoLoadResults)
                  Assert.Equal(3, Settings.IradinaOutputFilter)
                  Assert.Equal(Drinks.Tea, Settings.Drink)
+                 Settings = before
+                 SaveSettings()
              End Sub)
     End Sub
 
@@ -124,6 +127,7 @@ Public Class StartTests
                  Assert.Contains("Catch errors: True", Forms.frmDebug.txtDebugField.Text)
                  HandleCommandLine("oldresultanalyzer")
                  Assert.True(Forms.frmAnalyzeResults.Visible AndAlso Forms.frmAnalyzeResults.MdiParent Is Forms.frmMain)
+                 DebugMessagesOn = False ' debug output slows every later step down
              End Sub)
     End Sub
 

@@ -4,6 +4,7 @@ Imports System.Reflection
 Public Class TargetTests
     ''' <summary>Each test starts with the child windows shown, as after a start or a new project.</summary>
     Public Sub New()
+        Pending.Clear()
         OnUI(Sub() ShowWindows())
     End Sub
 
