@@ -58,8 +58,19 @@ Friend Module ProgramHost
             t.SetApartmentState(ApartmentState.STA)
             t.IsBackground = True
             t.Start()
+            AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf EndProcess
             Started.WaitOne()
         End SyncLock
+    End Sub
+
+    Private Declare Sub ExitNow Lib "libc" Alias "_exit" (ByVal status As Integer)
+
+    ''' <summary>Ends the process with xunit's exit code once it has reported. Left to Mono's shutdown,
+    ''' the program's forms are finalized on another thread, where a dialog's owner is laid out after
+    ''' its images are gone and the failure changes the exit code.</summary>
+    Private Sub EndProcess(ByVal sender As Object, ByVal e As EventArgs)
+        Console.Out.Flush()
+        ExitNow(Environment.ExitCode)
     End Sub
 
     Private Sub RunProgram()
@@ -70,6 +81,19 @@ Friend Module ProgramHost
         AddHandler f.Shown, Sub() Started.Set()
         MainForm = f
         Application.Run(f)
+    End Sub
+
+    ''' <summary>The run options of a new project, which a project opened by another test may
+    ''' have changed: state monitored, generated command line, single energy, standard geometry,
+    ''' no dynamic mode.</summary>
+    Public Sub PlainRunOptions()
+        Forms.frmRunIradina.chkRunningStatus.Checked = True
+        Forms.frmRunIradina.chkManualCMDLine.Checked = False
+        Forms.frmRunIradina.chkWaitToFinish.Checked = False
+        Forms.frmRunIradina.chkPauseFinish.Checked = False
+        Forms.frmIonBeam.chkMultipleEnergies.Checked = False
+        Forms.frmSimPars.chkUseDynamic.Checked = False
+        class_special_geometries.SpecialGeometryObject(0).TabPageEnterHandler(Nothing, EventArgs.Empty)
     End Sub
 
     ''' <summary>What a user answers: agree to the licence, start a new project, OK to boxes.</summary>

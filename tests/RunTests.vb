@@ -13,6 +13,7 @@ Public Class RunTests
                  Settings.IradinaOutputFilter = 0
                  Settings.Drink = 0
                  Forms.frmIradinaStatus.lblStatus.Text = ""
+                 PlainRunOptions()
                  ClearAllMaterials()
                  For m = 0 To mats - 1
                      Forms.frmMaterials.MatDBContextMenu.Items(m).PerformClick()
@@ -111,15 +112,23 @@ Public Class RunTests
                  Forms.frmSimPars.txtDisplayInterval.Text = "100000"
                  Forms.frmRunIradina.cmdRunSimulation.PerformClick()
              End Sub)
-        Assert.StartsWith("Running.", WaitStatus("Running."))
-        Dim pid = OnUI(Function() Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)
-        Dim p = Process.GetProcessesByName("iradina").Single
-        Assert.Equal(p.Id, pid)
-        OnUI(Sub() Forms.frmIradinaStatus.BelowNormalToolStripMenuItem.PerformClick())
-        Assert.Equal(ProcessPriorityClass.BelowNormal, Process.GetProcessById(pid).PriorityClass)
-        OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
-        Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
-        Assert.True(p.WaitForExit(5000))
+        Try
+            Assert.StartsWith("Running.", WaitStatus("Running."))
+            Dim pid = OnUI(Function() Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)
+            Dim p = Process.GetProcessesByName("iradina").Single
+            Assert.Equal(p.Id, pid)
+            OnUI(Sub() Forms.frmIradinaStatus.BelowNormalToolStripMenuItem.PerformClick())
+            Assert.Equal(ProcessPriorityClass.BelowNormal, Process.GetProcessById(pid).PriorityClass)
+            OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
+            Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
+            Assert.True(p.WaitForExit(5000))
+        Finally
+            ' A failed step leaves no endless run behind for the later tests.
+            For Each p In Process.GetProcesses.Where(Function(x) x.ProcessName Like "*iradina*")
+                p.Kill()
+            Next
+            OnUI(Sub() iraIsRunning = False)
+        End Try
         OnUI(Sub() Forms.frmSimPars.txtDisplayInterval.Text = "100")
     End Sub
 

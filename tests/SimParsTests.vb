@@ -99,6 +99,7 @@ Public Class SimParsTests
         Dim cmd = OnUI(Function()
                            Dim f = Forms.frmSimPars
                            f.FillValues()
+                           PlainRunOptions()
                            f.chkUseDynamic.Checked = True
                            f.chkCombineSameElements.Checked = False
                            f.cmbSelectDynamicAlgorithm.SelectedIndex = 1
