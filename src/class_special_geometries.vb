@@ -166,7 +166,6 @@ Public MustInherit Class class_special_geometries
     Public Overridable Sub SelectAndActivateMe()
         SelectedGeometry = MyGeomIndex
         TheSpecialGeometry = Me
-        ControlTabPage.BringToFront()
         frmTargetStructure.tabGeometries.SelectTab(ControlTabPage)
         If MyGeomIndex = 0 Then
             TargetStructure.SpecialGeometry = False

@@ -30,9 +30,8 @@ Public Class frmObjectBasedTarget
     End Sub
 
     Private Sub lstObjectList_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lstObjectList.ItemCheck
-        ' ItemCheck is raised before the check state changes, so the negated current state is the
-        ' state the item is about to get.
-        If lstObjectList.SelectedIndex > -1 Then class_TargetObjects.ListOfTargetObjects(lstObjectList.SelectedIndex).ObjectIsActive = Not lstObjectList.GetItemChecked(lstObjectList.SelectedIndex)
+        ' ItemCheck is raised before the check state changes; e tells the item and its new state.
+        class_TargetObjects.ListOfTargetObjects(e.Index).ObjectIsActive = (e.NewValue = CheckState.Checked)
     End Sub
 
     Private Sub lstObjectList_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstObjectList.KeyUp
@@ -142,9 +141,10 @@ Public Class frmObjectBasedTarget
 
     Private Sub gridObjectProperties_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridObjectProperties.CellEndEdit
         If lstObjectList.SelectedIndex > -1 Then
-            ' A result of 1 rebuilds the list text. KeepIndex keeps the same entry selected.
+            ' A result of 1 rebuilds the list text. KeepIndex keeps the same entry selected. The
+            ' rebuild redraws this grid, so it waits until the grid has finished with the key or click.
             If class_TargetObjects.ListOfTargetObjects(lstObjectList.SelectedIndex).ChangeProperties(gridObjectProperties) = 1 Then
-                UpdateList(True)
+                BeginInvoke(New MethodInvoker(Sub() UpdateList(True)))
             End If
 
             If chkAutoUpdateObjectView.Checked Then UpdateObjectView()

@@ -417,8 +417,12 @@ Module modProject
         frmObjectBasedTarget.lstObjectList.Items.Clear() 'completely delete all objects
         ClearAllMaterials()
         SetConfigSetting("GUI_SpecGeomExtension", "", Project.ConfigFile)
-        ' An empty output base name makes the first SaveProject ask for a results folder.
+        ' An empty output base name makes the first SaveProject ask for a results folder;
+        ' empty part file names make it build name_struct.in etc.
         SetConfigSetting("OutputFileBaseName", "", Project.ConfigFile)
+        SetConfigSetting("TargetstructureFileName", "", Project.ConfigFile)
+        SetConfigSetting("MaterialsFileName", "", Project.ConfigFile)
+        TargetStructure.CompositionFileName = ""
         SetConfigSetting("store_energy_deposit", "0", Project.ConfigFile)
         SetConfigSetting("status_update_interval", "10000", Project.ConfigFile)
 

@@ -492,9 +492,9 @@ Module modTargetStructure
             .Rows(1).Cells(2).Value = TargetStructure.CellSizeY
             .Rows(2).Cells(2).Value = TargetStructure.CellSizeZ
 
-            .Rows(0).Cells(3).Value = TargetStructure.PBC_X
-            .Rows(1).Cells(3).Value = TargetStructure.PBC_Y
-            .Rows(2).Cells(3).Value = TargetStructure.PBC_Z
+            .Rows(0).Cells(3).Value = CBool(TargetStructure.PBC_X)
+            .Rows(1).Cells(3).Value = CBool(TargetStructure.PBC_Y)
+            .Rows(2).Cells(3).Value = CBool(TargetStructure.PBC_Z)
         End With
     End Sub
 

@@ -11,13 +11,27 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub NewProjectAsksForANameAndClearsTheMaterials()
+    Public Sub NewProjectAsksForANameAndClearsTheMaterialsAndSavesItsOwnFiles()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "iraUI-start-" & Guid.NewGuid.ToString("N"))
         OnUI(Sub()
+                 Assert.True(SaveTo(Path.Combine(dir, "a", "a.irad"), False))
+                 Dim other As String = Path.Combine(dir, "a", SimplifyName(Project.Name) & "_struct.in")
+                 Dim before As String = File.ReadAllText(other)
                  AddNewTargetMaterial("Old material")
                  Forms.frmMain.NewToolStripMenuItem.PerformClick()
                  Assert.Equal(0, MatInTargetCounter)
                  Assert.Equal("iraUI: New project", Forms.frmMain.Text)
                  Assert.True(Forms.frmRunIradina.Visible)
+                 ' Its first save writes its own part files; the other project's stay as they were.
+                 TargetStructure.CellCountX += 1
+                 Project.FileName = Path.Combine(dir, "b.irad")
+                 Project.FileNameIsSet = True
+                 SetConfigSetting("OutputFileBaseName", dir & "/out", Project.ConfigFile)
+                 Assert.True(SaveClick(False))
+                 Assert.True(File.Exists(Path.Combine(dir, "new_project_struct.in")))
+                 Assert.True(File.Exists(Path.Combine(dir, "new_project_mat.in")))
+                 Assert.True(File.Exists(Path.Combine(dir, "new_project_compo.in")))
+                 Assert.Equal(before, File.ReadAllText(other))
              End Sub)
     End Sub
 

@@ -225,6 +225,8 @@ Public Class TargetTests
                  Assert.Equal("4", CStr(t.dgridCells.Rows(0).Cells(1).Value))
                  Assert.Equal(2.5, TargetStructure.CellSizeX)
                  Assert.Equal(1, Math.Abs(TargetStructure.PBC_Z))
+                 ' The box shows ticked: the check box cell holds a Boolean.
+                 Assert.Equal(CObj(True), t.dgridCells.Rows(2).Cells(3).Value)
              End Sub)
     End Sub
 
@@ -285,10 +287,14 @@ Public Class TargetTests
                  Assert.Equal(5, f.lstObjectList.Items.Count)
                  Dim g = f.gridObjectProperties
                  Assert.Equal("block", CStr(g.Rows(0).Cells(1).Value).ToLower)
-                 g.Rows(1).Cells(1).Value = "wall"
                  g.Rows(3).Cells(1).Value = "5" : g.Rows(4).Cells(1).Value = "20" : g.Rows(5).Cells(1).Value = "20"
                  g.Rows(g.RowCount - 3).Cells(1).Value = "10" : g.Rows(g.RowCount - 2).Cells(1).Value = "40" : g.Rows(g.RowCount - 1).Cells(1).Value = "40"
-                 Raise(f, "gridObjectProperties_CellEndEdit", g, New DataGridViewCellEventArgs(1, 1))
+                 ' The name is typed into its cell and ended with Return, as a user does.
+                 g.CurrentCell = g.Rows(1).Cells(1)
+                 g.BeginEdit(True)
+                 g.EditingControl.Text = "wall"
+                 GetType(DataGridView).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {Keys.Enter})
+                 Application.DoEvents()
                  Assert.Equal(" wall", CStr(f.lstObjectList.Items(4)))
                  ' Material by double-click.
                  WhenShown(Of frmMaterialSelector)(Sub(s)
@@ -308,8 +314,9 @@ Public Class TargetTests
                  f.cmdDuplicate.PerformClick()
                  Assert.Equal(" wall_copy", CStr(f.lstObjectList.Items(5)))
                  f.cmdRemove.PerformClick()
-                 ' New objects start inactive; only the block is switched on with its check box.
-                 f.lstObjectList.SelectedIndex = 4
+                 ' New objects start inactive; only the block is switched on with its check box,
+                 ' while another object is selected.
+                 f.lstObjectList.SelectedIndex = 0
                  f.lstObjectList.SetItemChecked(4, True)
                  f.cmdCreateTargetGrid.PerformClick()
                  Assert.Equal(1, TargetComposition(0, 1, 1))
