@@ -72,7 +72,7 @@ Public Class frmIradinaStatus
                     ReturnStr = "Initializing ..."
                 Case "end"
                     'Finished
-                    If RunningStatus.EnergyIndex = Project.EnergiesCount - 1 Then
+                    If RunningStatus.EnergyIndex = RunningStatus.LastEnergyIndex Then
                         ReturnStr = "Finished."
 
                         'Load results
@@ -230,7 +230,7 @@ UpdateOutputTextField_Quit:
         On Error Resume Next
         If Settings.RunIradinaInSeparateTerminal Then
             ' Errors, for example when no process has this ID, are ignored.
-            AppActivate(RunningStatus.PID)
+            AppActivate(RunningStatus.TerminalPID)
         End If
     End Sub
 

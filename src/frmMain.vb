@@ -156,6 +156,7 @@ Public Class frmMain
     End Sub
 
     Private Sub tsbRunButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRunButton.Click
-        frmRunIradina.cmdRunSimulation.PerformClick()
+        ' Called directly: a button on the hidden run window (closing hides it) performs no click.
+        frmRunIradina.cmdRunSimulation_Click(sender, e)
     End Sub
 End Class

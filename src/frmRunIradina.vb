@@ -19,7 +19,7 @@ Public Class frmRunIradina
         chkWaitToFinish.Checked = False
     End Sub
 
-    Private Sub cmdRunSimulation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRunSimulation.Click
+    Public Sub cmdRunSimulation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRunSimulation.Click
         ' From here any failing statement is skipped and execution continues with the next one, so
         ' a failed step does not stop the run.
         On Error Resume Next
@@ -76,9 +76,10 @@ Public Class frmRunIradina
 
             Application.DoEvents()
             If Settings.RunIradinaInSeparateTerminal Then
+                StartRunState()
                 ' With Wait set to False, Shell returns the process ID at once, and /C lets the
                 ' terminal close when the batch file ends.
-                RunningStatus.PID = Shell("cmd.exe /T:F1 /C """ & Settings.iradinaWorkingDirectory & "\Runner.bat""", AppWinStyle.NormalFocus, False)
+                RunningStatus.TerminalPID = Shell("cmd.exe /T:F1 /C """ & Settings.iradinaWorkingDirectory & "\Runner.bat""", AppWinStyle.NormalFocus, False)
             Else
                 StartUpIradinaProcess()
             End If

@@ -17,6 +17,8 @@ Module modIradina
     ''' 99999 means no process was found.
     ''' </summary>
     Dim PID As Integer 'PID of the process
+    Dim TerminalPID As Integer 'PID of the separate terminal (Shell's result), which Stop ends
+    Dim LastEnergyIndex As Integer 'Index of the last energy Runner.bat runs (skipped ones are not run)
     Dim iraBackwardsInfo As iraBackwardsInfoEntries
   End Structure
 
@@ -306,6 +308,7 @@ L0:
           ' Do run
           Iradinastring = Iradinastring & CreateCommandLine("E" & strEnergy, "E" & strEnergy) & vbNewLine
           haveCommand = True
+          RunningStatus.LastEnergyIndex = I
         End If
       Next I
       ' Only the base name is restored after the loop; the per-energy names were needed just for
@@ -443,16 +446,19 @@ L0:
     CheckExistingFiles = RetVal
   End Function
 
-  Public Function StartUpIradinaProcess() As Integer
-    On Error Resume Next
+  ' The run state at the start of a run, in the hidden shell or in a separate terminal.
+  Public Sub StartRunState()
     iraIsRunning = True
-
-    'Create runfile:
     RunningStatus.MaxIons = Val(GetConfigSetting("max_no_ions", Project.ConfigFile))
     RunningStatus.Ions = 0
     ' 99999 is the "no PID found" marker used throughout this module.
     RunningStatus.PID = 99999
     RunningStatus.Status = "before_start"
+  End Sub
+
+  Public Function StartUpIradinaProcess() As Integer
+    On Error Resume Next
+    StartRunState()
 
     'Clear output window text:
     iraOutputText.Remove(0, iraOutputText.Length)
@@ -686,22 +692,23 @@ L0:
 
 
   Public Sub FillProcessInformation(ByRef dgrid As DataGridView)
-    If IsNothing(IradinaProcess) Then Exit Sub
     On Error Resume Next
     DebugMessageDetail("Trying to display process information.", True)
-    With IradinaProcess
+    ' The search comes before the With, so that a process it finds (also the first one of the
+    ' session, with IradinaProcess still Nothing) is the one shown.
+    If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
+      'This should not take place, get PID again.
+      DebugMessageDetail("Process ID " & RunningStatus.PID & " not found. Trying again:", True)
+      RunningStatus.PID = GetIradinaProcessID(IradinaProcess)
       If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
-        'This should not take place, get PID again.
-        DebugMessageDetail("Process ID " & RunningStatus.PID & " not found. Trying again:", True)
-        RunningStatus.PID = GetIradinaProcessID(IradinaProcess)
-        If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
-          DebugMessageDetail("Still not found!", True)
-          Exit Sub
-        Else
-          DebugMessageDetail("Found now! ID: " & RunningStatus.PID, True)
-        End If
+        DebugMessageDetail("Still not found!", True)
+        Exit Sub
+      Else
+        DebugMessageDetail("Found now! ID: " & RunningStatus.PID, True)
       End If
-
+    End If
+    If IsNothing(IradinaProcess) Then Exit Sub
+    With IradinaProcess
       ' The fixed row indices below rely on the 14 rows created by PrepareInfoDGrid.
       If (dgrid.Rows.Count < 14) Then Exit Sub
       If .HasExited Then Exit Sub
@@ -806,7 +813,7 @@ L0:
   Public Sub KillRunningIradina()
     On Error Resume Next
     If Settings.RunIradinaInSeparateTerminal Then
-        Shell("kill " & RunningStatus.PID, AppWinStyle.MinimizedFocus)
+        Shell("kill " & RunningStatus.TerminalPID, AppWinStyle.MinimizedFocus)
         IradinaHasFinished(2)
     Else
       'not shown in separate terminal: user might start another process

@@ -35,16 +35,26 @@ Public Class RunTests
         Return d
     End Function
 
-    ''' <summary>Waits until the progress window's status line starts with s (at most 30 s).</summary>
+    ''' <summary>Waits until the progress window's status line starts with s, a Like pattern
+    ''' (at most 30 s).</summary>
     Private Function WaitStatus(ByVal s As String) As String
         Dim t = ""
         For i = 1 To 150
             Thread.Sleep(200)
             t = OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text)
-            If t.StartsWith(s) Then Exit For
+            If t Like s & "*" Then Exit For
         Next
         Return t
     End Function
+
+    ''' <summary>The program finds the simulator by name: waits until no other session's runs
+    ''' (at most 60 s).</summary>
+    Private Sub WaitNoSimulator()
+        For i = 1 To 300
+            If Process.GetProcessesByName("iradina").Length = 0 Then Exit For
+            Thread.Sleep(200)
+        Next
+    End Sub
 
     ''' <summary>Whether the result loader is shown and lists the file.</summary>
     Private Function Listed(ByVal name As String) As Boolean
@@ -84,6 +94,7 @@ Public Class RunTests
         Dim d = Setup(1, "10,50")
         OnUI(Sub()
                  Settings.AutoLoadResults = True
+                 Forms.frmRunIradina.Close() ' hides it; the toolbar's Run still runs
                  Forms.frmMain.tsbRunButton.PerformClick()
              End Sub)
         Dim bat = File.ReadAllText(Path.Combine(WorkDir, "Runner.bat"))
@@ -95,18 +106,23 @@ Public Class RunTests
         ' Again with "Skip energies whose files exist": nothing left to run.
         OnUI(Sub()
                  Forms.frmRunIradina.chkNoExistingEnergies.Checked = True
-                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+                 Forms.frmMain.tsbRunButton.PerformClick()
              End Sub)
         Assert.DoesNotContain("iradina.exe", File.ReadAllText(Path.Combine(WorkDir, "Runner.bat")))
+        ' A new energy before the last one: it runs alone and, the last one skipped, ends the run.
+        OnUI(Sub()
+                 Forms.frmIonBeam.txtMultipleEnergies.Text = "10,30,50"
+                 Forms.frmIradinaStatus.lblStatus.Text = ""
+                 Forms.frmMain.tsbRunButton.PerformClick()
+             End Sub)
+        Assert.Equal("Finished.", WaitStatus("Finished."))
+        Assert.True(Listed("runE30.ions.total"))
+        Assert.False(OnUI(Function() iraIsRunning))
     End Sub
 
     <Fact>
     Public Sub PriorityAndStopActOnTheRunningSimulator()
-        ' The program finds and kills the simulator by name: wait until no other session's runs.
-        For i = 1 To 300
-            If Process.GetProcessesByName("iradina").Length = 0 Then Exit For
-            Thread.Sleep(200)
-        Next
+        WaitNoSimulator()
         Setup(1, "", "20000000")
         OnUI(Sub()
                  Forms.frmSimPars.txtDisplayInterval.Text = "100000"
@@ -134,13 +150,47 @@ Public Class RunTests
 
     <Fact>
     Public Sub RunInSeparateTerminalFollowsStateFile()
-        Dim d = Setup(2, "")
+        WaitNoSimulator()
+        Dim d = Setup(2, "", "5000000")
+        Dim results = Path.Combine(d, "out", "run.ions.total")
         OnUI(Sub()
                  Settings.RunIradinaInSeparateTerminal = True
+                 Forms.frmSimPars.txtDisplayInterval.Text = "100000"
                  Forms.frmRunIradina.cmdRunSimulation.PerformClick()
              End Sub)
-        Assert.Equal("Finished.", WaitStatus("Finished."))
-        Assert.True(File.Exists(Path.Combine(d, "out", "run.ions.total")))
+        Dim p As Process = Nothing
+        Try
+            ' Both bars move, and the process table shows the simulator that the terminal runs.
+            Assert.StartsWith("Running. Ions: ", WaitStatus("Running. Ions: [1-9]"))
+            p = Process.GetProcessesByName("iradina").Single
+            OnUI(Sub()
+                     ' "Running. Ions: i/5000000": both bars at i / 5000000 * 100 %
+                     Dim done = CInt(Val(Forms.frmIradinaStatus.lblStatus.Text.Substring(15)) / 50000)
+                     Assert.InRange(done, 1, 99)
+                     Assert.Equal(done, Forms.frmIradinaStatus.ProgressBar.Value)
+                     Assert.Equal(done, Forms.frmIradinaStatus.ProgressBar1.Value)
+                     Assert.Equal(p.Id, Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)
+                 End Sub)
+            Assert.Equal("Finished.", WaitStatus("Finished."))
+            Assert.True(File.Exists(results))
+            ' Stop ends the terminal, and the terminal the simulator: no results are written.
+            File.Delete(results)
+            OnUI(Sub()
+                     Forms.frmSimPars.txtMaxNoIons.Text = "20000000"
+                     Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+                 End Sub)
+            Assert.StartsWith("Running.", WaitStatus("Running."))
+            p = Process.GetProcessesByName("iradina").Single
+            OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
+            Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
+            ' (Mono's WaitForExit does not see the end of a process that it did not start.)
+            Assert.True(SpinWait.SpinUntil(Function() p.HasExited, 5000))
+            Assert.False(File.Exists(results))
+        Finally
+            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
+            OnUI(Sub() iraIsRunning = False)
+        End Try
+        OnUI(Sub() Forms.frmSimPars.txtDisplayInterval.Text = "100")
     End Sub
 
     <Fact>
