@@ -317,6 +317,7 @@ L0:
     Else
       Iradinastring = Iradinastring & CreateCommandLine() & vbNewLine
       haveCommand = True
+      RunningStatus.LastEnergyIndex = 0
     End If
     If frmRunIradina.chkPauseFinish.Checked = True Then Iradinastring = Iradinastring & "pause" & vbNewLine
 
@@ -692,23 +693,24 @@ L0:
 
 
   Public Sub FillProcessInformation(ByRef dgrid As DataGridView)
+    ' No process yet (a run in a separate terminal hands none over): look it up.
+    If IsNothing(IradinaProcess) Then RunningStatus.PID = GetIradinaProcessID(IradinaProcess)
+    If IsNothing(IradinaProcess) Then Exit Sub
     On Error Resume Next
     DebugMessageDetail("Trying to display process information.", True)
-    ' The search comes before the With, so that a process it finds (also the first one of the
-    ' session, with IradinaProcess still Nothing) is the one shown.
-    If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
-      'This should not take place, get PID again.
-      DebugMessageDetail("Process ID " & RunningStatus.PID & " not found. Trying again:", True)
-      RunningStatus.PID = GetIradinaProcessID(IradinaProcess)
-      If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
-        DebugMessageDetail("Still not found!", True)
-        Exit Sub
-      Else
-        DebugMessageDetail("Found now! ID: " & RunningStatus.PID, True)
-      End If
-    End If
-    If IsNothing(IradinaProcess) Then Exit Sub
     With IradinaProcess
+      If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
+        'This should not take place, get PID again.
+        DebugMessageDetail("Process ID " & RunningStatus.PID & " not found. Trying again:", True)
+        RunningStatus.PID = GetIradinaProcessID(IradinaProcess)
+        If RunningStatus.PID = 99999 Or RunningStatus.PID < 0 Then
+          DebugMessageDetail("Still not found!", True)
+          Exit Sub
+        Else
+          DebugMessageDetail("Found now! ID: " & RunningStatus.PID, True)
+        End If
+      End If
+
       ' The fixed row indices below rely on the 14 rows created by PrepareInfoDGrid.
       If (dgrid.Rows.Count < 14) Then Exit Sub
       If .HasExited Then Exit Sub

@@ -47,14 +47,16 @@ Public Class RunTests
         Return t
     End Function
 
-    ''' <summary>The program finds the simulator by name: waits until no other session's runs
-    ''' (at most 60 s).</summary>
-    Private Sub WaitNoSimulator()
-        For i = 1 To 300
-            If Process.GetProcessesByName("iradina").Length = 0 Then Exit For
-            Thread.Sleep(200)
-        Next
-    End Sub
+    ''' <summary>The running simulator that the progress window's process table shows (after a
+    ''' run, the table catches up on the timer's next tick).</summary>
+    Private Function Simulator() As Process
+        Dim pid = 0
+        SpinWait.SpinUntil(Function()
+                               pid = OnUI(Function() CInt(Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value))
+                               Return Process.GetProcesses.Any(Function(x) x.Id = pid)
+                           End Function, 5000)
+        Return Process.GetProcessById(pid)
+    End Function
 
     ''' <summary>Whether the result loader is shown and lists the file.</summary>
     Private Function Listed(ByVal name As String) As Boolean
@@ -122,27 +124,25 @@ Public Class RunTests
 
     <Fact>
     Public Sub PriorityAndStopActOnTheRunningSimulator()
-        WaitNoSimulator()
         Setup(1, "", "20000000")
         OnUI(Sub()
                  Forms.frmSimPars.txtDisplayInterval.Text = "100000"
                  Forms.frmRunIradina.cmdRunSimulation.PerformClick()
              End Sub)
+        Dim p As Process = Nothing
         Try
             Assert.StartsWith("Running.", WaitStatus("Running."))
-            Dim pid = OnUI(Function() Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)
-            Dim p = Process.GetProcessesByName("iradina").Single
-            Assert.Equal(p.Id, pid)
+            p = Simulator()
+            Assert.Equal("iradina", p.ProcessName)
             OnUI(Sub() Forms.frmIradinaStatus.BelowNormalToolStripMenuItem.PerformClick())
-            Assert.Equal(ProcessPriorityClass.BelowNormal, Process.GetProcessById(pid).PriorityClass)
+            Assert.Equal(ProcessPriorityClass.BelowNormal, p.PriorityClass)
             OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
             Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
-            Assert.True(p.WaitForExit(5000))
+            ' (Mono's WaitForExit does not see the end of a process that it did not start.)
+            Assert.True(SpinWait.SpinUntil(Function() p.HasExited, 5000))
         Finally
             ' A failed step leaves no endless run behind for the later tests.
-            For Each p In Process.GetProcesses.Where(Function(x) x.ProcessName Like "*iradina*")
-                p.Kill()
-            Next
+            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
             OnUI(Sub() iraIsRunning = False)
         End Try
         OnUI(Sub() Forms.frmSimPars.txtDisplayInterval.Text = "100")
@@ -150,7 +150,6 @@ Public Class RunTests
 
     <Fact>
     Public Sub RunInSeparateTerminalFollowsStateFile()
-        WaitNoSimulator()
         Dim d = Setup(2, "", "5000000")
         Dim results = Path.Combine(d, "out", "run.ions.total")
         OnUI(Sub()
@@ -162,14 +161,14 @@ Public Class RunTests
         Try
             ' Both bars move, and the process table shows the simulator that the terminal runs.
             Assert.StartsWith("Running. Ions: ", WaitStatus("Running. Ions: [1-9]"))
-            p = Process.GetProcessesByName("iradina").Single
+            p = Simulator()
+            Assert.Equal("iradina", p.ProcessName)
             OnUI(Sub()
                      ' "Running. Ions: i/5000000": both bars at i / 5000000 * 100 %
                      Dim done = CInt(Val(Forms.frmIradinaStatus.lblStatus.Text.Substring(15)) / 50000)
                      Assert.InRange(done, 1, 99)
                      Assert.Equal(done, Forms.frmIradinaStatus.ProgressBar.Value)
                      Assert.Equal(done, Forms.frmIradinaStatus.ProgressBar1.Value)
-                     Assert.Equal(p.Id, Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)
                  End Sub)
             Assert.Equal("Finished.", WaitStatus("Finished."))
             Assert.True(File.Exists(results))
@@ -180,10 +179,9 @@ Public Class RunTests
                      Forms.frmRunIradina.cmdRunSimulation.PerformClick()
                  End Sub)
             Assert.StartsWith("Running.", WaitStatus("Running."))
-            p = Process.GetProcessesByName("iradina").Single
+            p = Simulator()
             OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
             Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
-            ' (Mono's WaitForExit does not see the end of a process that it did not start.)
             Assert.True(SpinWait.SpinUntil(Function() p.HasExited, 5000))
             Assert.False(File.Exists(results))
         Finally
