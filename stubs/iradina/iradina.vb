@@ -304,7 +304,7 @@ Module Iradina
                 End If
             Loop
             If i <= pathLim Then pw.WriteLine()
-            If dynamic AndAlso i Mod (ionStep * storeStep) = 0 Then WriteComposition(B, i \ ionStep + 1)
+            If dynamic AndAlso i Mod (ionStep * storeStep) = 0 AndAlso i \ ionStep < CInt(nIons / ionStep) Then WriteComposition(B, i \ ionStep + 1)
             If i Mod dispEvery = 0 Or i = nIons Then
                 Console.WriteLine("Ions completed: " & i & " of " & nIons)
                 State("sim", i)
@@ -360,7 +360,7 @@ Module Iradina
         End Using
     End Sub
 
-    ' B.composition.NNNNN (NNNNN - 1 dynamic steps done): cell index, material, atoms/cm3, then the share of each listed element.
+    ' B.composition.NNNNN (NNNNN - 1 dynamic steps done, NNNNN up to max_no_ions / dynamic_ion_step): cell index, material, atoms/cm3, then the share of each listed element.
     Sub WriteComposition(B As String, no As Integer)
         Using w As New StreamWriter(B & ".composition." & no.ToString("00000"))
             For c = 0 To NC - 1
