@@ -47,6 +47,7 @@ Public Class class_ResultArray_DynamicComposition
         ' This runs after LoadArray and overwrites DataArray with values chosen by ArrayType,
         ' because KeepOldData is False here.
         Me.LoadNormalDataFile(FileName) 'Use specialized routine to load data.
+        Me.InitColorScale() 'Colours follow the new data's range, as after a load.
         Me.DoAutoRedraw() 'Display data (optionally).
         Me.DisplayDataInToolBox() 'Update contents of toolbox.
     End Sub
@@ -222,6 +223,7 @@ Failed:
         Me.ArrayType = 8
         Me.CompositionStepCount = GetMaxDynamicStep()
         Me.SelectedCompositionStep = GetStepFromFileName(Me.FileName)
+        Me.SelectedCompositionFluence = (Me.SelectedCompositionStep - 1) * class_dynamic.FluencePerStep
         ' PrepareContextMenuForElements reads ListOfElementsInTarget.Count, so the list must
         ' exist before the menu is built.
         If class_dynamic.DYNAMIC Then class_dynamic.GetListOfElementsInTarget(class_dynamic.ListOfElementsInTarget)

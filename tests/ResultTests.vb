@@ -297,16 +297,19 @@ Public Class ResultTests
 
     <Fact>
     Public Sub CompositionStepsDataTypesAndMissingStep()
-        Dim b = MakeRun("dyn", "5", "dynamic_ion_step=50" & vbLf & "GUI_dynamic_activated=1" & vbLf, "diradina.exe")
+        Dim b = MakeRun("dyn", "5", "dynamic_ion_step=50" & vbLf & "dynamic_proj_factor=1" & vbLf & "GUI_dynamic_activated=1" & vbLf, "diradina.exe")
         OnUI(Sub()
-                 Forms.frmResultLoader.cmdUpdate.PerformClick()
-                 Dim a As class_ResultArray_DynamicComposition = LoadRow(Forms.frmResultLoader.dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Arraytype").Value = "Composition").Cells("Filename").Value)
+                 ' step 3, loaded as the loader does, is titled with the fluence of the two steps before it
+                 Dim a As class_ResultArray_DynamicComposition = class_ResultArray.CreateAndLoadNewResultArray(b & ".composition.00003", 4, False, "all", "all", "Composition", "5")
+                 Assert.Contains("Fl: " & (2 * class_dynamic.FluencePerStep).ToString("g3") & " ", a.MyWindow.Text)
                  Dim col = Function(n As Integer, c As Integer) File.ReadAllLines(b & ".composition." & n.ToString("00000")).Select(Function(l) Val(l.Split(" "c)(c))).ToArray()
                  Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.Home))
                  Assert.Equal(col(1, 2), a.DataArray)
+                 ' End shows the last file written
+                 Dim last = Directory.GetFiles(Path.GetDirectoryName(b), "*.composition.*").Length
                  Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.End))
-                 Assert.Equal(4, a.SelectedCompositionStep)
-                 Assert.Equal(col(4, 2), a.DataArray)
+                 Assert.Equal(last, a.SelectedCompositionStep)
+                 Assert.Equal(col(last, 2), a.DataArray)
                  ' a missing step keeps the shown data; the wheel goes on to the step before
                  File.Delete(b & ".composition.00003")
                  Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.Left))
@@ -316,6 +319,8 @@ Public Class ResultTests
                  ' partial density of the element in column 4 (the second listed)
                  a.CM_Element_MenuStrips(3).PerformClick()
                  Assert.Equal(col(2, 2).Zip(col(2, 4), Function(x, y) x * y), a.DataArray)
+                 ' drawn over their own range: the first cell, in the Si of x < 5, has the top colour
+                 Assert.Equal(a.ColorMap.ColorLast.ToArgb, CellColor(a, 0, 0).ToArgb)
                  ' multi-element RGB: red channel from the second listed element
                  a.CM_ElementRGBMenuStrips(0, 1).PerformClick()
                  a.CM_Element_MenuStrips(1).PerformClick()
