@@ -158,6 +158,10 @@ Public MustInherit Class class_dynamic
         ListOfDynamicAlgorithms(Dynamic_Algorithms.DYNAL_xprio_relax) = New class_dynamic_xprio_relax()
         ListOfDynamicAlgorithms(Dynamic_Algorithms.DYNAL_iso_relax) = New class_dynamic_iso_relax()
 
+        ' Flag gets set as soon as algorithms has finished its setup, so that selecting the
+        ' first one below fills grid, description and fluence per step
+        DynamicHasBeenInitialized = True
+
         ' Add Algorithms to combobox
         With frmSimPars.cmbSelectDynamicAlgorithm
             .Items.Clear()
@@ -168,12 +172,6 @@ Public MustInherit Class class_dynamic
             Next
             .SelectedIndex = 0
         End With
-
-        ' Initialize datagrid with fields (select first algorithm)
-        ListOfDynamicAlgorithms(0).FillDataGridWithMyParameters(frmSimPars.dGridDynamicParameters)
-
-        ' Flag gets set as soon as algorithms has finished its setup
-        DynamicHasBeenInitialized = True
     End Sub
 
     Public Shared Sub SelectDynamicAlgorithm(ByVal Index As Integer)
