@@ -759,10 +759,15 @@ HATTAKATT:
                                                   .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value, _
                                                   .dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value, "sum")
                 Sum.FileName = ""
-                Sum.MyWindow.Text = Sum.ArrayName
             Else
                 Sum = LastCreatedEnergySumArray
+                ' A reused sum takes the type and name of what it now holds.
+                Sum.ArrayType = GetArrayTypeByName(.dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value)
+                Sum.MaterialName = .dGridAvailableFiles.Rows(matIndex).Cells("Material").Value
+                Sum.ElementName = .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value
+                Sum.CreateArrayName()
             End If
+            Sum.MyWindow.Text = Sum.ArrayName
 
             ' Zeroed first because every energy below is added with KeepOldData, so a reused array
             ' would otherwise keep its previous totals.

@@ -274,6 +274,13 @@ Public Class ResultTests
                  Dim f = Mid(pick.Cells("FileName").Value, 8), f5 = FileValues(b & "E5" & f), f10 = FileValues(b & "E10" & f)
                  Assert.Equal(f5.Zip(f10, Function(x, y) 2 * x + 3 * y), s.DataArray)
                  Assert.Equal({"SiO2", "Oxygen"}, {s.MaterialName, s.ElementName})
+                 ' "Create new array" unticked: the same array sums the implanted ions and is titled so
+                 For Each r As DataGridViewRow In Forms.frmResultLoader.dGridAvailableFiles.Rows
+                     r.Selected = (r.Cells("FileName").Value = "ESUM1E5.ions.total")
+                 Next
+                 Forms.frmToolBoxArrayMath.cmdCreateNewArray.PerformClick()
+                 Assert.Same(s, class_ResultArray.LastCreatedEnergySumArray)
+                 Assert.StartsWith("Ions, Material: , Element: ions", s.MyWindow.Text)
                  s.MyWindow.Close() : one.MyWindow.Close()
              End Sub)
     End Sub
