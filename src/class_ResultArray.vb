@@ -419,8 +419,7 @@ THEEND:
         If Not ExternalProject Then
             If Project.EnergiesCount <= 1 Then
                 ' For a local project with at most one energy, the energy comes from ionE0 divided
-                ' by 1000, so 250000 becomes "250". The scan of the file name below can still
-                ' override it.
+                ' by 1000, so 250000 becomes "250".
                 Energy = CStr(Val(GetConfigSetting("ionE0", Project.ConfigFile)) / 1000)
             End If
         End If
