@@ -419,8 +419,7 @@ THEEND:
         If Not ExternalProject Then
             If Project.EnergiesCount <= 1 Then
                 ' For a local project with at most one energy, the energy comes from ionE0 divided
-                ' by 1000, so 250000 becomes "250". The scan of the file name below can still
-                ' override it.
+                ' by 1000, so 250000 becomes "250".
                 Energy = CStr(Val(GetConfigSetting("ionE0", Project.ConfigFile)) / 1000)
             End If
         End If
@@ -759,10 +758,15 @@ HATTAKATT:
                                                   .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value, _
                                                   .dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value, "sum")
                 Sum.FileName = ""
-                Sum.MyWindow.Text = Sum.ArrayName
             Else
                 Sum = LastCreatedEnergySumArray
+                ' A reused sum takes the type and name of what it now holds.
+                Sum.ArrayType = GetArrayTypeByName(.dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value)
+                Sum.MaterialName = .dGridAvailableFiles.Rows(matIndex).Cells("Material").Value
+                Sum.ElementName = .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value
+                Sum.CreateArrayName()
             End If
+            Sum.MyWindow.Text = Sum.ArrayName
 
             ' Zeroed first because every energy below is added with KeepOldData, so a reused array
             ' would otherwise keep its previous totals.
