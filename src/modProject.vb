@@ -202,6 +202,7 @@ Module modProject
             If My.Computer.FileSystem.FileExists(StructFileName) Then
                 LoadStructureFile(StructFileName)
             End If
+            class_dynamic.RecalculateFluence() 'the fluence per step depends on the structure
 
             frmObjectBasedTarget.UpdateList(False)
             frmToolBoxArrayMath.UpdateEnergies(True) 'Enforce update as not displayed
