@@ -382,7 +382,11 @@ Public Class TargetTests
                  geo(1).TabPageEnterHandler(geo(1).ControlTabPage, EventArgs.Empty)
                  Assert.True(TargetStructure.SpecialGeometry)
                  geo(1).dGrid.Rows(0).Cells(1).Value = "60"
+                 Dim order = Forms.frmTargetStructure.tabGeometries.TabPages.Cast(Of TabPage).ToArray
                  Dim d = SaveAndOpen()
+                 ' Its page is shown, the tabs in their order.
+                 Assert.Equal(order, Forms.frmTargetStructure.tabGeometries.TabPages.Cast(Of TabPage).ToArray)
+                 Assert.Same(geo(1).ControlTabPage, Forms.frmTargetStructure.tabGeometries.SelectedTab)
                  Assert.Contains("NW_diameter=60", File.ReadAllText(Path.Combine(WorkDir, "nw_structure.in")))
                  Dim s As String = File.ReadAllText(Path.Combine(d, "p_struct.in"))
                  Assert.Contains("special_geometry=1", s)
