@@ -52,7 +52,7 @@ Public Class RunTests
     Private Function Simulator() As Process
         Dim pid = 0
         SpinWait.SpinUntil(Function()
-                               pid = OnUI(Function() CInt(Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value))
+                               pid = OnUI(Function() CInt(Val(Forms.frmIradinaStatus.dGridProcInformation.Rows(1).Cells(1).Value)))
                                Return Process.GetProcesses.Any(Function(x) x.Id = pid)
                            End Function, 5000)
         Return Process.GetProcessById(pid)
