@@ -135,8 +135,9 @@ Public MustInherit Class class_ResultArray
             .Rows(4).Cells(1).Value = FileName
 
             For i = 0 To 4
-                .Rows(i).Height = 14
+                .AutoResizeRow(i)
             Next
+            .AutoResizeColumns()
         End With
     End Sub
     Public Sub InitColorScaleValues(ByVal Min As Double, ByVal Max As Double)

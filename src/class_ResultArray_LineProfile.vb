@@ -237,8 +237,9 @@ err_Renamed:
 
             ' Runs to NextFreeProfile inclusive because row 0 is the header row.
             For LoopIndex = 0 To NextFreeProfile
-                .Rows(LoopIndex).Height = 14
+                .AutoResizeRow(LoopIndex)
             Next
+            .AutoResizeColumns()
         End With
     End Sub
 

@@ -732,6 +732,7 @@ L0:
     End With 'IradinaProcess
 
     dgrid.Rows(13).Cells(1).Value = RunningStatus.iraBackwardsInfo.Version
+    dgrid.AutoResizeColumns()
     DebugMessageDetail("Process info displayed.", True)
   End Sub
 

@@ -395,6 +395,7 @@ Module modProject
             SetConfigSetting("GUI_dynamic_combine_elements", CStr(-frmSimPars.chkCombineSameElements.Checked), ConfigFile)
 
             class_dynamic.AcceptDynamicConfigSettings()
+            class_dynamic.RecalculateFluence() 'the fluence per step follows the stored beam direction
 
         End If
         Return 0

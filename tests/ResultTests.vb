@@ -306,6 +306,11 @@ Public Class ResultTests
     Public Sub CompositionStepsDataTypesAndMissingStep()
         Dim b = MakeRun("dyn", "5", "dynamic_ion_step=50" & vbLf & "dynamic_proj_factor=1" & vbLf & "GUI_dynamic_activated=1" & vbLf, "diradina.exe")
         OnUI(Sub()
+                 ' a project without a stored beam direction, as a new one is, gets the fluence per step of its first save
+                 SetConfigSetting("ion_vx", "", Project.ConfigFile)
+                 class_dynamic.RecalculateFluence()
+                 Assert.Equal(0, SaveProject(Project))
+                 Assert.Equal(1.0E+14 / (4 * 2 * 3 * 2) * 50, class_dynamic.FluencePerStep, 1.0)
                  ' step 3, loaded as the loader does, is titled with the fluence of the two steps before it
                  Dim a As class_ResultArray_DynamicComposition = class_ResultArray.CreateAndLoadNewResultArray(b & ".composition.00003", 4, False, "all", "all", "Composition", "5")
                  Assert.Contains("Fl: " & (2 * class_dynamic.FluencePerStep).ToString("g3") & " ", a.MyWindow.Text)
