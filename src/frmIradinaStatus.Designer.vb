@@ -218,7 +218,6 @@ Partial Class frmIradinaStatus
         Me.dGridProcInformation.AllowUserToDeleteRows = False
         Me.dGridProcInformation.AllowUserToOrderColumns = True
         Me.dGridProcInformation.AllowUserToResizeRows = False
-        Me.dGridProcInformation.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.dGridProcInformation.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.dGridProcInformation.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dGridProcInformation.ColumnHeadersVisible = False

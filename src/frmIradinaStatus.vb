@@ -259,6 +259,10 @@ UpdateOutputTextField_Quit:
         End If
     End Sub
 
+    Private Sub dGridProcInformation_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles dGridProcInformation.Resize
+        WidenColumnPastScrollBarGap(dGridProcInformation, colValue)
+    End Sub
+
     Private Sub cmdSetPriority_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSetPriority.Click
         ' Opens the menu at the button's top-left corner.
         ContextMenuStripPriority.Show(cmdSetPriority, New Point(0, 0))

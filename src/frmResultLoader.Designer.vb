@@ -82,35 +82,30 @@ Partial Class frmResultLoader
         '
         'ArrayType
         '
-        Me.ArrayType.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.ArrayType.HeaderText = "Data"
         Me.ArrayType.Name = "ArrayType"
         Me.ArrayType.Width = 55
         '
         'Material
         '
-        Me.Material.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.Material.HeaderText = "Material"
         Me.Material.Name = "Material"
         Me.Material.Width = 69
         '
         'Element
         '
-        Me.Element.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.Element.HeaderText = "Element"
         Me.Element.Name = "Element"
         Me.Element.Width = 70
         '
         'Energy
         '
-        Me.Energy.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.Energy.HeaderText = "Energy"
         Me.Energy.Name = "Energy"
         Me.Energy.Width = 65
         '
         'FileName
         '
-        Me.FileName.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.AllCells
         Me.FileName.HeaderText = "Filename"
         Me.FileName.Name = "FileName"
         Me.FileName.Width = 74

@@ -114,6 +114,8 @@ ErrHand:
                 End If
 
             Next a
+            .AutoResizeColumns()
+            WidenColumnPastScrollBarGap(dGridAvailableFiles, FileName)
         End With
 
     End Sub
@@ -144,6 +146,10 @@ ErrHand:
     Private Sub dGridAvailableFiles_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dGridAvailableFiles.CellDoubleClick
         ' A double-click loads the whole selection, not only the clicked row.
         cmdLoadSelectedResults_Click(Me, e)
+    End Sub
+
+    Private Sub dGridAvailableFiles_Resize(sender As Object, e As System.EventArgs) Handles dGridAvailableFiles.Resize
+        WidenColumnPastScrollBarGap(dGridAvailableFiles, FileName)
     End Sub
 
     Private Sub dGridAvailableFiles_SelectionChanged(sender As Object, e As System.EventArgs) Handles dGridAvailableFiles.SelectionChanged

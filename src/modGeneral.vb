@@ -500,4 +500,17 @@ Module modGeneral
         Next
     End Sub
 
+    ''' <summary>
+    ''' Under Mono a grid shows and hides both scroll bars without end when its columns fit only without the
+    ''' vertical bar and its rows only without the horizontal one. Widening a column past the grid keeps the
+    ''' horizontal bar shown.
+    ''' </summary>
+    Public Sub WidenColumnPastScrollBarGap(ByVal Grid As DataGridView, ByVal Column As DataGridViewColumn)
+        Dim Gap As Integer = Grid.Width
+        For n = 0 To Grid.Columns.Count - 1
+            If Grid.Columns(n).Visible Then Gap -= Grid.Columns(n).Width
+        Next
+        If Gap >= 0 And Gap < SystemInformation.VerticalScrollBarWidth Then Column.Width += Gap + 1
+    End Sub
+
 End Module

@@ -733,6 +733,7 @@ L0:
 
     dgrid.Rows(13).Cells(1).Value = RunningStatus.iraBackwardsInfo.Version
     dgrid.AutoResizeColumns()
+    WidenColumnPastScrollBarGap(dgrid, dgrid.Columns(1))
     DebugMessageDetail("Process info displayed.", True)
   End Sub
 
