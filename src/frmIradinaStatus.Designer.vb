@@ -217,6 +217,7 @@ Partial Class frmIradinaStatus
         Me.dGridProcInformation.AllowUserToAddRows = False
         Me.dGridProcInformation.AllowUserToDeleteRows = False
         Me.dGridProcInformation.AllowUserToOrderColumns = True
+        Me.dGridProcInformation.AllowUserToResizeColumns = False
         Me.dGridProcInformation.AllowUserToResizeRows = False
         Me.dGridProcInformation.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.dGridProcInformation.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize

@@ -63,6 +63,7 @@ Partial Class frmResultLoader
         '
         Me.dGridAvailableFiles.AllowUserToAddRows = False
         Me.dGridAvailableFiles.AllowUserToOrderColumns = True
+        Me.dGridAvailableFiles.AllowUserToResizeColumns = False
         Me.dGridAvailableFiles.AllowUserToResizeRows = False
         Me.dGridAvailableFiles.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dGridAvailableFiles.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Index, Me.ArrayType, Me.Material, Me.Element, Me.Energy, Me.FileName})

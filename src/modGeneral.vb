@@ -502,15 +502,19 @@ Module modGeneral
 
     ''' <summary>
     ''' Under Mono a grid shows and hides both scroll bars without end when its columns fit only without the
-    ''' vertical bar and its rows only without the horizontal one. Widening a column past the grid keeps the
-    ''' horizontal bar shown.
+    ''' vertical bar and its rows only without the horizontal one. Widening a column past the grid then keeps
+    ''' the horizontal bar shown.
     ''' </summary>
     Public Sub WidenColumnPastScrollBarGap(ByVal Grid As DataGridView, ByVal Column As DataGridViewColumn)
         Dim Gap As Integer = Grid.Width
+        Dim RowGap As Integer = Grid.Height - Grid.Rows.GetRowsHeight(DataGridViewElementStates.Visible)
+        If Grid.ColumnHeadersVisible Then RowGap -= Grid.ColumnHeadersHeight
         For n = 0 To Grid.Columns.Count - 1
             If Grid.Columns(n).Visible Then Gap -= Grid.Columns(n).Width
         Next
-        If Gap >= 0 And Gap < SystemInformation.VerticalScrollBarWidth Then Column.Width += Gap + 1
+        If Gap >= 0 And Gap < SystemInformation.VerticalScrollBarWidth And RowGap >= 0 And RowGap < SystemInformation.HorizontalScrollBarHeight Then
+            Column.Width += Gap + 1
+        End If
     End Sub
 
 End Module
