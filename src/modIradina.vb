@@ -796,6 +796,8 @@ L0:
         ' Height is an integer, so the result is rounded. For example, 20 becomes 16.
         .Rows(I).Height = 0.8 * .Rows(I).Height
       Next I
+      .AutoResizeColumns()
+      WidenColumnPastScrollBarGap(dGrid, .Columns(1))
     End With
   End Sub
 
