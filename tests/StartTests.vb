@@ -51,7 +51,7 @@ Public Class StartTests
     <InlineData(False, "irad")>
     <InlineData(True, "ircpr")>
     Public Sub SavedProjectOpensBackIntoTheDialogs(ByVal singleFile As Boolean, ByVal extension As String)
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "iraUI-start-" & extension)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "iraUI-start-" & extension & "-" & Guid.NewGuid.ToString("N"))
         Dim fileName As String = Path.Combine(dir, "demo." & extension)
         OnUI(Sub()
                  ClearAllMaterials()
@@ -61,9 +61,9 @@ Public Class StartTests
                  If singleFile Then
                      Assert.True(IsCombinedProjectFile(fileName))
                  Else
-                     Assert.True(File.Exists(Path.Combine(dir, "new_project_mat.in")))
-                     Assert.True(File.Exists(Path.Combine(dir, "new_project_struct.in")))
-                     Assert.True(File.Exists(Path.Combine(dir, "new_project_compo.in")))
+                     Assert.True(File.Exists(Path.Combine(dir, SimplifyName(Project.Name) & "_mat.in")))
+                     Assert.True(File.Exists(Path.Combine(dir, SimplifyName(Project.Name) & "_struct.in")))
+                     Assert.True(File.Exists(Path.Combine(dir, SimplifyName(Project.Name) & "_compo.in")))
                  End If
                  ClearAllMaterials()
                  Forms.frmIonBeam.txtIonEnergy.Text = "1"
@@ -79,7 +79,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub ProjectPropertiesReachTheProjectAndMoveItsFiles()
-        Dim fileName As String = Path.Combine(Path.GetTempPath(), "iraUI-props", "props.irad")
+        Dim fileName As String = Path.Combine(Path.GetTempPath(), "iraUI-props-" & Guid.NewGuid.ToString("N"), "props.irad")
         OnUI(Sub()
                  Assert.True(SaveTo(fileName, False))
                  LoadProjectSettingToDialog(Project)
