@@ -75,7 +75,9 @@ Public Class class_ResultArray_Paths
         ResultImage.MaxPoint.X = Cell_Size(Lower) * Cell_Count(Lower)
         ResultImage.MaxPoint.Y = Cell_Size(Upper) * Cell_Count(Upper)
         ResultImage.CreateCoordScaling()
-        ResultImage.DrawRect(New Point(0, 0), ResultImage.MaxPoint, New Pen(Settings.PathPlotBackColor))
+        Dim BackPen As New Pen(Settings.PathPlotBackColor)
+        ResultImage.DrawRect(New Point(0, 0), ResultImage.MaxPoint, BackPen)
+        BackPen.Dispose()
 
         Dim LastPoint As System.Drawing.PointF
         Dim ThisPoint As System.Drawing.PointF
@@ -111,8 +113,8 @@ Public Class class_ResultArray_Paths
             Else
                 'Get Values
                 If InStr(LineToRead, " ") Then TempStr = Split(LineToRead, " ", 4) Else TempStr = Split(LineToRead, vbTab, 4)
-                If TempStr.Count > 2 Then
-                    NewValue = CDbl(TempStr(3))
+                If TempStr.Count > 3 Then
+                    NewValue = Val(TempStr(3))
                     If NewValue > MaxEnergy Then NewValue = MaxEnergy
                     If NewValue < 0 Then NewValue = 0
 
@@ -128,14 +130,15 @@ Public Class class_ResultArray_Paths
                     End If
                     LastPoint.X = ThisPoint.X
                     LastPoint.Y = ThisPoint.Y
+                    FirstLoop = False
                 End If
                 loopcount += 1
-                FirstLoop = False
             End If
         Loop
+        DrawPen.Dispose()
         ResultPlaneHasBeenDisplayed = True
         ColorizeScale(True, True)
-        InitColorScaleValues(0, Energy)
+        InitColorScaleValues(0, MaxEnergy)
 
         DebugMessage("OK", True, False)
 
@@ -143,7 +146,7 @@ Public Class class_ResultArray_Paths
         frmMain.Cursor = Cursors.Default
         Return 0
 
-' Any failure, e.g. a field that is not a number, ends here: the reader is closed, the cursor
+' Any failure, e.g. a file that cannot be read, ends here: the reader is closed, the cursor
 ' restored and -1 returned.
 err_Renamed:
         On Error Resume Next

@@ -298,6 +298,16 @@ Public Class ResultTests
                  Dim bar As Bitmap = Forms.frmResultDisplayToolBox.picBoxHistogram.Image, barCols As New HashSet(Of Integer)
                  For x = 0 To bar.Width - 1 : barCols.Add(bar.GetPixel(x, 2).ToArgb) : Next
                  Assert.True(barCols.Count > 20, "colour bar has " & barCols.Count & " colours")
+                 ' a comma-decimal system reads the file's energies alike
+                 Dim culture = Threading.Thread.CurrentThread.CurrentCulture, deCols As New HashSet(Of Integer)
+                 Try
+                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                     a.DisplayPlane()
+                 Finally
+                     Threading.Thread.CurrentThread.CurrentCulture = culture
+                 End Try
+                 For x = 0 To bmp.Width - 1 Step 2 : For y = 0 To bmp.Height - 1 Step 2 : deCols.Add(a.ResultImage.BMP.GetPixel(x, y).ToArgb) : Next : Next
+                 Assert.True(cols.SetEquals(deCols), "de-DE draws " & deCols.Count & " colours, not " & cols.Count)
                  a.MyWindow.Close()
              End Sub)
     End Sub
