@@ -109,7 +109,7 @@ Public Class class_ResultArray_NormalData
                 splitArray = Split(lineData, vbTab, 4)
             End If
 
-            If splitArray.Count > 2 Then
+            If splitArray.Count > 3 Then
                 ' Split with a limit of 4 leaves the rest of the line in the fourth field. Val
                 ' reads only its leading number and gives 0 for text, so "1 2 3 4.5 x" stores 4.5.
                 tempValue = Val(splitArray(3))
@@ -246,14 +246,15 @@ LoadErr:
             MinDataValue = DataMin
             MaxDataValue = DataMax
         Else
-            ' Non-positive extremes cannot take a logarithm and fall back to 10 and 0.
+            ' Non-positive extremes cannot take a logarithm and fall back to 10 and 0. The range
+            ' takes log10(v + 1) as the cells do.
             If DataMax > 0 Then
-                MaxDataValue = Math.Log10(DataMax)
+                MaxDataValue = Math.Log10(DataMax + 1)
             Else
                 MaxDataValue = 10
             End If
             If DataMin > 0 Then
-                MinDataValue = Math.Log10(DataMin)
+                MinDataValue = Math.Log10(DataMin + 1)
             Else
                 MinDataValue = 0
             End If
@@ -333,6 +334,7 @@ LoadErr:
                 ResultImage.DrawRect(tempPos, tempRectSize, tempPen)
             Next
         Next
+        tempPen.Dispose()
 
         InitColorScaleValues(MinDataValue, MaxDataValue)
         ResultPlaneHasBeenDisplayed = True
