@@ -61,6 +61,7 @@ Public Class frmResultArrayDisplay
             Case ClickStates.LineProfileInit
                 Me.Cursor = Cursor_LineProfile1
                 'prepare drawing
+                If Not IsNothing(g) Then g.Dispose()
                 g = Graphics.FromImage(picDisplay.Image)
                 g.CompositingMode = Drawing2D.CompositingMode.SourceOver
                 g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
@@ -216,6 +217,7 @@ Public Class frmResultArrayDisplay
         If ClickState = ClickStates.LineProfileStarted Then
             ' The overlay is rebuilt on every move: the clean result bitmap is copied into tempBMP
             ' and the line is drawn on top, so old lines never build up.
+            If Not IsNothing(g) Then g.Dispose()
             g = Graphics.FromImage(tempBMP)
             tempImage = HostArray.ResultImage.BMP
             g.DrawImage(tempImage, 0, 0)
@@ -224,6 +226,7 @@ Public Class frmResultArrayDisplay
             picDisplay.Image = tempBMP
         ElseIf ClickState = ClickStates.ZoomStarted Then
             'zoom frame draw
+            If Not IsNothing(g) Then g.Dispose()
             g = Graphics.FromImage(tempBMP)
             tempImage = HostArray.ResultImage.BMP
             g.DrawImage(tempImage, 0, 0)
@@ -372,7 +375,9 @@ Public Class frmResultArrayDisplay
                 If TypeOf HostArray Is class_ResultArray_NormalData Then
                     If HostArray.ResultPlaneHasBeenDisplayed Then
                         'draw a line
-                        HostArray.ResultImage.DrawLineDirect(ClickPos1, CType(e.Location, PointF), New Pen(Color.Red, 2))
+                        Dim LinePen As New Pen(Color.Red, 2)
+                        HostArray.ResultImage.DrawLineDirect(ClickPos1, CType(e.Location, PointF), LinePen)
+                        LinePen.Dispose()
                         'update whole display
                         HostArray.UpdateResultArrayDisplayWindow()
                         'show dialog
@@ -413,7 +418,7 @@ Public Class frmResultArrayDisplay
             Case Keys.Left, Keys.Right, Keys.Up, Keys.Down
                 Return True
             Case Else
-                MyBase.IsInputKey(keyData)
+                Return MyBase.IsInputKey(keyData)
         End Select
     End Function
 
