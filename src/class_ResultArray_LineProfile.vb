@@ -295,6 +295,7 @@ err_Renamed:
         DoAutoRedraw()
         Exit Sub
 err_Renamed:
+        MsgBox("Error while sampling the line profile from array " & SourceArrayIndex & ".", MsgBoxStyle.Critical)
     End Sub
 
     Public Sub RemoveAProfile(ByVal ProfileIndex As Integer)
@@ -354,6 +355,8 @@ err_Renamed:
                 ' Menu items and icons are rebuilt on every call. The item is stored so the remove
                 ' handler can find its profile by reference.
                 Profiles(loopcount).ContextMenuItem = New ToolStripMenuItem(Profiles(loopcount).strDescription)
+                ' The icon of the last rebuild belongs to an item Clear has removed.
+                If Not IsNothing(Profiles(loopcount).myColorBitMap) Then Profiles(loopcount).myColorBitMapGr.Dispose() : Profiles(loopcount).myColorBitMap.Dispose()
                 Profiles(loopcount).myColorBitMap = New Bitmap(16, 16)
                 Profiles(loopcount).myColorBitMapGr = Graphics.FromImage(Profiles(loopcount).myColorBitMap)
                 Profiles(loopcount).myColorBitMapGr.FillRectangle(Profiles(loopcount).myPen.Brush, 0, 0, 15, 15)
@@ -408,7 +411,9 @@ err_Renamed:
             End If
         End With
         ' This is drawn after any DisplayPlane call above, so the redisplay comes first.
-        class_ResultArray.ListOfResultArrays(index).ResultImage.DrawLine(StartPoint2d, EndPoint2d, New Pen(Color.Red, 2))
+        Dim LinePen As New Pen(Color.Red, 2)
+        class_ResultArray.ListOfResultArrays(index).ResultImage.DrawLine(StartPoint2d, EndPoint2d, LinePen)
+        LinePen.Dispose()
         class_ResultArray.ListOfResultArrays(index).UpdateResultArrayDisplayWindow()
     End Sub
 
