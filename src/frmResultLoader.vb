@@ -27,6 +27,7 @@ Public Class frmResultLoader
             Files = My.Computer.FileSystem.GetFiles(OutputFileBaseDir, FileIO.SearchOption.SearchTopLevelOnly, Temp & "*")
         Else
             ' For another project nothing is rescanned, and the lists stay as the caller set them.
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -63,6 +64,7 @@ Public Class frmResultLoader
         Me.Cursor = Cursors.Default
         Exit Sub
 ErrHand:
+        Me.Cursor = Cursors.Default
         DebugMessage("Error during updating of composition files occured.", True, False)
         MsgBox("An unknown error occured. Possibly, there are some unexpected files in the output directory.")
 
