@@ -127,10 +127,12 @@ Public Class CoordSystemPicBox
         ' Sets a new size to the display region
         ' Creates a new underlying bitmap and creates new graphics object
 
-        ' Create Bitmap (initialized as empty)
+        ' Create Bitmap (initialized as empty). The old bitmap may still be shown by a picture box,
+        ' so only its graphics object is released here.
         BMP = New Drawing.Bitmap(Width, Height)
 
         ' Set the underlying graphics object to the newly created bitmap
+        bGraphics.Dispose()
         bGraphics = Drawing.Graphics.FromImage(BMP)
 
         ' Recreate coordinate system (apply new size)
