@@ -154,6 +154,7 @@ Module modIradina
     Readmode = 0 'Configuration settings
     'Open config file
     mySR = My.Computer.FileSystem.OpenTextFileReader(strFileName)
+    If IsNothing(mySR) Then Return -1 'cannot be opened: the loop below would never end
     Do Until mySR.EndOfStream
       LineString = mySR.ReadLine
       If Len(LineString) > 0 Then
@@ -175,7 +176,8 @@ Module modIradina
               Select Case Readmode
                 Case 0
                   'Configuration settings
-                  If SetConfigSetting(ConfigParameters(0), ConfigParameters(1), ConfigFile) Then isError = -1
+                  ' GUI_version, which SaveConfigFile writes, has no slot in the table and is no error.
+                  If SetConfigSetting(ConfigParameters(0), ConfigParameters(1), ConfigFile) <> 0 And LCase(ConfigParameters(0)) <> "gui_version" Then isError = -1
                 Case 1
                   'Objects data:
                   If Len(ConfigParameters(1)) > 0 Then

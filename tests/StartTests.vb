@@ -61,6 +61,11 @@ Public Class StartTests
                  If singleFile Then
                      Assert.True(IsCombinedProjectFile(fileName))
                  Else
+                     ' The saved config reads back without errors; a missing file returns -1 at once.
+                     Dim scratch(MaxConfigSettings) As String
+                     Assert.Equal(0, ReadConfigFile(fileName, scratch))
+                     Dim missing = Threading.Tasks.Task.Run(Function() ReadConfigFile(fileName & ".missing", scratch))
+                     Assert.True(missing.Wait(5000) AndAlso missing.Result = -1)
                      Assert.True(File.Exists(Path.Combine(dir, SimplifyName(Project.Name) & "_mat.in")))
                      Assert.True(File.Exists(Path.Combine(dir, SimplifyName(Project.Name) & "_struct.in")))
                      Assert.True(File.Exists(Path.Combine(dir, SimplifyName(Project.Name) & "_compo.in")))
