@@ -24,8 +24,10 @@ Public Class frmRunIradina
         ' a failed step does not stop the run.
         On Error Resume Next
 
-        ' Nothing is checked or started unless the project saves first.
-        If modProject.SaveClick(False) Then
+        ' Nothing is checked or started unless the project saves first; a save that raises an
+        ' error leaves Saved False.
+        Dim Saved As Boolean = modProject.SaveClick(False)
+        If Saved Then
             If iraIsRunning = True Then
                 If MsgBox("Iradina seems to be running already! Are you sure you want to proceed and start iradina again?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
             End If
@@ -54,9 +56,11 @@ Public Class frmRunIradina
             End If
 
             UpdateCommandLine()
-            ' Any nonzero result is taken to mean that no energies remain to simulate, and the run
-            ' stops.
-            If CreateRunfile() <> 0 Then
+            ' -2 means that Runner.bat could not be written; any other nonzero result is taken to
+            ' mean that no energies remain to simulate. Either stops the run.
+            Dim RunfileResult As Integer = CreateRunfile()
+            If RunfileResult = -2 Then MsgBox("Cannot write the run file " & Settings.iradinaWorkingDirectory & "\Runner.bat!", vbCritical) : Exit Sub
+            If RunfileResult <> 0 Then
                 MsgBox("No energies need to be simulated. If you want to simulate them again, unselect the 'Skip energies ... ' box!", vbCritical)
                 Exit Sub
             End If

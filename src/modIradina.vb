@@ -324,7 +324,9 @@ L0:
     If frmRunIradina.chkPauseFinish.Checked = True Then Iradinastring = Iradinastring & "pause" & vbNewLine
 
     DebugMessageDetail("Writing run batch file...")
+    Err.Clear()
     System.IO.File.WriteAllText(Settings.iradinaWorkingDirectory & "\Runner.bat", Iradinastring)
+    If Err.Number <> 0 Then Return -2 'Runner.bat could not be written
     DebugMessageDetail("Batch file written.", True)
 
     ' -1 means no run line was written, either because the energy list is empty or because all

@@ -220,6 +220,13 @@ Public Class RunTests
              End Sub)
         Assert.Contains("Iradina executable file not found", reason)
         Assert.False(File.Exists(Path.Combine(WorkDir, "Runner.bat")))
+        ' A save that fails with an error (the structure file's folder is gone) stops the run too.
+        OnUI(Sub()
+                 SetConfigSetting("TargetstructureFileName", Path.Combine(d, "gone", "p_struct.in"), Project.ConfigFile)
+                 Forms.frmRunIradina.cmdRunSimulation.PerformClick()
+                 SetConfigSetting("TargetstructureFileName", "", Project.ConfigFile)
+             End Sub)
+        Assert.False(File.Exists(Path.Combine(WorkDir, "Runner.bat")))
     End Sub
 
     <Fact>
