@@ -823,7 +823,8 @@ L0:
   Public Sub KillRunningIradina()
     On Error Resume Next
     If Settings.RunIradinaInSeparateTerminal Then
-        Shell("kill " & RunningStatus.TerminalPID, AppWinStyle.MinimizedFocus)
+        ' taskkill ends the terminal with the simulator it runs (/T: the process tree).
+        Shell("taskkill.exe /F /T /PID " & RunningStatus.TerminalPID, AppWinStyle.MinimizedFocus)
         IradinaHasFinished(2)
     Else
       'not shown in separate terminal: user might start another process
