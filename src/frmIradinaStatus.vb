@@ -165,12 +165,12 @@ updateProgressBars_ExitSub:
             GoTo UpdateOutputTextField_Quit
         End If
 
-        ' The whole text is replaced on every tick. The old length shows whether new output
-        ' arrived.
+        ' The whole text is replaced when the output changed (replacing resets caret and view).
+        ' The old length shows whether new output arrived.
         oldLen = txtIraOutput.TextLength
 
         Pos = txtIraOutput.SelectionStart
-        txtIraOutput.Text = iraOutputText.ToString
+        If txtIraOutput.Text <> iraOutputText.ToString Then txtIraOutput.Text = iraOutputText.ToString
 
         If chkAutoScroll.Checked Then
             ' Jumps to the end only when text grew, so the view is not reset while output is idle.

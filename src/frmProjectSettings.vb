@@ -57,8 +57,10 @@ Public Class frmProjectSettings
             ' backslash, then the simplified project name.
             txtOutputBaseName.Text = s & "\" & SimplifyName(modProject.Project.Name)
         Else
+            dlg.Dispose()
             Exit Sub
         End If
+        dlg.Dispose()
 
     End Sub
 

@@ -1,8 +1,9 @@
 Public Class frmRunIradina
 
     Private Sub frmRunIradina_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Cancelling the close and hiding instead keeps this form instance and its checkbox state
-        ' for the next time it is shown.
+        ' Cancelling a user's close and hiding instead keeps this form instance and its checkbox
+        ' state for the next time it is shown; other closes (application exit, shutdown) go ahead.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Hide()
     End Sub

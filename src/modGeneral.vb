@@ -352,7 +352,7 @@ Module modGeneral
             ' if last char of string is a line feed, add a time stamp
             If DebugText(DebugText.Length - 1) = ControlChars.Lf Then
                 Dim timestamp As Date = Now
-                strMsg = timestamp.ToString("yyyy-MM-dd hhh:mm:ss") & ": " & strMsg
+                strMsg = timestamp.ToString("yyyy-MM-dd HH:mm:ss") & ": " & strMsg
             End If
         End If
         If AppendNewLine Then

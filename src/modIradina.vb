@@ -809,7 +809,7 @@ L0:
     ' Any failure, such as the process exiting meanwhile, ends silently at L0.
     On Error GoTo L0
     If IsNothing(IradinaProcess) Then Exit Sub
-    If IraProcess.Id >= 99999 Then Exit Sub
+    If RunningStatus.PID = 99999 Then Exit Sub
     With IradinaProcess
       If .HasExited Then Exit Sub
       If Not iraIsRunning Then Exit Sub

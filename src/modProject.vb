@@ -129,7 +129,7 @@ Module modProject
 
         Opendialog.Filter = FileFilter
         If Opendialog.ShowDialog() = DialogResult.OK Then
-            LastDirectory = Opendialog.FileName
+            LastDirectory = GetDirectoryFromFileName(Opendialog.FileName)
             Project.FileName = Opendialog.FileName
             SetStatus("Loading project...")
             LoadProject(Project)
