@@ -154,6 +154,7 @@ Module modIradina
     Readmode = 0 'Configuration settings
     'Open config file
     mySR = My.Computer.FileSystem.OpenTextFileReader(strFileName)
+    If IsNothing(mySR) Then Return -1 'cannot be opened: the loop below would never end
     Do Until mySR.EndOfStream
       LineString = mySR.ReadLine
       If Len(LineString) > 0 Then
@@ -175,7 +176,8 @@ Module modIradina
               Select Case Readmode
                 Case 0
                   'Configuration settings
-                  If SetConfigSetting(ConfigParameters(0), ConfigParameters(1), ConfigFile) Then isError = -1
+                  ' GUI_version, which SaveConfigFile writes, has no slot in the table and is no error.
+                  If SetConfigSetting(ConfigParameters(0), ConfigParameters(1), ConfigFile) <> 0 And LCase(ConfigParameters(0)) <> "gui_version" Then isError = -1
                 Case 1
                   'Objects data:
                   If Len(ConfigParameters(1)) > 0 Then
@@ -322,7 +324,9 @@ L0:
     If frmRunIradina.chkPauseFinish.Checked = True Then Iradinastring = Iradinastring & "pause" & vbNewLine
 
     DebugMessageDetail("Writing run batch file...")
+    Err.Clear()
     System.IO.File.WriteAllText(Settings.iradinaWorkingDirectory & "\Runner.bat", Iradinastring)
+    If Err.Number <> 0 Then Return -2 'Runner.bat could not be written
     DebugMessageDetail("Batch file written.", True)
 
     ' -1 means no run line was written, either because the energy list is empty or because all
@@ -805,7 +809,7 @@ L0:
     ' Any failure, such as the process exiting meanwhile, ends silently at L0.
     On Error GoTo L0
     If IsNothing(IradinaProcess) Then Exit Sub
-    If IraProcess.Id >= 99999 Then Exit Sub
+    If RunningStatus.PID = 99999 Then Exit Sub
     With IradinaProcess
       If .HasExited Then Exit Sub
       If Not iraIsRunning Then Exit Sub
@@ -819,7 +823,8 @@ L0:
   Public Sub KillRunningIradina()
     On Error Resume Next
     If Settings.RunIradinaInSeparateTerminal Then
-        Shell("kill " & RunningStatus.TerminalPID, AppWinStyle.MinimizedFocus)
+        ' taskkill ends the terminal with the simulator it runs (/T: the process tree).
+        Shell("taskkill.exe /F /T /PID " & RunningStatus.TerminalPID, AppWinStyle.MinimizedFocus)
         IradinaHasFinished(2)
     Else
       'not shown in separate terminal: user might start another process
