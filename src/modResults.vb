@@ -404,10 +404,13 @@ ErrorHandler:
 
         If UseLogScale Then
             ' The log transform runs on a copy in the scratch slot, so the displayed array keeps
-            ' its linear values. Drawing then switches to that slot.
+            ' its linear values. Drawing then switches to that slot, with a color map over the
+            ' log range.
             CopyResultArray(FieldIndex, EnergyIndex, ResArrayCount, EnergyIndex)
             LogifyResultArray(ResArrayCount, EnergyIndex)
             FieldIndex = ResArrayCount
+            ResultColorMaps(FieldIndex, EnergyIndex) = New class_SegmentedColorMap(ColorScaleSystem)
+            ResultColorMaps(FieldIndex, EnergyIndex).InitDefaultColorScale("default", ResultArrayMin(FieldIndex, EnergyIndex), ResultArrayMax(FieldIndex, EnergyIndex))
         End If
 
         ResultMin = ResultArrayMin(FieldIndex, EnergyIndex)
@@ -649,7 +652,7 @@ errHandler:
         ' so -5 maps to log10(1) = 0. For min 2 the offset is 0 and the new min is log10(2).
         If (ResultArrayMin(i1, i2) <= 0.0R) Then
             OFFSET = -ResultArrayMin(i1, i2) + 1
-            ResultArrayMin(i1, i2) = Log10(OFFSET)
+            ResultArrayMin(i1, i2) = 0.0R ' log10(min + OFFSET) = log10(1)
         Else
             OFFSET = 0.0R
             ResultArrayMin(i1, i2) = Log10(ResultArrayMin(i1, i2))
@@ -684,6 +687,9 @@ errHandler:
             eValue = Val(frmAnalyzeResults.dGridEnergy.Rows(EnergyIndex).Cells(1).Value)
             AddToResultArrayMultiple(Index1, EnergyIndex, Index1, EArrayIndex, eValue)
         Next
+        ' The sum slot gets a color map over its range, as array math results do.
+        ResultColorMaps(Index1, EArrayIndex) = New class_SegmentedColorMap(ColorScaleSystem)
+        ResultColorMaps(Index1, EArrayIndex).InitDefaultColorScale("default", ResultArrayMin(Index1, EArrayIndex), ResultArrayMax(Index1, EArrayIndex))
         DebugMessage("OK", True)
     End Sub
     Public Function CreateEnergyFactorString(ByVal dGridEnergy As DataGridView)
@@ -698,7 +704,7 @@ errHandler:
         For EnergyIndex = 0 To Project.EnergiesCount - 1
             If EnergyIndex < dGridEnergy.Rows.Count Then
                 eValue = Val(dGridEnergy.Rows(EnergyIndex).Cells(1).Value)
-                tStr = tStr & CStr(eValue) & "|"
+                tStr = tStr & eValue.ToString(Globalization.CultureInfo.InvariantCulture) & "|"
             End If
         Next
         CreateEnergyFactorString = tStr
@@ -725,7 +731,7 @@ errHandler:
                 eValue = 1
             End If
             If EnergyIndex < frmAnalyzeResults.dGridEnergy.Rows.Count Then _
-                frmAnalyzeResults.dGridEnergy.Rows(EnergyIndex).Cells(1).Value = CStr(eValue)
+                frmAnalyzeResults.dGridEnergy.Rows(EnergyIndex).Cells(1).Value = eValue.ToString(Globalization.CultureInfo.InvariantCulture)
         Next
 errHandler:
     End Sub

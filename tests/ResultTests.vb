@@ -246,6 +246,25 @@ Public Class ResultTests
                  Dim bar As Bitmap = r.ColorScaleSystem.BMP
                  Assert.True(Enumerable.Range(0, bar.Width).Select(Function(x) bar.GetPixel(x, bar.Height - 2).ToArgb).Distinct.Count > bar.Width \ 2)
                  r.MyWindow.Close() : a2.MyWindow.Close() : a1.MyWindow.Close()
+                 ' old analyzer: D = vacancies - 5, then D = log(D) starts at log(1) = 0; log scale and energy sum show the vacancies
+                 HandleCommandLine("oldresultanalyzer")
+                 With Forms.frmAnalyzeResults
+                     .cmdLoadResults.PerformClick()
+                     Dim v = FileValues(b & ".vac.sum"), d = .dGridFields.Rows.Count - 4
+                     .tabResult.SelectedTab = .TabPage3 : .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
+                     .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdSelectArray1.PerformClick()
+                     .dGridFields.CurrentCell = .dGridFields.Rows(d).Cells(0) : .cmdSelectArrayD.PerformClick()
+                     .txtNumber.Text = "-5" : .lstArrayMathOps.SelectedIndex = 5 : .cmdCalculateResult.PerformClick()
+                     .cmdSelectArray1.PerformClick() : .lstArrayMathOps.SelectedIndex = 6 : .cmdCalculateResult.PerformClick()
+                     .tabResult.SelectedTab = .TabPage1 : .cmdShowPlane.PerformClick()
+                     Assert.Equal({"0", Math.Log10(v.Max + 1).ToString("g4")}, {.lblMin.Text, .lblMax.Text})
+                     .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdShowPlane.PerformClick()
+                     .chkLogScale.Checked = True : .cmdShowPlane.PerformClick() : .chkLogScale.Checked = False
+                     Assert.Equal(Math.Log10(v.Max + 1).ToString("g4"), .lblMax.Text)
+                     .chkEnergySum.Checked = True : .cmdShowPlane.PerformClick() : .chkEnergySum.Checked = False
+                     Assert.Equal(v.Max.ToString("g4"), .lblMax.Text)
+                     .Close()
+                 End With
              End Sub)
     End Sub
 
@@ -281,6 +300,15 @@ Public Class ResultTests
                  Forms.frmToolBoxArrayMath.cmdCreateNewArray.PerformClick()
                  Assert.Same(s, class_ResultArray.LastCreatedEnergySumArray)
                  Assert.StartsWith("Ions, Material: , Element: ions", s.MyWindow.Text)
+                 ' weights are stored with '.' under a comma-decimal culture
+                 Forms.frmToolBoxArrayMath.dGridEnergy.Rows(0).Cells(1).Value = "2.5"
+                 Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                 Try
+                     Assert.Equal("2.5|3|", CreateEnergyFactorString(Forms.frmToolBoxArrayMath.dGridEnergy))
+                 Finally
+                     Threading.Thread.CurrentThread.CurrentCulture = c
+                 End Try
                  s.MyWindow.Close() : one.MyWindow.Close()
              End Sub)
     End Sub
