@@ -150,7 +150,7 @@ Public MustInherit Class class_ResultArray
         ' Nothing is coloured until the plane has been drawn once.
         If Not ResultPlaneHasBeenDisplayed Then Exit Sub
 
-        ColorMap.ColorizeScale(ColorScaleSystem, True, True)
+        ColorMap.ColorizeScale(ColorScaleSystem, DrawScalingLine, DrawHistogram)
         ToolBoxWindow.picBoxHistogram.Image = ColorScaleSystem.BMP
 
         ToolBoxWindow.lblUpperColor.BackColor = ColorMap.ColorLast

@@ -324,9 +324,11 @@ Public Class class_SegmentedColorMap
         End If
         frmAnalyzeResults.picBoxHistogram.Image = PicBox.BMP
         DebugMessage("OK", True)
+        penScale.Dispose() : penHistogram.Dispose()
         Exit Sub
 Failed:
         DebugMessage("failed!", True)
+        If penHistogram IsNot Nothing Then penScale.Dispose() : penHistogram.Dispose()
         Exit Sub
     End Sub
 

@@ -115,7 +115,7 @@ errHandler1:
         On Error GoTo ErrorHandler
         DebugMessageDetail("Colorizing scale ... ")
         ' Draws with the module's shared scale system. Errors are only logged.
-        ColorMap.ColorizeScale(ColorScaleSystem, True, True)
+        ColorMap.ColorizeScale(ColorScaleSystem, DrawScalingLine, DrawHistogram)
         frmAnalyzeResults.picBoxHistogram.Image = ColorMap.ColorScaleSystem.BMP
         frmAnalyzeResults.lblUpperColor.BackColor = ColorMap.ColorLast
         frmAnalyzeResults.lblLowerColor.BackColor = ColorMap.Colors(0)
@@ -421,7 +421,7 @@ ErrorHandler:
 
         ' A flat range (for example a fresh temp array with min = max = 0) has no color span. It
         ' returns -1 after the histogram is cleared and before anything is drawn.
-        If ResultMax = ResultMin Then Return -1
+        If ResultMax = ResultMin Then color_REC.Dispose() : Return -1
 
 
         '####### Draw the current page according to _selectedPlane & _selectedThirdIndex #######
@@ -429,7 +429,7 @@ ErrorHandler:
             ' Plane 0 puts Y horizontally and Z vertically, at slice X = ResultSelectedThirdIndex.
             Case 0 '####### Depth->Vertically & LatX->Horizontally; X=ThirdIndex #######
                 'if index exceeds the maximum size of array of this data set then exit
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then color_REC.Dispose() : Return -1
                 xSize.X = CSng(TargetStructure.CellSizeY) 'determine rectangle size which is to be drawn
                 xSize.Y = CSng(TargetStructure.CellSizeZ)
 
@@ -454,7 +454,7 @@ ErrorHandler:
                     Next
                 Next
             Case 1 '## Depth->Vert.; LatY->Hor.; Y=ThirdIndex ##########################
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then color_REC.Dispose() : Return -1
                 xSize.X = CSng(TargetStructure.CellSizeX)
                 xSize.Y = CSng(TargetStructure.CellSizeZ)
 
@@ -473,7 +473,7 @@ ErrorHandler:
                     Next
                 Next
             Case 2 '## BeamDirection->Vert. ; LatY->Hor. ; Z=ThirdIndex ##########################
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then color_REC.Dispose() : Return -1
 
                 xSize.X = CSng(TargetStructure.CellSizeX)
                 xSize.Y = CSng(TargetStructure.CellSizeY)
@@ -500,11 +500,13 @@ ErrorHandler:
         InitColorScaleValues(ResultMin, ResultMax)
         Application.DoEvents()
         DebugMessage("Field plotted.", True)
+        color_REC.Dispose()
         Return 0
 
 errHandler:
         On Error Resume Next
         DebugMessage("Plotting field failed!", True)
+        color_REC.Dispose()
         Return -1
     End Function
 
@@ -866,7 +868,7 @@ errHandler:
 
         Select Case ResultSelectedPlane
             Case 0
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
                 Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountY)
                 ' Converts the clicked position into a row index along the plane's vertical axis.
                 ' Subtracting 0.5 and then CInt's round-half-to-even picks the cell containing the
@@ -885,7 +887,7 @@ errHandler:
                             CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j + 1, i)))))))
                 Next
             Case 1
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
                 Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountX)
                 i = CInt(LinePos / TargetStructure.CellSizeZ - 0.5)
                 ResultSelectedLine = i ' store the line index for next use!
@@ -895,7 +897,7 @@ errHandler:
                             CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j + 1, ResultSelectedThirdIndex, i)))))))
                 Next
             Case 2
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
                 Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountX)
                 i = CInt(LinePos / TargetStructure.CellSizeY - 0.5)
                 ResultSelectedLine = i ' store the line index for next use!
@@ -911,10 +913,12 @@ errHandler:
         ' it.
         UpdateResultView()
         DebugMessage("Line plottet", True)
+        LineColorRed.Dispose() : LineColorGreen.Dispose()
         Return 0
 
 errHandler:
         DebugMessage("Cannot plot line!", True)
+        LineColorRed.Dispose() : LineColorGreen.Dispose()
         Return -1
 
     End Function
