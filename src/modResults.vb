@@ -164,9 +164,8 @@ ErrorHandler:
                 OutfileString = OutfileString & "sum"
             Else
                 OutfileString = OutfileString & "z" & MaterialsinTarget(Mat).Elements(Elem).Z.ToString
-                ' Mass is written with three decimals in the current culture, so file names depend
-                ' on the decimal separator.
-                OutfileString = OutfileString & ".m" & MaterialsinTarget(Mat).Elements(Elem).Mass.ToString("f3")
+                ' Mass is written with three decimals and '.', as the simulator names its files.
+                OutfileString = OutfileString & ".m" & MaterialsinTarget(Mat).Elements(Elem).Mass.ToString("f3", Globalization.CultureInfo.InvariantCulture)
                 OutfileString = OutfileString & ".mat" & CStr(Mat)
                 OutfileString = OutfileString & ".elem" & CStr(Elem)
             End If

@@ -300,12 +300,13 @@ Public Class ResultTests
                  Forms.frmToolBoxArrayMath.cmdCreateNewArray.PerformClick()
                  Assert.Same(s, class_ResultArray.LastCreatedEnergySumArray)
                  Assert.StartsWith("Ions, Material: , Element: ions", s.MyWindow.Text)
-                 ' weights are stored with '.' under a comma-decimal culture
+                 ' weights are stored, and the old analyzer's file names built, with '.' under a comma-decimal culture
                  Forms.frmToolBoxArrayMath.dGridEnergy.Rows(0).Cells(1).Value = "2.5"
                  Dim c = Threading.Thread.CurrentThread.CurrentCulture
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                  Try
                      Assert.Equal("2.5|3|", CreateEnergyFactorString(Forms.frmToolBoxArrayMath.dGridEnergy))
+                     Assert.Contains(".m28.086.", modResults.CreateFileName("b", "5", "int", 0, 0, False, False))
                  Finally
                      Threading.Thread.CurrentThread.CurrentCulture = c
                  End Try
