@@ -74,9 +74,9 @@ Module modResults
                 strArray = Split(strLine, vbTab, 4)
             End If
 
-            ' CDbl follows the current culture's decimal separator. A line it cannot convert jumps
-            ' to errHandler1, so the min/max and color map of this slot are not updated.
-            ResultValue = CDbl(strArray(3))
+            ' The files use '.' in every culture. A line that cannot be converted jumps to
+            ' errHandler1, so the min/max and color map of this slot are not updated.
+            ResultValue = Double.Parse(strArray(3), Globalization.CultureInfo.InvariantCulture)
 
             'Analyzing resultValue & storing it in corresponding array
             If ResultValue > ValueMaxOfFile Then ValueMaxOfFile = ResultValue

@@ -249,7 +249,14 @@ Public Class ResultTests
                  ' old analyzer: D = vacancies - 5, then D = log(D) starts at log(1) = 0; log scale and energy sum show the vacancies
                  HandleCommandLine("oldresultanalyzer")
                  With Forms.frmAnalyzeResults
-                     .cmdLoadResults.PerformClick()
+                     ' loaded under a comma-decimal culture, the file's '.' values are read as they are
+                     Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                     Try
+                         .cmdLoadResults.PerformClick()
+                     Finally
+                         Threading.Thread.CurrentThread.CurrentCulture = c
+                     End Try
                      Dim v = FileValues(b & ".vac.sum"), d = .dGridFields.Rows.Count - 4
                      .tabResult.SelectedTab = .TabPage3 : .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
                      .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdSelectArray1.PerformClick()
