@@ -74,9 +74,9 @@ Module modResults
                 strArray = Split(strLine, vbTab, 4)
             End If
 
-            ' CDbl follows the current culture's decimal separator. A line it cannot convert jumps
-            ' to errHandler1, so the min/max and color map of this slot are not updated.
-            ResultValue = CDbl(strArray(3))
+            ' The files use '.' in every culture. A line that cannot be converted jumps to
+            ' errHandler1, so the min/max and color map of this slot are not updated.
+            ResultValue = Double.Parse(strArray(3), Globalization.CultureInfo.InvariantCulture)
 
             'Analyzing resultValue & storing it in corresponding array
             If ResultValue > ValueMaxOfFile Then ValueMaxOfFile = ResultValue
@@ -115,7 +115,7 @@ errHandler1:
         On Error GoTo ErrorHandler
         DebugMessageDetail("Colorizing scale ... ")
         ' Draws with the module's shared scale system. Errors are only logged.
-        ColorMap.ColorizeScale(ColorScaleSystem, True, True)
+        ColorMap.ColorizeScale(ColorScaleSystem, DrawScalingLine, DrawHistogram)
         frmAnalyzeResults.picBoxHistogram.Image = ColorMap.ColorScaleSystem.BMP
         frmAnalyzeResults.lblUpperColor.BackColor = ColorMap.ColorLast
         frmAnalyzeResults.lblLowerColor.BackColor = ColorMap.Colors(0)
@@ -164,9 +164,8 @@ ErrorHandler:
                 OutfileString = OutfileString & "sum"
             Else
                 OutfileString = OutfileString & "z" & MaterialsinTarget(Mat).Elements(Elem).Z.ToString
-                ' Mass is written with three decimals in the current culture, so file names depend
-                ' on the decimal separator.
-                OutfileString = OutfileString & ".m" & MaterialsinTarget(Mat).Elements(Elem).Mass.ToString("f3")
+                ' Mass is written with three decimals and '.', as the simulator names its files.
+                OutfileString = OutfileString & ".m" & MaterialsinTarget(Mat).Elements(Elem).Mass.ToString("f3", Globalization.CultureInfo.InvariantCulture)
                 OutfileString = OutfileString & ".mat" & CStr(Mat)
                 OutfileString = OutfileString & ".elem" & CStr(Elem)
             End If
@@ -404,10 +403,13 @@ ErrorHandler:
 
         If UseLogScale Then
             ' The log transform runs on a copy in the scratch slot, so the displayed array keeps
-            ' its linear values. Drawing then switches to that slot.
+            ' its linear values. Drawing then switches to that slot, with a color map over the
+            ' log range.
             CopyResultArray(FieldIndex, EnergyIndex, ResArrayCount, EnergyIndex)
             LogifyResultArray(ResArrayCount, EnergyIndex)
             FieldIndex = ResArrayCount
+            ResultColorMaps(FieldIndex, EnergyIndex) = New class_SegmentedColorMap(ColorScaleSystem)
+            ResultColorMaps(FieldIndex, EnergyIndex).InitDefaultColorScale("default", ResultArrayMin(FieldIndex, EnergyIndex), ResultArrayMax(FieldIndex, EnergyIndex))
         End If
 
         ResultMin = ResultArrayMin(FieldIndex, EnergyIndex)
@@ -418,7 +420,7 @@ ErrorHandler:
 
         ' A flat range (for example a fresh temp array with min = max = 0) has no color span. It
         ' returns -1 after the histogram is cleared and before anything is drawn.
-        If ResultMax = ResultMin Then Return -1
+        If ResultMax = ResultMin Then color_REC.Dispose() : Return -1
 
 
         '####### Draw the current page according to _selectedPlane & _selectedThirdIndex #######
@@ -426,7 +428,7 @@ ErrorHandler:
             ' Plane 0 puts Y horizontally and Z vertically, at slice X = ResultSelectedThirdIndex.
             Case 0 '####### Depth->Vertically & LatX->Horizontally; X=ThirdIndex #######
                 'if index exceeds the maximum size of array of this data set then exit
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then color_REC.Dispose() : Return -1
                 xSize.X = CSng(TargetStructure.CellSizeY) 'determine rectangle size which is to be drawn
                 xSize.Y = CSng(TargetStructure.CellSizeZ)
 
@@ -451,7 +453,7 @@ ErrorHandler:
                     Next
                 Next
             Case 1 '## Depth->Vert.; LatY->Hor.; Y=ThirdIndex ##########################
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then color_REC.Dispose() : Return -1
                 xSize.X = CSng(TargetStructure.CellSizeX)
                 xSize.Y = CSng(TargetStructure.CellSizeZ)
 
@@ -470,7 +472,7 @@ ErrorHandler:
                     Next
                 Next
             Case 2 '## BeamDirection->Vert. ; LatY->Hor. ; Z=ThirdIndex ##########################
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then color_REC.Dispose() : Return -1
 
                 xSize.X = CSng(TargetStructure.CellSizeX)
                 xSize.Y = CSng(TargetStructure.CellSizeY)
@@ -497,11 +499,13 @@ ErrorHandler:
         InitColorScaleValues(ResultMin, ResultMax)
         Application.DoEvents()
         DebugMessage("Field plotted.", True)
+        color_REC.Dispose()
         Return 0
 
 errHandler:
         On Error Resume Next
         DebugMessage("Plotting field failed!", True)
+        color_REC.Dispose()
         Return -1
     End Function
 
@@ -649,7 +653,7 @@ errHandler:
         ' so -5 maps to log10(1) = 0. For min 2 the offset is 0 and the new min is log10(2).
         If (ResultArrayMin(i1, i2) <= 0.0R) Then
             OFFSET = -ResultArrayMin(i1, i2) + 1
-            ResultArrayMin(i1, i2) = Log10(OFFSET)
+            ResultArrayMin(i1, i2) = 0.0R ' log10(min + OFFSET) = log10(1)
         Else
             OFFSET = 0.0R
             ResultArrayMin(i1, i2) = Log10(ResultArrayMin(i1, i2))
@@ -684,6 +688,9 @@ errHandler:
             eValue = Val(frmAnalyzeResults.dGridEnergy.Rows(EnergyIndex).Cells(1).Value)
             AddToResultArrayMultiple(Index1, EnergyIndex, Index1, EArrayIndex, eValue)
         Next
+        ' The sum slot gets a color map over its range, as array math results do.
+        ResultColorMaps(Index1, EArrayIndex) = New class_SegmentedColorMap(ColorScaleSystem)
+        ResultColorMaps(Index1, EArrayIndex).InitDefaultColorScale("default", ResultArrayMin(Index1, EArrayIndex), ResultArrayMax(Index1, EArrayIndex))
         DebugMessage("OK", True)
     End Sub
     Public Function CreateEnergyFactorString(ByVal dGridEnergy As DataGridView)
@@ -698,7 +705,7 @@ errHandler:
         For EnergyIndex = 0 To Project.EnergiesCount - 1
             If EnergyIndex < dGridEnergy.Rows.Count Then
                 eValue = Val(dGridEnergy.Rows(EnergyIndex).Cells(1).Value)
-                tStr = tStr & CStr(eValue) & "|"
+                tStr = tStr & eValue.ToString(Globalization.CultureInfo.InvariantCulture) & "|"
             End If
         Next
         CreateEnergyFactorString = tStr
@@ -725,7 +732,7 @@ errHandler:
                 eValue = 1
             End If
             If EnergyIndex < frmAnalyzeResults.dGridEnergy.Rows.Count Then _
-                frmAnalyzeResults.dGridEnergy.Rows(EnergyIndex).Cells(1).Value = CStr(eValue)
+                frmAnalyzeResults.dGridEnergy.Rows(EnergyIndex).Cells(1).Value = eValue.ToString(Globalization.CultureInfo.InvariantCulture)
         Next
 errHandler:
     End Sub
@@ -860,7 +867,7 @@ errHandler:
 
         Select Case ResultSelectedPlane
             Case 0
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
                 Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountY)
                 ' Converts the clicked position into a row index along the plane's vertical axis.
                 ' Subtracting 0.5 and then CInt's round-half-to-even picks the cell containing the
@@ -879,7 +886,7 @@ errHandler:
                             CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j + 1, i)))))))
                 Next
             Case 1
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
                 Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountX)
                 i = CInt(LinePos / TargetStructure.CellSizeZ - 0.5)
                 ResultSelectedLine = i ' store the line index for next use!
@@ -889,7 +896,7 @@ errHandler:
                             CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j + 1, ResultSelectedThirdIndex, i)))))))
                 Next
             Case 2
-                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then Return -1
+                If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
                 Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountX)
                 i = CInt(LinePos / TargetStructure.CellSizeY - 0.5)
                 ResultSelectedLine = i ' store the line index for next use!
@@ -905,10 +912,12 @@ errHandler:
         ' it.
         UpdateResultView()
         DebugMessage("Line plottet", True)
+        LineColorRed.Dispose() : LineColorGreen.Dispose()
         Return 0
 
 errHandler:
         DebugMessage("Cannot plot line!", True)
+        LineColorRed.Dispose() : LineColorGreen.Dispose()
         Return -1
 
     End Function
