@@ -59,7 +59,7 @@ Public Class frmToolBoxArrayMath
                     v = 1
                 End If
                 If i < .Rows.Count Then
-                    .Rows(i).Cells(1).Value = "" & v
+                    .Rows(i).Cells(1).Value = v.ToString(Globalization.CultureInfo.InvariantCulture)
                 End If
             Next
         End With

@@ -246,32 +246,6 @@ Public Class ResultTests
                  Dim bar As Bitmap = r.ColorScaleSystem.BMP
                  Assert.True(Enumerable.Range(0, bar.Width).Select(Function(x) bar.GetPixel(x, bar.Height - 2).ToArgb).Distinct.Count > bar.Width \ 2)
                  r.MyWindow.Close() : a2.MyWindow.Close() : a1.MyWindow.Close()
-                 ' old analyzer: D = vacancies - 5, then D = log(D) starts at log(1) = 0; log scale and energy sum show the vacancies
-                 HandleCommandLine("oldresultanalyzer")
-                 With Forms.frmAnalyzeResults
-                     ' loaded under a comma-decimal culture, the file's '.' values are read as they are
-                     Dim c = Threading.Thread.CurrentThread.CurrentCulture
-                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-                     Try
-                         .cmdLoadResults.PerformClick()
-                     Finally
-                         Threading.Thread.CurrentThread.CurrentCulture = c
-                     End Try
-                     Dim v = FileValues(b & ".vac.sum"), d = .dGridFields.Rows.Count - 4
-                     .tabResult.SelectedTab = .TabPage3 : .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
-                     .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdSelectArray1.PerformClick()
-                     .dGridFields.CurrentCell = .dGridFields.Rows(d).Cells(0) : .cmdSelectArrayD.PerformClick()
-                     .txtNumber.Text = "-5" : .lstArrayMathOps.SelectedIndex = 5 : .cmdCalculateResult.PerformClick()
-                     .cmdSelectArray1.PerformClick() : .lstArrayMathOps.SelectedIndex = 6 : .cmdCalculateResult.PerformClick()
-                     .tabResult.SelectedTab = .TabPage1 : .cmdShowPlane.PerformClick()
-                     Assert.Equal({"0", Math.Log10(v.Max + 1).ToString("g4")}, {.lblMin.Text, .lblMax.Text})
-                     .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdShowPlane.PerformClick()
-                     .chkLogScale.Checked = True : .cmdShowPlane.PerformClick() : .chkLogScale.Checked = False
-                     Assert.Equal(Math.Log10(v.Max + 1).ToString("g4"), .lblMax.Text)
-                     .chkEnergySum.Checked = True : .cmdShowPlane.PerformClick() : .chkEnergySum.Checked = False
-                     Assert.Equal(v.Max.ToString("g4"), .lblMax.Text)
-                     .Close()
-                 End With
              End Sub)
     End Sub
 
@@ -313,6 +287,10 @@ Public Class ResultTests
                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                  Try
                      Assert.Equal("2.5|3|", CreateEnergyFactorString(Forms.frmToolBoxArrayMath.dGridEnergy))
+                     SetConfigSetting("GUI_MultipleEnergyFactors", "2.5|3|", Project.ConfigFile)
+                     Forms.frmToolBoxArrayMath.UpdateEnergies(True)
+                     Assert.Equal("2.5", Forms.frmToolBoxArrayMath.dGridEnergy.Rows(0).Cells(1).Value)
+                     SetConfigSetting("GUI_MultipleEnergyFactors", "", Project.ConfigFile)
                      Assert.Contains(".m28.086.", modResults.CreateFileName("b", "5", "int", 0, 0, False, False))
                  Finally
                      Threading.Thread.CurrentThread.CurrentCulture = c
@@ -393,7 +371,14 @@ Public Class ResultTests
         OnUI(Sub()
                  HandleCommandLine("oldresultanalyzer")
                  With Forms.frmAnalyzeResults
-                     .cmdLoadResults.PerformClick()
+                     ' loaded under a comma-decimal culture, the file's '.' values are read as they are
+                     Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                     Try
+                         .cmdLoadResults.PerformClick()
+                     Finally
+                         Threading.Thread.CurrentThread.CurrentCulture = c
+                     End Try
                      Dim v = FileValues(b & ".ions.total")
                      ' field 0 holds the implanted ions; its export writes the file's numbers
                      modResults.Export3DArray(0, 0, b & ".old.txt")
@@ -402,6 +387,20 @@ Public Class ResultTests
                      .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
                      .cmdShowPlane.PerformClick()
                      Assert.NotNull(.picBoxResults.Image)
+                     ' D = vacancies - 5, then D = log(D) starts at log(1) = 0; log scale and energy sum show the vacancies
+                     v = FileValues(b & ".vac.sum") : Dim d = .dGridFields.Rows.Count - 4
+                     .tabResult.SelectedTab = .TabPage3 : .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
+                     .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdSelectArray1.PerformClick()
+                     .dGridFields.CurrentCell = .dGridFields.Rows(d).Cells(0) : .cmdSelectArrayD.PerformClick()
+                     .txtNumber.Text = "-5" : .lstArrayMathOps.SelectedIndex = 5 : .cmdCalculateResult.PerformClick()
+                     .cmdSelectArray1.PerformClick() : .lstArrayMathOps.SelectedIndex = 6 : .cmdCalculateResult.PerformClick()
+                     .tabResult.SelectedTab = .TabPage1 : .cmdShowPlane.PerformClick()
+                     Assert.Equal({"0", Math.Log10(v.Max + 1).ToString("g4")}, {.lblMin.Text, .lblMax.Text})
+                     .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdShowPlane.PerformClick()
+                     .chkLogScale.Checked = True : .cmdShowPlane.PerformClick() : .chkLogScale.Checked = False
+                     Assert.Equal(Math.Log10(v.Max + 1).ToString("g4"), .lblMax.Text)
+                     .chkEnergySum.Checked = True : .cmdShowPlane.PerformClick() : .chkEnergySum.Checked = False
+                     Assert.Equal(v.Max.ToString("g4"), .lblMax.Text)
                      .Close()
                  End With
              End Sub)
