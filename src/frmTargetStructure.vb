@@ -65,10 +65,11 @@ Public Class frmTargetStructure
         TargetStructure.CellSizeY = dgridCells.Rows(1).Cells(2).Value
         TargetStructure.CellSizeZ = dgridCells.Rows(2).Cells(2).Value
 
-        ' CInt(CBool(...)) gives -1 for a checked box and 0 for an unchecked one.
-        TargetStructure.PBC_X = CInt(CBool(dgridCells.Rows(0).Cells(3).Value))
-        TargetStructure.PBC_Y = CInt(CBool(dgridCells.Rows(1).Cells(3).Value))
-        TargetStructure.PBC_Z = CInt(CBool(dgridCells.Rows(2).Cells(3).Value))
+        ' CInt(CBool(...)) gives -1 for a checked box, so Math.Abs stores 1 (as the cell edit
+        ' handler does) and 0 for an unchecked one.
+        TargetStructure.PBC_X = Math.Abs(CInt(CBool(dgridCells.Rows(0).Cells(3).Value)))
+        TargetStructure.PBC_Y = Math.Abs(CInt(CBool(dgridCells.Rows(1).Cells(3).Value)))
+        TargetStructure.PBC_Z = Math.Abs(CInt(CBool(dgridCells.Rows(2).Cells(3).Value)))
 
 
         CorrectCellDimensions()

@@ -169,9 +169,9 @@ Public Module mod3DView
         Dim DistOnDirVector As Double
         Dim RelativeVector(2) As Double
 
-        ' World Y is used as the hint unless the camera looks almost straight along +Y. There Y is
-        ' nearly parallel to Direc and the remainder would shrink toward zero.
-        If Cam.Direc(1) < 0.99999 Then
+        ' World Y is used as the hint unless the camera looks almost straight along +Y or -Y. There
+        ' Y is nearly parallel to Direc and the remainder would shrink toward zero.
+        If Math.Abs(Cam.Direc(1)) < 0.99999 Then
             IVector(0) = 0
             IVector(1) = 1
             IVector(2) = 0
@@ -278,10 +278,11 @@ Public Module mod3DView
         Canv.Camera.YOffset = pBox.Height / 2.0#
         Canv.Width = pBox.Width
         Canv.Height = pBox.Height
-        ' Canv.BMP must already exist. Only the bitmap is replaced; GraphicEngine is not recreated
-        ' here.
+        ' Canv.BMP must already exist. The bitmap and the GraphicEngine drawing on it are replaced.
+        Canv.GraphicEngine.Dispose()
         Canv.BMP.Dispose()
         Canv.BMP = New Drawing.Bitmap(Canv.Width, Canv.Height)
+        Canv.GraphicEngine = Graphics.FromImage(Canv.BMP)
     End Sub
 
     ''' <summary>
@@ -301,7 +302,11 @@ Public Module mod3DView
 
 
     Public Sub InitMy3DCanvas(ByRef MC As My3DCanvasDrawing, ByVal Width As Integer, ByVal Height As Integer)
-        ' Every field is reset, so nothing from a previous canvas survives.
+        ' The old graphics object and bold font are released, then every field is reset, so nothing
+        ' from a previous canvas survives. The old bitmap is left to the garbage collector, as a
+        ' picture box may still show it.
+        If MC.GraphicEngine IsNot Nothing Then MC.GraphicEngine.Dispose()
+        If MC.CurrentBoldFont IsNot Nothing Then MC.CurrentBoldFont.Dispose()
         MC = New My3DCanvasDrawing
         MC.Width = Width
         MC.Height = Height

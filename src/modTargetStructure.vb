@@ -434,11 +434,11 @@ Module modTargetStructure
         myStringBuilder.AppendLine()
         myStringBuilder.Append("cell_count_z=" & TargetStructure.CellCountZ)
         myStringBuilder.AppendLine()
-        myStringBuilder.Append("cell_size_x=" & TargetStructure.CellSizeX)
+        myStringBuilder.Append("cell_size_x=" & TargetStructure.CellSizeX.ToString(Globalization.CultureInfo.InvariantCulture))
         myStringBuilder.AppendLine()
-        myStringBuilder.Append("cell_size_y=" & TargetStructure.CellSizeY)
+        myStringBuilder.Append("cell_size_y=" & TargetStructure.CellSizeY.ToString(Globalization.CultureInfo.InvariantCulture))
         myStringBuilder.AppendLine()
-        myStringBuilder.Append("cell_size_z=" & TargetStructure.CellSizeZ)
+        myStringBuilder.Append("cell_size_z=" & TargetStructure.CellSizeZ.ToString(Globalization.CultureInfo.InvariantCulture))
         myStringBuilder.AppendLine()
         ' Abs writes a stored -1 as 1.
         myStringBuilder.Append("periodic_boundary_x=" & Math.Abs(TargetStructure.PBC_X))
@@ -500,10 +500,11 @@ Module modTargetStructure
 
     ''' <summary>
     ''' Each line holds "x y z material". Cells not listed keep their current value, so this must
-    ''' run right after RedimTargetComposition to start from all zeros.
+    ''' run right after RedimTargetComposition to start from all zeros. Returns 0, or -1 when the
+    ''' file cannot be read or a line splits into fewer than four fields.
     ''' </summary>
     Public Function LoadCompositionFile(ByVal compFileName As String)
-        On Error Resume Next
+        On Error GoTo read_err
         ' Open the original txt-displayed file
         Dim intTempComp, x, y, z As Integer
         Dim myStreamReaderCoord As System.IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(compFileName)
@@ -541,6 +542,12 @@ Module modTargetStructure
 
 
         Return 0
+
+read_err:
+        On Error Resume Next
+        myStreamReaderCoord.Close()
+        MsgBox("Error! Cannot read the composition file: " & compFileName, MsgBoxStyle.Critical)
+        Return -1
     End Function
 
     ''' <summary>
@@ -991,11 +998,11 @@ write_err:
         IonBeam.Center_Y = TargetStructure.YSize / 2
         IonBeam.Center_Z = TargetStructure.ZSize / 2
 
-        ' The values are converted implicitly from the config strings. The code below treats them
+        ' Val reads the config strings with a dot decimal in any locale. The code below treats them
         ' as components of a unit vector.
-        ion_vx = GetConfigSetting("ion_vx", Project.ConfigFile)
-        ion_vy = GetConfigSetting("ion_vy", Project.ConfigFile)
-        ion_vz = GetConfigSetting("ion_vz", Project.ConfigFile)
+        ion_vx = Val(GetConfigSetting("ion_vx", Project.ConfigFile))
+        ion_vy = Val(GetConfigSetting("ion_vy", Project.ConfigFile))
+        ion_vz = Val(GetConfigSetting("ion_vz", Project.ConfigFile))
 
         ' Without a positive x-component the angles below are not set and keep their previous
         ' values, while size and position above are already updated. This exit also keeps ion_vx
@@ -1171,6 +1178,8 @@ write_err:
             IonBeamObject.DrawYourself(TargetGridLayout)
         End If
 
+        BoxPen.Dispose()
+        BoxPen2.Dispose()
     End Sub
 
 End Module

@@ -214,13 +214,23 @@ Public Class TargetTests
                  DialogAnswers.Enqueue(DialogResult.Yes)
                  t.picGridLayout.Image = Nothing
                  t.cmdUpdate.PerformClick()
-                 ' An empty count becomes one cell.
+                 ' An empty count becomes one cell; the ticked box is stored as 1, as its cell edit stores it.
                  Assert.Equal(1, TargetStructure.CellCountY)
                  Assert.Equal(10.0, TargetStructure.XSize)
+                 Assert.Equal(1, TargetStructure.PBC_Z)
                  Assert.NotNull(t.picGridLayout.Image)
-                 Dim d = SaveAndOpen()
+                 ' Saved and reopened under a comma-decimal locale.
+                 Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                 Dim d As String
+                 Try
+                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                     d = SaveAndOpen()
+                 Finally
+                     Threading.Thread.CurrentThread.CurrentCulture = culture
+                 End Try
                  Dim s As String = File.ReadAllText(Path.Combine(d, "p_struct.in"))
                  Assert.Contains("cell_count_x=4", s)
+                 Assert.Contains("cell_size_x=2.5", s)
                  Assert.Contains("periodic_boundary_z=1", s)
                  Assert.Equal("4", CStr(t.dgridCells.Rows(0).Cells(1).Value))
                  Assert.Equal(2.5, TargetStructure.CellSizeX)
@@ -364,6 +374,17 @@ Public Class TargetTests
                  before = shot(f.pic3dBlockView)
                  f.UpdateBlockView(-1, -1, 1)
                  Assert.NotEqual(before, shot(f.pic3dBlockView))
+                 ' A camera looking straight along -y gets plane vectors; a canvas fitted to a new
+                 ' picture size draws on its new bitmap.
+                 Dim cam As mod3DView.CameraView
+                 cam.Direc = {0.0, -1.0, 0.0}
+                 ConstructCameraPlaneVectors(cam)
+                 Assert.False(Double.IsNaN(cam.PlaneX(0)) Or Double.IsNaN(cam.PlaneY(0)))
+                 Dim canv As mod3DView.My3DCanvasDrawing
+                 InitMy3DCanvas(canv, 100, 100)
+                 UpdateScaleFromPictureBox(New PictureBox With {.Width = 120, .Height = 80}, canv)
+                 ViewFillWhite(canv)
+                 Assert.Equal(Drawing.Color.White.ToArgb, canv.BMP.GetPixel(119, 79).ToArgb)
                  f.TabControl1.SelectedTab = f.TabPage1
                  f.chkAutoUpdateObjectView.Checked = True
                  f.trackCameraAzi.Value = If(f.trackCameraAzi.Value = f.trackCameraAzi.Minimum, f.trackCameraAzi.Maximum, f.trackCameraAzi.Minimum)
