@@ -72,9 +72,9 @@ Public Class class_spec_geom_NANOWIRE
     Public Overrides Sub dGridCellEndEditHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         If e.RowIndex = 5 And e.ColumnIndex = 1 Then
             Dim myangle As Double = Val(dGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value) * Math.PI / 180.0
-            frmIonBeam.dgridCosines.Rows(0).Cells(1).Value = Math.Sin(myangle).ToString("f8")
+            frmIonBeam.dgridCosines.Rows(0).Cells(1).Value = Math.Sin(myangle).ToString("f8", Globalization.CultureInfo.InvariantCulture)
             frmIonBeam.dgridCosines.Rows(1).Cells(1).Value = "0.0"
-            frmIonBeam.dgridCosines.Rows(2).Cells(1).Value = Math.Cos(myangle).ToString("f8")
+            frmIonBeam.dgridCosines.Rows(2).Cells(1).Value = Math.Cos(myangle).ToString("f8", Globalization.CultureInfo.InvariantCulture)
         End If
     End Sub
     ''' <summary>
@@ -159,8 +159,9 @@ Public Class class_spec_geom_NANOWIRE
             End If
 
             If frmIonBeam.dgridCosines.Rows.Count > 0 Then
-                ' 57.29577951308232 is 180/π. An x-cosine of 0.5 shows as 30.0000000.
-                .Rows(5).Cells(1).Value = (57.29577951308232 * Math.Asin(frmIonBeam.dgridCosines.Rows(0).Cells(1).Value)).ToString("f7")
+                ' 57.29577951308232 is 180/π. The angle to the wire axis z comes from the z-cosine, so
+                ' angles above 90° keep their value: a z-cosine of -0.5 shows as 120.0000000.
+                .Rows(5).Cells(1).Value = (57.29577951308232 * Math.Acos(Val(frmIonBeam.dgridCosines.Rows(2).Cells(1).Value))).ToString("f7", Globalization.CultureInfo.InvariantCulture)
             End If
 
         End With

@@ -80,6 +80,7 @@ Public Class frmIonBeam
             .Rows(0).Cells(0).ReadOnly = True
             .Rows(1).Cells(0).ReadOnly = True
             .Rows(2).Cells(0).ReadOnly = True
+            .Rows(3).Cells(0).ReadOnly = True
 
             .Rows(0).Cells(1).Value = "0"
             .Rows(1).Cells(1).Value = "0"
@@ -135,9 +136,9 @@ Public Class frmIonBeam
 
 
         With dgridCosines
-            .Rows(0).Cells(1).Value = k.ToString("f6")
-            .Rows(1).Cells(1).Value = i.ToString("f6")
-            .Rows(2).Cells(1).Value = j.ToString("f6")
+            .Rows(0).Cells(1).Value = k.ToString("f6", Globalization.CultureInfo.InvariantCulture)
+            .Rows(1).Cells(1).Value = i.ToString("f6", Globalization.CultureInfo.InvariantCulture)
+            .Rows(2).Cells(1).Value = j.ToString("f6", Globalization.CultureInfo.InvariantCulture)
         End With
 
         UpdateAllSettings()
@@ -152,10 +153,10 @@ Public Class frmIonBeam
 
         Dim i As Double
         i = 180.0# / Math.PI * Math.Acos(Val(dgridCosines.Rows(0).Cells(1).Value))
-        txtPolarAngle.Text = i.ToString("f6")
+        txtPolarAngle.Text = i.ToString("f6", Globalization.CultureInfo.InvariantCulture)
 
-        i = 180.0# / Math.PI * Math.Atan2(dgridCosines.Rows(2).Cells(1).Value, Val(dgridCosines.Rows(1).Cells(1).Value))
-        txtAzimutalAngle.Text = i.ToString("f6")
+        i = 180.0# / Math.PI * Math.Atan2(Val(dgridCosines.Rows(2).Cells(1).Value), Val(dgridCosines.Rows(1).Cells(1).Value))
+        txtAzimutalAngle.Text = i.ToString("f6", Globalization.CultureInfo.InvariantCulture)
 
         UpdateAllSettings()
     End Sub
@@ -196,20 +197,22 @@ Public Class frmIonBeam
             l = Val(.Rows(2).Cells(1).Value)
 
             i = Math.Sqrt(j ^ 2 + k ^ 2 + l ^ 2)
+            ' A zero vector has no direction; the cells and the config are left as they are.
+            If i = 0 Then Exit Sub
 
             j = j / i
             k = k / i
             l = l / i
 
             ' The grid shows six decimals, but the config receives the full-precision values.
-            .Rows(0).Cells(1).Value = j.ToString("f6")
-            .Rows(1).Cells(1).Value = k.ToString("f6")
-            .Rows(2).Cells(1).Value = l.ToString("f6")
+            .Rows(0).Cells(1).Value = j.ToString("f6", Globalization.CultureInfo.InvariantCulture)
+            .Rows(1).Cells(1).Value = k.ToString("f6", Globalization.CultureInfo.InvariantCulture)
+            .Rows(2).Cells(1).Value = l.ToString("f6", Globalization.CultureInfo.InvariantCulture)
 
             ' direction change
-            modIradina.SetConfigSetting("ion_vx", j, Project.ConfigFile)
-            modIradina.SetConfigSetting("ion_vy", k, Project.ConfigFile)
-            modIradina.SetConfigSetting("ion_vz", l, Project.ConfigFile)
+            modIradina.SetConfigSetting("ion_vx", j.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)
+            modIradina.SetConfigSetting("ion_vy", k.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)
+            modIradina.SetConfigSetting("ion_vz", l.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)
         End With
 
         modTargetStructure.DefineIonBeamObject(IonBeamObject)
