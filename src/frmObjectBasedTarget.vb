@@ -275,6 +275,7 @@ Public Class frmObjectBasedTarget
                 Filename = .FileName
                 Call LoadStructureFile(Filename)
                 End If
+                .Dispose()
             End With
         End If
 
@@ -471,10 +472,13 @@ Public Class frmObjectBasedTarget
             .Z_Size = TargetStructure.ZSize
             .ObjectIsActive = True
         End With
-        ' With no materials the block keeps the material it was created with, and the list is not
-        ' refreshed here.
-        If MaterialsInTarget.Count < 1 Then Exit Sub
-        For ScanIndex = 0 To MaterialsInTarget.Count - 1
+        ' With no materials the block keeps the material it was created with; the list still shows
+        ' it. Only the target's materials are scanned, not the spare slots of the array.
+        If MatInTargetCounter < 1 Then
+            UpdateList()
+            Exit Sub
+        End If
+        For ScanIndex = 0 To MatInTargetCounter - 1
             ' If several materials are vacuum, the last one found is used.
             If MaterialsInTarget(ScanIndex).IsVacuum Then
                 CType(class_TargetObjects.ListOfTargetObjects(class_TargetObjects.TargetListPointer - 1), TargetObjectBlock).ObjectMaterial = ScanIndex
@@ -526,6 +530,9 @@ Public Class frmObjectBasedTarget
                 Track1 = trackCameraScale
                 Track2 = trackCameraDist
             Case Else
+                ' Other buttons drag no slider, not the ones of an earlier drag.
+                Track1 = Nothing
+                Track2 = Nothing
                 Exit Sub
         End Select
         ' Start values are stored so the drag offset is applied to them, not added up move after
