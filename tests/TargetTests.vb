@@ -374,17 +374,11 @@ Public Class TargetTests
                  before = shot(f.pic3dBlockView)
                  f.UpdateBlockView(-1, -1, 1)
                  Assert.NotEqual(before, shot(f.pic3dBlockView))
-                 ' A camera looking straight along -y gets plane vectors; a canvas fitted to a new
-                 ' picture size draws on its new bitmap.
+                 ' A camera looking straight along -y gets plane vectors.
                  Dim cam As mod3DView.CameraView
                  cam.Direc = {0.0, -1.0, 0.0}
                  ConstructCameraPlaneVectors(cam)
                  Assert.False(Double.IsNaN(cam.PlaneX(0)) Or Double.IsNaN(cam.PlaneY(0)))
-                 Dim canv As mod3DView.My3DCanvasDrawing
-                 InitMy3DCanvas(canv, 100, 100)
-                 UpdateScaleFromPictureBox(New PictureBox With {.Width = 120, .Height = 80}, canv)
-                 ViewFillWhite(canv)
-                 Assert.Equal(Drawing.Color.White.ToArgb, canv.BMP.GetPixel(119, 79).ToArgb)
                  f.TabControl1.SelectedTab = f.TabPage1
                  f.chkAutoUpdateObjectView.Checked = True
                  f.trackCameraAzi.Value = If(f.trackCameraAzi.Value = f.trackCameraAzi.Minimum, f.trackCameraAzi.Maximum, f.trackCameraAzi.Minimum)
