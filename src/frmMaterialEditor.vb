@@ -50,7 +50,8 @@ Public Class frmMaterialEditor
     End Sub
 
     Private Sub cmdRemoveElement_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveElement.Click
-        If dgridElements.RowCount > 0 Then
+        ' Rows with no selected cell leave nothing to remove.
+        If dgridElements.SelectedCells.Count > 0 Then
             ' Only the row of the first selected cell is removed, even when cells in several rows
             ' are selected.
             Dim RemoveIndex As Integer = dgridElements.SelectedCells(0).RowIndex

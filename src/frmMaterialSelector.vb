@@ -7,7 +7,7 @@ Public Class frmMaterialSelector
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         'take the currently selected material in the box as SELECTED MATERIAL 
         'against which the face will be assigned
-        If dGridMaterials.RowCount > 0 Then SelectedMaterial = dGridMaterials.SelectedCells(0).RowIndex
+        If dGridMaterials.SelectedCells.Count > 0 Then SelectedMaterial = dGridMaterials.SelectedCells(0).RowIndex
         Me.Close()
     End Sub
 
@@ -18,9 +18,11 @@ Public Class frmMaterialSelector
         If SelectedMaterial < dGridMaterials.Rows.Count Then dGridMaterials.Rows(SelectedMaterial).Cells(1).Selected = True
     End Sub
 
-    Private Sub dGridMaterials_KeyUp(sender As Object, e As KeyEventArgs) Handles dGridMaterials.KeyUp
+    Private Sub dGridMaterials_KeyDown(sender As Object, e As KeyEventArgs) Handles dGridMaterials.KeyDown
+        ' Enter confirms the highlighted material before the grid moves on to the next row.
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
+            cmdOK.PerformClick()
         End If
     End Sub
 End Class

@@ -143,6 +143,7 @@ Public Class TargetTests
         OnUI(Sub()
                  ClearAllMaterials()
                  Dim m = Forms.frmMaterials
+                 Dim removeError As Exception = Nothing
                  ' New material: Si from the periodic table, density, colour.
                  WhenShown(Of frmMaterialEditor)(Sub(ed)
                                                      ed.txtMaterialName.Text = "Silicon"
@@ -153,9 +154,13 @@ Public Class TargetTests
                                                                               p.cmdOK.PerformClick()
                                                                           End Sub)
                                                      ed.cmdAddElement.PerformClick()
+                                                     ' Remove with no cell selected removes nothing.
+                                                     ed.dgridElements.ClearSelection()
+                                                     removeError = Record.Exception(Sub() ed.cmdRemoveElement.PerformClick())
                                                      ed.cmdOK.PerformClick()
                                                  End Sub)
                  m.cmdAddMaterial.PerformClick()
+                 Assert.Null(removeError)
                  ' From the database, then edited into a vacuum.
                  Assert.True(m.MatDBContextMenu.Items.Count > 0)
                  m.MatDBContextMenu.Items(0).PerformClick()
@@ -170,6 +175,14 @@ Public Class TargetTests
                  m.listMaterials.SelectedIndex = 1
                  m.Button4.PerformClick()
                  Assert.Equal({"Gap", "Silicon"}, m.listMaterials.Items.Cast(Of String).ToArray)
+                 ' Enter in the material picker takes the highlighted material, not the one below it.
+                 WhenShown(Of frmMaterialSelector)(Sub(s)
+                                                       Dim k As New KeyEventArgs(Keys.Enter)
+                                                       GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.dGridMaterials, {k})
+                                                       GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.dGridMaterials, {k})
+                                                       If s.DialogResult = DialogResult.None Then s.cmdOK.PerformClick()
+                                                   End Sub)
+                 Assert.Equal(0, GetMaterialFromUser(0))
                  ' Store Silicon to a copy of the database: the old entries stay.
                  Dim db As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & "_MatDB.in")
                  Dim oldDb As String = Settings.MaterialDataBaseFileName
@@ -188,12 +201,26 @@ Public Class TargetTests
                  m.MatDBContextMenu.Items(0).PerformClick()
                  m.listMaterials.SelectedIndex = 2
                  m.cmdDeleteMaterial.PerformClick()
-                 SaveAndOpen()
+                 Dim d = SaveAndOpen()
                  Assert.Equal(2, MatInTargetCounter)
                  Assert.True(MaterialsInTarget(0).IsVacuum)
                  Assert.Equal("Silicon", MaterialsInTarget(1).Name)
                  Assert.Equal(14, MaterialsInTarget(1).Elements(0).Z)
                  Assert.Equal(Drawing.Color.FromArgb(255, 10, 20, 30).ToArgb, MaterialsInTarget(1).MatColor.ToArgb)
+                 ' Under a comma-decimal locale element data and materials are read and written with points.
+                 Dim atoms = MaterialsInTarget(1).DensityAtpCCM
+                 Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                 Try
+                     ReadElementData("elements.dat")
+                     StoreMaterialsToFile(Path.Combine(d, "p_mat.in"), MaterialsInTarget, MatInTargetCounter)
+                     LoadMaterialsFromFile(Path.Combine(d, "p_mat.in"), MaterialsInTarget, MatInTargetCounter)
+                 Finally
+                     Threading.Thread.CurrentThread.CurrentCulture = culture
+                 End Try
+                 Assert.Equal(28.0855, Elements(14).MassAverage, 4)
+                 Assert.Equal(28.0855, MaterialsInTarget(1).Elements(0).Mass, 4)
+                 Assert.Equal(1, MaterialsInTarget(1).DensityAtpCCM / atoms, 6)
              End Sub)
     End Sub
 
