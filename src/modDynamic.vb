@@ -88,6 +88,7 @@ Public MustInherit Class class_dynamic
                 End If
             End If
         Loop
+        mystream.Close()
 
         ' Always 0, because ReturnIonCount is never changed.
         Return ReturnIonCount
@@ -291,7 +292,7 @@ Public MustInherit Class class_dynamic
         ' Fill config values at this place
         SetConfigSetting("dynamic_ion_step", dynamic_ion_step, Project.ConfigFile)          ' Perform dynamic processes after so many ions (each)
         SetConfigSetting("dynamic_store_step", dynamic_store_step, Project.ConfigFile)      ' Store results after so many dynamic steps in the Results directory
-        SetConfigSetting("dynamic_proj_factor", dynamic_proj_factor, Project.ConfigFile)    ' Dynamic projectile factor
+        SetConfigSetting("dynamic_proj_factor", dynamic_proj_factor.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)    ' Dynamic projectile factor, with a decimal point whatever the locale
     End Sub
 
     ''' <summary>

@@ -117,7 +117,7 @@ Public Module modMaterial
                         mtmp = Mid(mline, 1, InStr(mline, "=") - 1)            ' mtmp = tag ("name"==value)
                         mline = Mid(mline, InStr(mline, "=") + 1)               ' mline = value
                         ' At most 30 values are split. A 31st piece would keep the rest of the
-                        ' line.
+                        ' line. Values are read with a decimal point whatever the locale.
                         strArr = Split(mline, ",", 30)      ' possible array min. 1
                         With MatArray(MCounter)
                             Select Case (mtmp)
@@ -144,27 +144,27 @@ Public Module modMaterial
                                     Next
                                 Case "ElementsM"
                                     For i = 0 To .ElementCount - 1
-                                        .Elements(i).Mass = CDbl(strArr(i))
+                                        .Elements(i).Mass = Double.Parse(strArr(i), Globalization.CultureInfo.InvariantCulture)
                                     Next
                                 Case "ElementsConc"
                                     For i = 0 To .ElementCount - 1
-                                        .Elements(i).Fraction = CDbl(strArr(i))
+                                        .Elements(i).Fraction = Double.Parse(strArr(i), Globalization.CultureInfo.InvariantCulture)
                                     Next
                                 Case "ElementsDispEnergy"
                                     For i = 0 To .ElementCount - 1
-                                        .Elements(i).EDisp = CDbl(strArr(i))
+                                        .Elements(i).EDisp = Double.Parse(strArr(i), Globalization.CultureInfo.InvariantCulture)
                                     Next
                                 Case "ElementsLattEnergy"
                                     For i = 0 To .ElementCount - 1
-                                        .Elements(i).ELatt = CDbl(strArr(i))
+                                        .Elements(i).ELatt = Double.Parse(strArr(i), Globalization.CultureInfo.InvariantCulture)
                                     Next
                                 Case "ElementsSurfEnergy"
                                     For i = 0 To .ElementCount - 1
-                                        .Elements(i).ESurf = CDbl(strArr(i))
+                                        .Elements(i).ESurf = Double.Parse(strArr(i), Globalization.CultureInfo.InvariantCulture)
                                     Next
                                 Case "ElementsReplEnergy"
                                     For i = 0 To .ElementCount - 1
-                                        .Elements(i).ERepl = CDbl(strArr(i))
+                                        .Elements(i).ERepl = Double.Parse(strArr(i), Globalization.CultureInfo.InvariantCulture)
                                     Next
                                 Case "Color"
                                     .MatColor = Color.FromArgb(CInt(mline))
@@ -195,6 +195,7 @@ Public Module modMaterial
 ' MatArray and MCounter keep whatever was read before the error.
 ErrHandler_ReadMaterials:
         On Error Resume Next
+        MrFile.Close()
         Call DebugMessage("Cannot read materials from file " & strFileName, True)
         MsgBox("Cannot read material file!", vbCritical)
         Exit Function
@@ -209,6 +210,8 @@ ErrHandler_ReadMaterials:
         Dim j As Integer
         Dim strArr(30) As String
         Dim strOutput As String
+        ' Numbers are written with a decimal point whatever the locale, as loading reads them.
+        Dim Inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
         strOutput = "# This file was generated automatically by the GUI for iradina" & vbCrLf
         For i = 0 To MCounter - 1
             With MatArray(i)
@@ -220,7 +223,7 @@ ErrHandler_ReadMaterials:
                 If .IsVacuum = True Then
                     strOutput = strOutput & "Density=0.0" & vbCrLf
                 Else
-                    strOutput = strOutput & "Density=" & .DensityAtpCCM & vbCrLf
+                    strOutput = strOutput & "Density=" & .DensityAtpCCM.ToString(Inv) & vbCrLf
                 End If
                 ' The colour is written as a signed ARGB integer, the same form that
                 ' Color.FromArgb reads back on loading.
@@ -242,32 +245,32 @@ ErrHandler_ReadMaterials:
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                     strOutput = strOutput & "ElementsM="
                     For j = 0 To .ElementCount - 1
-                        strOutput = strOutput & .Elements(j).Mass & ","
+                        strOutput = strOutput & .Elements(j).Mass.ToString(Inv) & ","
                     Next
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                     strOutput = strOutput & "ElementsConc="
                     For j = 0 To .ElementCount - 1
-                        strOutput = strOutput & .Elements(j).Fraction & ","
+                        strOutput = strOutput & .Elements(j).Fraction.ToString(Inv) & ","
                     Next
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                     strOutput = strOutput & "ElementsDispEnergy="
                     For j = 0 To .ElementCount - 1
-                        strOutput = strOutput & .Elements(j).EDisp & ","
+                        strOutput = strOutput & .Elements(j).EDisp.ToString(Inv) & ","
                     Next
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                     strOutput = strOutput & "ElementsLattEnergy="
                     For j = 0 To .ElementCount - 1
-                        strOutput = strOutput & .Elements(j).ELatt & ","
+                        strOutput = strOutput & .Elements(j).ELatt.ToString(Inv) & ","
                     Next
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                     strOutput = strOutput & "ElementsSurfEnergy="
                     For j = 0 To .ElementCount - 1
-                        strOutput = strOutput & .Elements(j).ESurf & ","
+                        strOutput = strOutput & .Elements(j).ESurf.ToString(Inv) & ","
                     Next
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                     strOutput = strOutput & "ElementsReplEnergy="
                     For j = 0 To .ElementCount - 1
-                        strOutput = strOutput & .Elements(j).ERepl & ","
+                        strOutput = strOutput & .Elements(j).ERepl.ToString(Inv) & ","
                     Next
                     strOutput = Mid(strOutput, 1, Len(strOutput) - 1) & vbCrLf
                 End If
@@ -614,6 +617,12 @@ ErrHandler_WriteMaterials:
     ' Creates the pens for the given material from its color
     ' --------------------------------------------------------------------------------------------
     Sub MaterialCreatePens(ByRef Mat As Material)
+        ' The pens being replaced are released first.
+        If Mat.Pens IsNot Nothing Then
+            For Each OldPen As Pen In Mat.Pens
+                OldPen.Dispose()
+            Next
+        End If
         ReDim Mat.Pens(2)        ' 3 pens: [0] = original color, [1] = light (+48), [2] = dark (-48)
         Mat.Pens(0) = New Pen(Mat.MatColor)            ' store original color in first pen
         Mat.Pens(1) = New Pen(Mat.MatColor)            ' light color = original color + 48 (or 255)

@@ -37,14 +37,16 @@ Module modPSE
                     ' At most 10 fields; any further tabs stay inside the last field.
                     strParsed = Split(strLine, vbTab, 10)
                     ' The first field is the atomic number and indexes Elements, which must
-                    ' already be sized to MaxElement.
-                    c = strParsed(0)
+                    ' already be sized to MaxElement. Val gives 0 for a field that is not a
+                    ' number, so such a line is skipped instead of overwriting the last element.
+                    c = Val(strParsed(0))
                     If ValidZ(c) Then
                         With Elements(c)
                             .Name = strParsed(2)
                             .Symbol = strParsed(1)
-                            .MassAverage = strParsed(6)
-                            .MassMostAbundant = strParsed(5)
+                            ' Val reads the file's decimal points whatever the locale.
+                            .MassAverage = Val(strParsed(6))
+                            .MassMostAbundant = Val(strParsed(5))
                             ' File columns and rows count from 1; grid indices count from 0.
                             .Position.X = Val(strParsed(3)) - 1
                             .Position.Y = Val(strParsed(4)) - 1

@@ -89,6 +89,19 @@ Public Class SimParsTests
             Assert.Equal(CStr(a), r(4))
             Assert.Equal(r(2), r(5))
         Next
+        ' Under a comma-decimal locale the projectile factor is stored with a point.
+        Dim stored = OnUI(Function()
+                              Dim culture = Thread.CurrentThread.CurrentCulture
+                              Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                              Try
+                                  class_dynamic.dynamic_proj_factor = 0.5
+                                  class_dynamic.AcceptDynamicConfigSettings()
+                              Finally
+                                  Thread.CurrentThread.CurrentCulture = culture
+                              End Try
+                              Return GetConfigSetting("dynamic_proj_factor", Project.ConfigFile)
+                          End Function)
+        Assert.Equal("0.5", stored)
         OnUI(Sub() Forms.frmSimPars.chkUseDynamic.Checked = False)
     End Sub
 
@@ -125,6 +138,10 @@ Public Class SimParsTests
                              Return Forms.frmResultLoader.dGridAvailableFiles.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Arraytype").Value)).ToList
                          End Function)
         Assert.Single(types.Where(Function(x) x = "Composition"))
+        ' The element list the run wrote is closed after reading, so it can be written anew.
+        Dim elemFile = Path.Combine(WorkDir, "temp_elementfile.iradina")
+        OnUI(Sub() class_dynamic.GetListOfElementsInTarget(class_dynamic.ListOfElementsInTarget))
+        File.WriteAllText(elemFile, File.ReadAllText(elemFile))
         OnUI(Sub() Forms.frmSimPars.chkUseDynamic.Checked = False)
     End Sub
 
