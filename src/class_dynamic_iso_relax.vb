@@ -86,9 +86,9 @@ Public Class class_dynamic_iso_relax
         ' ReadAdditionalConfigFileSettings uses the same keys, so rename both together.
         Call SetConfigSetting("dynamic_fixed_cell_coords", Dynamic_fixed_cell_coord, Project.ConfigFile)
         Call SetConfigSetting("dynamic_multirelax", Dynamic_multirelax, Project.ConfigFile)
-        Call SetConfigSetting("dynamic_shiftexert_cutoff", Dynamic_cutoff, Project.ConfigFile)
+        Call SetConfigSetting("dynamic_shiftexert_cutoff", Dynamic_cutoff.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)
         Call SetConfigSetting("dynamic_store_intermediate_fields", Dynamic_store_intermediate_fields, Project.ConfigFile)
-        Call SetConfigSetting("dynamic_iso_cell_density_min_stress", Dynamic_iso_cell_density_min_stress, Project.ConfigFile)
+        Call SetConfigSetting("dynamic_iso_cell_density_min_stress", Dynamic_iso_cell_density_min_stress.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)
     End Sub
     Public Overrides Sub ReadAdditionalConfigFileSettings()
         MyBase.ReadAdditionalConfigFileSettings()

@@ -58,7 +58,7 @@ Public Class class_dynamic_threshold_drop
     Public Overrides Sub StoreDynamicConfigSettings()
         MyBase.StoreDynamicConfigSettings()
 
-        Call SetConfigSetting("dynamic_threshold", Threshold_Density, Project.ConfigFile)
+        Call SetConfigSetting("dynamic_threshold", Threshold_Density.ToString(Globalization.CultureInfo.InvariantCulture), Project.ConfigFile)
         Call SetConfigSetting("dynamic_sputtered_only", Dynamic_sputtered_only, Project.ConfigFile)
     End Sub
 

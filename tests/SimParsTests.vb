@@ -89,19 +89,23 @@ Public Class SimParsTests
             Assert.Equal(CStr(a), r(4))
             Assert.Equal(r(2), r(5))
         Next
-        ' Under a comma-decimal locale the projectile factor is stored with a point.
+        ' Under a comma-decimal locale the projectile factor, threshold and stresses are stored with a point.
+        Dim keys = {"dynamic_proj_factor", "dynamic_threshold", "dynamic_shiftexert_cutoff", "dynamic_iso_cell_density_min_stress"}
+        Dim values = {"0.5", "0.5", "12.5", "-0.95"}
         Dim stored = OnUI(Function()
                               Dim culture = Thread.CurrentThread.CurrentCulture
+                              For i = 0 To 3 : SetConfigSetting(keys(i), values(i), Project.ConfigFile) : Next
+                              class_dynamic.ReadAllAdditionalConfigFileSettings()
                               Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                               Try
                                   class_dynamic.dynamic_proj_factor = 0.5
-                                  class_dynamic.AcceptDynamicConfigSettings()
+                                  For Each alg In class_dynamic.ListOfDynamicAlgorithms.Where(Function(x) x IsNot Nothing) : alg.StoreDynamicConfigSettings() : Next
                               Finally
                                   Thread.CurrentThread.CurrentCulture = culture
                               End Try
-                              Return GetConfigSetting("dynamic_proj_factor", Project.ConfigFile)
+                              Return keys.Select(Function(k) GetConfigSetting(k, Project.ConfigFile)).ToArray
                           End Function)
-        Assert.Equal("0.5", stored)
+        Assert.Equal(values, stored)
         OnUI(Sub() Forms.frmSimPars.chkUseDynamic.Checked = False)
     End Sub
 
