@@ -324,6 +324,7 @@ UpdateOutputTextField_Quit:
                 txtIraOutput.BackColor = dlgColor.Color
                 Settings.iraOutputBackColor = dlgColor.Color
             End If
+            dlgColor.Dispose()
         End If
     End Sub
 
