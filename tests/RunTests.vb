@@ -183,8 +183,11 @@ Public Class RunTests
             ' Stop works with only the stand-ins on PATH, as Windows has no "kill" command.
             Dim path0 = Environment.GetEnvironmentVariable("PATH")
             Environment.SetEnvironmentVariable("PATH", Path.Combine(Root, "stubs"))
-            OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
-            Environment.SetEnvironmentVariable("PATH", path0)
+            Try
+                OnUI(Sub() Forms.frmIradinaStatus.cmdStopIradina.PerformClick())
+            Finally
+                Environment.SetEnvironmentVariable("PATH", path0)
+            End Try
             Assert.Matches("^Process killed after simulating \d+ of 20000000 ions.$", OnUI(Function() Forms.frmIradinaStatus.lblStatus.Text))
             Assert.True(SpinWait.SpinUntil(Function() p.HasExited, 5000))
             Assert.False(File.Exists(results))
