@@ -448,7 +448,8 @@ Module modProject
         frmIonBeam.txtIonZ.Text = GetConfigSetting("ionZ", ConfigFile)
         frmIonBeam.lblElementName.Text = PSE_ZtoName(CInt(Val(frmIonBeam.txtIonZ.Text)))
         frmIonBeam.txtIonM.Text = GetConfigSetting("ionM", ConfigFile)
-        frmIonBeam.txtIonEnergy.Text = CStr(1 / 1000 * Val(GetConfigSetting("ionE0", ConfigFile)))
+        ' Written with a point, as Val reads it back on saving.
+        frmIonBeam.txtIonEnergy.Text = (1 / 1000 * Val(GetConfigSetting("ionE0", ConfigFile))).ToString(Globalization.CultureInfo.InvariantCulture)
 
         frmIonBeam.dgridCosines.Rows.Item(0).Cells(1).Value = GetConfigSetting("ion_vx", ConfigFile)
         frmIonBeam.dgridCosines.Rows.Item(1).Cells(1).Value = GetConfigSetting("ion_vy", ConfigFile)

@@ -77,14 +77,22 @@ Public Class TargetTests
                  Raise(f, "txtIonZ_KeyUp", f.txtIonZ, New KeyEventArgs(Keys.Enter))
                  Assert.Equal(PSE_ZtoName(14), f.lblElementName.Text)
                  f.txtIonZ.Text = "14"
-                 f.txtIonEnergy.Text = "250"
+                 f.txtIonEnergy.Text = "250.5"
                  f.cmbIonDistribution.SelectedIndex = 3
                  f.dgridEntry.Rows(1).Cells(1).Value = "5"
                  f.chkMultipleEnergies.Checked = True
                  f.txtMultipleEnergies.Text = "100,200,500"
-                 Dim d = SaveAndOpen()
-                 Assert.Contains("ionE0=250000", File.ReadAllText(Path.Combine(d, "p.irad")))
-                 Assert.Equal("250", f.txtIonEnergy.Text)
+                 ' Opened under a comma-decimal locale, the energy keeps its decimals.
+                 Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                 Dim d As String
+                 Try
+                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                     d = SaveAndOpen()
+                 Finally
+                     Threading.Thread.CurrentThread.CurrentCulture = culture
+                 End Try
+                 Assert.Contains("ionE0=250500", File.ReadAllText(Path.Combine(d, "p.irad")))
+                 Assert.Equal("250.5", f.txtIonEnergy.Text)
                  Assert.Equal("14", f.txtIonZ.Text)
                  Assert.Equal(3, f.cmbIonDistribution.SelectedIndex)
                  Assert.Equal("5", CStr(f.dgridEntry.Rows(1).Cells(1).Value))
