@@ -36,7 +36,7 @@ Public Class TargetTests
     End Sub
 
     ''' <summary>Saves the project as separate files into a new folder and opens it again; returns the folder.</summary>
-    Private Shared Function SaveAndOpen() As String
+    Private Shared Function SaveAndOpen(Optional ByVal commaDecimal As Boolean = False) As String
         Dim d As String = Path.Combine(Path.GetTempPath(), "iraUI-target-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(d)
         Project.FileName = Path.Combine(d, "p.irad")
@@ -46,8 +46,14 @@ Public Class TargetTests
         SetConfigSetting("MaterialsFileName", Path.Combine(d, "p_mat.in"), Project.ConfigFile)
         SetConfigSetting("TargetstructureFileName", Path.Combine(d, "p_struct.in"), Project.ConfigFile)
         TargetStructure.CompositionFileName = Path.Combine(d, "p_compo.in")
-        Assert.True(SaveClick(False))
-        LoadProject(Project)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        If commaDecimal Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.True(SaveClick(False))
+            LoadProject(Project)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Return d
     End Function
 
@@ -83,14 +89,7 @@ Public Class TargetTests
                  f.chkMultipleEnergies.Checked = True
                  f.txtMultipleEnergies.Text = "100,200,500"
                  ' Opened under a comma-decimal locale, the energy keeps its decimals.
-                 Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-                 Dim d As String
-                 Try
-                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-                     d = SaveAndOpen()
-                 Finally
-                     Threading.Thread.CurrentThread.CurrentCulture = culture
-                 End Try
+                 Dim d = SaveAndOpen(commaDecimal:=True)
                  Assert.Contains("ionE0=250500", File.ReadAllText(Path.Combine(d, "p.irad")))
                  Assert.Equal("250.5", f.txtIonEnergy.Text)
                  Assert.Equal("14", f.txtIonZ.Text)
@@ -255,14 +254,7 @@ Public Class TargetTests
                  Assert.Equal(1, TargetStructure.PBC_Z)
                  Assert.NotNull(t.picGridLayout.Image)
                  ' Saved and reopened under a comma-decimal locale.
-                 Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-                 Dim d As String
-                 Try
-                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-                     d = SaveAndOpen()
-                 Finally
-                     Threading.Thread.CurrentThread.CurrentCulture = culture
-                 End Try
+                 Dim d = SaveAndOpen(commaDecimal:=True)
                  Dim s As String = File.ReadAllText(Path.Combine(d, "p_struct.in"))
                  Assert.Contains("cell_count_x=4", s)
                  Assert.Contains("cell_size_x=2.5", s)
