@@ -170,7 +170,8 @@ updateProgressBars_ExitSub:
         oldLen = txtIraOutput.TextLength
 
         Pos = txtIraOutput.SelectionStart
-        If txtIraOutput.Text <> iraOutputText.ToString Then txtIraOutput.Text = iraOutputText.ToString
+        Dim NewText As String = iraOutputText.ToString
+        If txtIraOutput.Text <> NewText Then txtIraOutput.Text = NewText
 
         If chkAutoScroll.Checked Then
             ' Jumps to the end only when text grew, so the view is not reset while output is idle.
