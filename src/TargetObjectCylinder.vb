@@ -88,7 +88,7 @@ Public Class TargetObjectCylinder
         'reads the specific props
         If Len(Properties) > 0 Then
             Dim propstring() As String
-            propstring = Split(Properties, "|")
+            propstring = Split(Properties, PropSep)
 
 
             If propstring.Count < 3 Then

@@ -28,7 +28,7 @@ Public Class TargetObjectSphere
 
         ' Each value is followed by "|", so Split returns a trailing empty element after the
         ' values.
-        strRes += CStr(Radius) + "|"
+        strRes += CStr(Radius) + PropSep
 
         Return strRes
     End Function
@@ -67,10 +67,10 @@ Public Class TargetObjectSphere
         ' the name empty.
         If Len(ObjectName) < 1 Then ObjectName = "New sphere"
 
-        TypeName = GetTypeName(2)
+        TypeName = GetTypeName(TargetObjectTypes.TO_SPHERE)
 
         If Len(Properties) > 0 Then
-            Dim arSphProps() As String = Split(Properties, "|")
+            Dim arSphProps() As String = Split(Properties, PropSep)
             If arSphProps.Count < 1 Then
                 DebugMessage("Error! Sphere object definition contains too few properties! Cannot set them.", True, False)
                 Exit Sub
@@ -154,10 +154,10 @@ Public Class TargetObjectTriPrism
     Public Overrides Function GetMoreProperties() As String
         Dim strRes As String = ""
 
-        strRes += CStr(BaseLength) + "|"
-        strRes += CStr(Alpha) + "|"
-        strRes += CStr(SideLength) + "|"
-        strRes += CStr(Height) + "|"
+        strRes += CStr(BaseLength) + PropSep
+        strRes += CStr(Alpha) + PropSep
+        strRes += CStr(SideLength) + PropSep
+        strRes += CStr(Height) + PropSep
 
         Return strRes
     End Function
@@ -212,10 +212,10 @@ Public Class TargetObjectTriPrism
         If Len(ObjectName) < 1 Then ObjectName = "New triangular prism"
         ObjectType = TargetObjectTypes.TO_TRIPRISM
 
-        TypeName = GetTypeName(3)
+        TypeName = GetTypeName(TargetObjectTypes.TO_TRIPRISM)
 
         If Len(Properties) > 0 Then
-            Dim arProps() As String = Split(Properties, "|")
+            Dim arProps() As String = Split(Properties, PropSep)
             If arProps.Count < 4 Then
                 DebugMessage("Error! Tri_prism object definition contains too few properties! Cannot set them.", True, False)
                 Exit Sub
@@ -277,9 +277,9 @@ Public Class TargetObjectRegularPrism
     Public Overrides Function GetMoreProperties() As String
         Dim strRes As String = ""
 
-        strRes += CStr(DiameterFull) + "|"
-        strRes += CStr(N) + "|"
-        strRes += CStr(Z_Size) + "|"
+        strRes += CStr(DiameterFull) + PropSep
+        strRes += CStr(N) + PropSep
+        strRes += CStr(Z_Size) + PropSep
 
         Return strRes
     End Function
@@ -334,10 +334,10 @@ Public Class TargetObjectRegularPrism
         If Len(ObjectName) < 1 Then ObjectName = "New prism"
         ObjectType = TargetObjectTypes.TO_REGPRISM
 
-        TypeName = GetTypeName(4)
+        TypeName = GetTypeName(TargetObjectTypes.TO_REGPRISM)
 
         If Len(Properties) > 0 Then
-            Dim arProps() As String = Split(Properties, "|")
+            Dim arProps() As String = Split(Properties, PropSep)
             If arProps.Count < 3 Then
                 DebugMessage("Error! Reg_Prism object definition contains too few properties! Cannot set them.", True, False)
                 Exit Sub

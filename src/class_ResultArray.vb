@@ -394,8 +394,9 @@ THEEND:
     End Function
 
     ''' <summary>
-    ''' The return value matches the DataTypes values 0, 1, 2 or 4. It is -1 when the name has no
-    ''' dot or parsing fails. The parsed names come back through the ByRef strings.
+    ''' The return value is DT_Normal, DT_Ion_Paths, DT_Cascades or DT_DynamicComposition. It is
+    ''' -1 when the name has no dot or parsing fails. The parsed names come back through the ByRef
+    ''' strings.
     ''' </summary>
     Public Shared Function DissectFileName(ByVal Filename As String, ByRef typeString As String, ByRef Material As String, ByRef Element As String, ByRef Energy As String, Optional ByVal ExternalProject As Boolean = False) As Integer
         On Error GoTo HATTAKATT
@@ -416,7 +417,7 @@ THEEND:
         Dim ext As String = SplitResult(SplitResult.Count - 1)
         Dim head As String = SplitResult(SplitResult.Count - 2)
         tmpmat = ""
-        DataType = 0
+        DataType = DataTypes.DT_Normal
         If Not ExternalProject Then
             If Project.EnergiesCount <= 1 Then
                 ' For a local project with at most one energy, the energy comes from ionE0 divided
@@ -445,12 +446,12 @@ THEEND:
             Case "ionpaths"
                 typeString = "Paths"
                 Material = ""
-                DataType = 1
+                DataType = DataTypes.DT_Ion_Paths
             Case "cascades"
                 typeString = "Recoil cascade"
                 Element = "recoils"
                 Material = ""
-                DataType = 2
+                DataType = DataTypes.DT_Cascades
             Case Else
                 ' Element-resolved names need at least six dot-separated parts. The material key
                 ' is the sixth part from the end. The material index is read from the fourth
@@ -476,7 +477,7 @@ THEEND:
             typeString = "Composition"
             Material = "all"
             Element = "all"
-            DataType = 4
+            DataType = DataTypes.DT_DynamicComposition
         End If
         ' tmpmat is set only by the "sum" and element branches, so this refines the type name for
         ' those files alone.
@@ -499,12 +500,12 @@ THEEND:
                 typeString = "Paths"
                 Element = "ions"
                 Material = ""
-                DataType = 1
+                DataType = DataTypes.DT_Ion_Paths
             Case "cascades"
                 typeString = "Recoil cascade"
                 Element = "recoils"
                 Material = ""
-                DataType = 2
+                DataType = DataTypes.DT_Cascades
         End Select
 
         head = SplitResult(0)
@@ -532,13 +533,12 @@ THEEND:
 HATTAKATT:
         Return -1
     End Function
-    Public Shared Function GetArrayTypeByName(ByVal strName As String, Optional ByVal DefaultType As Integer = DataTypes.DT_Normal) As Integer
+    Public Shared Function GetArrayTypeByName(ByVal strName As String, Optional ByVal DefaultType As Integer = ArrayTypes.AT_IONS) As Integer
         GetArrayTypeByName = DefaultType
-        ' Only the first three letters count, in any case. "ion" gives DT_Normal, whose value 0
-        ' equals AT_IONS. Unmatched names get DefaultType.
+        ' Only the first three letters count, in any case. Unmatched names get DefaultType.
         Select Case LCase(Mid(strName, 1, 3))
             Case "ion"
-                GetArrayTypeByName = DataTypes.DT_Normal
+                GetArrayTypeByName = ArrayTypes.AT_IONS
             Case "int"
                 GetArrayTypeByName = ArrayTypes.AT_INTERSTITIALS
             Case "vac"
@@ -613,7 +613,7 @@ HATTAKATT:
         On Error Resume Next
         Dim tmpLine As class_ResultArray_LineProfile
         Dim TmpStart, TmpEnd As PointF
-        tmpLine = AddNewResultArray(3)
+        tmpLine = AddNewResultArray(DataTypes.DT_LineProfile)
         tmpLine.FromOtherProject = False
         tmpLine.DataType = DataTypes.DT_LineProfile
 
@@ -679,7 +679,7 @@ HATTAKATT:
         If IsNothing(Arr2) Then Return
         ' The result is registered as normal data without reading a file. Each operand must have
         ' at least Result.ArrayCount elements.
-        Dim Result As class_ResultArray_NormalData = CreateAndLoadNewResultArray("", 0, False, , , "Calculated", , True)
+        Dim Result As class_ResultArray_NormalData = CreateAndLoadNewResultArray("", DataTypes.DT_Normal, False, , , "Calculated", , True)
 
         Result.ArrayType = ArrayTypes.AT_CALCULATED
 
@@ -746,7 +746,7 @@ HATTAKATT:
             End With
 
             ' Only the first energy's type is checked. Non-standard data returns -2.
-            If .ListOfTypes(Indices(0)) <> 0 Then
+            If .ListOfTypes(Indices(0)) <> DataTypes.DT_Normal Then
                 DebugMessage("Adding arrays for different energies only works for standard data!", True, False)
                 Return -2
             End If

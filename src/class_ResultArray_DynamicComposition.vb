@@ -43,7 +43,7 @@ Public Class class_ResultArray_DynamicComposition
         SelectedCompositionFluence = (SelectedCompositionStep - 1) * class_dynamic.FluencePerStep
         Me.CreateArrayName() 'Update name of result array.
         Me.MyWindow.Text = Me.ArrayName 'Update title of result display window.
-        Me.LoadArray(FileName, 4, False, 1, True)
+        Me.LoadArray(FileName, DataTypes.DT_DynamicComposition, False, 1, True)
         ' This runs after LoadArray and overwrites DataArray with values chosen by ArrayType,
         ' because KeepOldData is False here.
         Me.LoadNormalDataFile(FileName) 'Use specialized routine to load data.
@@ -115,13 +115,13 @@ Public Class class_ResultArray_DynamicComposition
                 strSplit = Split(str, vbTab, 20)
             End If
             Select Case Me.ArrayType
-                Case 9
-                    ' Type 9 is column 2 multiplied by the selected element's column, which
-                    ' starts at column 3.
+                Case ArrayTypes.AT_SINGLE_COLUMN
+                    ' AT_SINGLE_COLUMN is column 2 multiplied by the selected element's column,
+                    ' which starts at column 3.
                     ElementDensity = Val(strSplit(2)) * Val(strSplit(3 + SelectedElementIndex))
-                Case 10
+                Case ArrayTypes.AT_MULTICOMPOSITION
                     ElementDensity = Val(strSplit(2))
-                    ' In type 10, DataArray keeps the column 2 value and only the three RGB
+                    ' In AT_MULTICOMPOSITION, DataArray keeps the column 2 value and only the three RGB
                     ' products go into DataArrayVec.
                     RGBDensity(0) = ElementDensity * Val(strSplit(3 + ElementsRGB(0)))
                     RGBDensity(1) = ElementDensity * Val(strSplit(3 + ElementsRGB(1)))
@@ -137,7 +137,7 @@ Public Class class_ResultArray_DynamicComposition
             End If
             If DataArray(i) > MaximumValue Then MaximumValue = DataArray(i)
             If DataArray(i) < MinimumValue Then MinimumValue = DataArray(i)
-            If Me.ArrayType = 10 Then
+            If Me.ArrayType = ArrayTypes.AT_MULTICOMPOSITION Then
                 For j = 0 To 2
                     ' Vector components are always replaced, even when KeepOldData is set.
                     DataArrayVec(j, i) = AddingFactor * RGBDensity(j)
@@ -182,8 +182,9 @@ Failed:
         strInfo = "X: " & p(0).ToString("g4") & " nm"
         strInfo &= vbNewLine & "Y: " & p(1).ToString("g4") & " nm"
         strInfo &= vbNewLine & "Z: " & p(2).ToString("g4") & " nm"
-        ' Only types 8 and 9 show a value line. Type 10 shows coordinates only.
-        If Me.ArrayType = 8 Or Me.ArrayType = 9 Then
+        ' Only AT_DENSITY and AT_SINGLE_COLUMN show a value line. AT_MULTICOMPOSITION shows
+        ' coordinates only.
+        If Me.ArrayType = ArrayTypes.AT_DENSITY Or Me.ArrayType = ArrayTypes.AT_SINGLE_COLUMN Then
             strInfo = strInfo & vbNewLine & "Value 1/cm³:" & vbNewLine & tmpvalue.ToString("g4")
         End If
         ' On error, strTarget is left unchanged.
@@ -198,8 +199,8 @@ Failed:
     ''' <returns>0.</returns>
     Public Overrides Function CreateArrayName()
         Dim Fluence As String = Me.SelectedCompositionFluence.ToString("g3") & " ions/cm^2"
-        If Me.ArrayType = 9 Then
-            ' Type 9 names the selected element, which needs the target's element list.
+        If Me.ArrayType = ArrayTypes.AT_SINGLE_COLUMN Then
+            ' AT_SINGLE_COLUMN names the selected element, which needs the target's element list.
             If IsNothing(class_dynamic.ListOfElementsInTarget) Then
                 ArrayName = "error"
             Else
@@ -220,7 +221,7 @@ Failed:
     ''' <param name="InitString">Passed on to the base class.</param>
     Public Overrides Sub InitStuff(Optional ByVal InitString As String = "")
         MyBase.InitStuff(InitString)
-        Me.ArrayType = 8
+        Me.ArrayType = ArrayTypes.AT_DENSITY
         Me.CompositionStepCount = GetMaxDynamicStep()
         Me.SelectedCompositionStep = GetStepFromFileName(Me.FileName)
         Me.SelectedCompositionFluence = (Me.SelectedCompositionStep - 1) * class_dynamic.FluencePerStep
@@ -278,14 +279,14 @@ Failed:
     Private Sub HandleClicksOnDataSelectContextMenu(ByVal Sender As Object, ByVal e As EventArgs)
         If Object.ReferenceEquals(Sender, Me.CM_Element_MenuStrips(0)) Then
             Me.VectorData = False
-            Me.ArrayType = 8
+            Me.ArrayType = ArrayTypes.AT_DENSITY
             ElementName = "all"
         ElseIf Object.ReferenceEquals(Sender, Me.CM_Element_MenuStrips(1)) Then
             Me.VectorData = True
-            Me.ArrayType = 10
+            Me.ArrayType = ArrayTypes.AT_MULTICOMPOSITION
         Else
             Me.VectorData = False
-            Me.ArrayType = 9
+            Me.ArrayType = ArrayTypes.AT_SINGLE_COLUMN
             For i As Integer = 2 To CM_Element_MenuStrips.Count - 1
                 If Object.ReferenceEquals(Sender, Me.CM_Element_MenuStrips(i)) Then
                     Me.SelectedElementIndex = i - 2

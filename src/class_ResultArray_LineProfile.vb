@@ -87,7 +87,7 @@ Public Class class_ResultArray_LineProfile
         MyWindow.ArrayMathToolStripMenuItem.Visible = False
         MyWindow.ReloadDataFromFileToolStripMenuItem.Visible = False
 
-        ArrayType = 12 'line profile
+        ArrayType = ArrayTypes.AT_LINE_PROFILE 'line profile
     End Sub
 
     Public Overrides Function DisplayPlane()
@@ -255,7 +255,7 @@ err_Renamed:
         Dim ArrayNames() As String
         Dim loopcount As Integer
 
-        ArrayNames = class_ResultArray.GetArrayList(0)
+        ArrayNames = class_ResultArray.GetArrayList(DataTypes.DT_Normal)
         For loopcount = 0 To ArrayNames.Count - 1
             MyWindow.AddLineDataToolStripMenuItem.DropDownItems.Add(ArrayNames(loopcount))
             ' Clear dropped the old items, so handlers are attached to each new item. The click

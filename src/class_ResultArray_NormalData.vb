@@ -64,11 +64,11 @@ Public Class class_ResultArray_NormalData
         End If
 
         Select Case DataTypeNumber
-            Case 0 '"Normal data array"
+            Case DataTypes.DT_Normal '"Normal data array"
                 If LoadNormalDataFile(strFileName, KeepOldData, AddingFactor) = 0 Then ResultsAreLoaded = True
             ' Both types are read the same way. LoadNormalDataFile fills only DataArray, never
             ' DataArrayVec.
-            Case 4 '"3D vector data"
+            Case DataTypes.DT_DynamicComposition '"3D vector data"
                 If LoadNormalDataFile(strFileName, KeepOldData, AddingFactor) = 0 Then ResultsAreLoaded = True
             Case Else
                 DebugMessage("Unknown data type. Cannot load file.", True, False) 'a file has been opened but is of wrong format. Not sure if we can trust the whole project then.
@@ -169,13 +169,13 @@ LoadErr:
             ' 2 = XY slice stepping through Z, 1 = XZ through Y, 0 = YZ through X. The slider
             ' range is the cell count of the stepped axis.
             Select Case SelectedPlane
-                Case 2
+                Case PlaneNames.XY
                     .radXY.Checked = True
                     .trackPlaneSelect.Maximum = Cell_Count(2) - 1
-                Case 1
+                Case PlaneNames.XZ
                     .radXZ.Checked = True
                     .trackPlaneSelect.Maximum = Cell_Count(1) - 1
-                Case 0
+                Case PlaneNames.YZ
                     .radYZ.Checked = True
                     .trackPlaneSelect.Maximum = Cell_Count(0) - 1
             End Select
@@ -269,15 +269,15 @@ LoadErr:
         'Select plane to display
         'find out loop variables
         Select Case SelectedPlane
-            Case 0
+            Case PlaneNames.YZ
                 plane_direction = 0
                 X1 = 1
                 Y1 = 2
-            Case 1
+            Case PlaneNames.XZ
                 plane_direction = 1
                 X1 = 0
                 Y1 = 2
-            Case 2
+            Case PlaneNames.XY
                 plane_direction = 2
                 X1 = 0
                 Y1 = 1
@@ -303,11 +303,11 @@ LoadErr:
                 tempPos.X = Cell_Size(X1) * index_x
 
                 Select Case SelectedPlane
-                    Case 0
+                    Case PlaneNames.YZ
                         index_offset = XYZ_to_Index(SelectedThirdIndex, index_x, index_y)
-                    Case 1
+                    Case PlaneNames.XZ
                         index_offset = XYZ_to_Index(index_x, SelectedThirdIndex, index_y)
-                    Case 2
+                    Case PlaneNames.XY
                         index_offset = XYZ_to_Index(index_x, index_y, SelectedThirdIndex)
                 End Select
 
@@ -399,7 +399,7 @@ Catch_DrawErr:
             End If
 
             Select Case SelectedPlane
-                Case 0
+                Case PlaneNames.YZ
                     If SelectedThirdIndex >= Cell_Count(0) Then Return -1
                     ' Points are placed at cell centres, (i + 0.5)*Width/count. Each segment joins
                     ' cell i to i + 1, so the loop ends at count - 2.
@@ -422,7 +422,7 @@ Catch_DrawErr:
                         End If
                         ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Ypos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Ypos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
                     Next
-                Case 1
+                Case PlaneNames.XZ
                     If SelectedThirdIndex >= Cell_Count(1) Then Return -1
                     Dim ThirdIndexScaleFactor As Double = .Width / CDbl(Cell_Count(0))
 
@@ -438,7 +438,7 @@ Catch_DrawErr:
                         End If
                         ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Xpos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Xpos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
                     Next
-                Case 2
+                Case PlaneNames.XY
                     If SelectedThirdIndex >= Cell_Count(2) Then Return -1
 
                     Dim ThirdIndexScaleFactor As Double = .Width / CDbl(Cell_Count(0))
@@ -478,7 +478,7 @@ Catch_ProfileDisplayErr:
         On Error GoTo Catch_ExportToASCFile
 
         Select Case SelectedPlane
-            Case 0
+            Case PlaneNames.YZ
                 If SelectedThirdIndex >= Cell_Count(0) Then Return -1
                 Xcount = Cell_Count(2) - 1
                 Ycount = Cell_Count(1) - 1
@@ -490,7 +490,7 @@ Catch_ProfileDisplayErr:
                         TextToExport &= Yindex & vbTab & XIndex & vbTab & DataArray(XYZ_to_Index(SelectedThirdIndex, Yindex, XIndex)) & vbCrLf
                     Next
                 Next
-            Case 1
+            Case PlaneNames.XZ
                 If SelectedThirdIndex >= Cell_Count(1) Then Return -1
                 Xcount = Cell_Count(2) - 1
                 Ycount = Cell_Count(0) - 1
@@ -499,7 +499,7 @@ Catch_ProfileDisplayErr:
                         TextToExport &= Yindex & vbTab & XIndex & vbTab & DataArray(XYZ_to_Index(Yindex, SelectedThirdIndex, XIndex)) & vbCrLf
                     Next
                 Next
-            Case 2
+            Case PlaneNames.XY
                 If SelectedThirdIndex >= Cell_Count(2) Then Return -1
                 Xcount = Cell_Count(1) - 1
                 Ycount = Cell_Count(0) - 1
@@ -527,7 +527,7 @@ Catch_ExportToASCFile:
         Dim tempText As String = ""
         Dim XIndex, tempOffset As Integer
         Select Case SelectedPlane
-            Case 0
+            Case PlaneNames.YZ
                 If SelectedThirdIndex >= Cell_Count(0) Then Return -1
                 tempOffset = SelectedLine
                 For XIndex = 0 To Cell_Count(1) - 1
@@ -535,13 +535,13 @@ Catch_ExportToASCFile:
                     ' SelectedLine.
                     tempText &= DataArray(XYZ_to_Index(SelectedThirdIndex, XIndex, tempOffset)) & vbCrLf
                 Next
-            Case 1
+            Case PlaneNames.XZ
                 If SelectedThirdIndex >= Cell_Count(1) Then Return -1
                 tempOffset = SelectedLine
                 For XIndex = 0 To Cell_Count(0) - 1
                     tempText &= DataArray(XYZ_to_Index(XIndex, SelectedThirdIndex, tempOffset)) & vbCrLf
                 Next
-            Case 2
+            Case PlaneNames.XY
                 If SelectedThirdIndex >= Cell_Count(2) Then Return -1
                 tempOffset = SelectedLine
                 For XIndex = 0 To Cell_Count(0) - 1
@@ -599,11 +599,11 @@ Catch_ExportToASCFile:
         If Source.Y < 0 Then Exit Function
 
         Select Case SelectedPlane
-            Case 0  'yz
+            Case PlaneNames.YZ  'yz
                 X1 = 1 : Y1 = 2 : Z1 = 0
-            Case 1  'xz
+            Case PlaneNames.XZ  'xz
                 X1 = 0 : Y1 = 2 : Z1 = 1
-            Case 2  'xy
+            Case PlaneNames.XY  'xy
                 X1 = 0 : Y1 = 1 : Z1 = 2
         End Select
 
@@ -625,11 +625,11 @@ Catch_ExportToASCFile:
 
         If ReturnDataVal Then
             Select Case SelectedPlane
-                Case 0  'yz
+                Case PlaneNames.YZ  'yz
                     Return_Value = DataArray(XYZ_to_Index(SelectedThirdIndex, X1index, Y1index))
-                Case 1  'xz
+                Case PlaneNames.XZ  'xz
                     Return_Value = DataArray(XYZ_to_Index(X1index, SelectedThirdIndex, Y1index))
-                Case 2  'xy
+                Case PlaneNames.XY  'xy
                     Return_Value = DataArray(XYZ_to_Index(X1index, Y1index, SelectedThirdIndex))
             End Select
         End If

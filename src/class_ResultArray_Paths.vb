@@ -34,7 +34,7 @@ Public Class class_ResultArray_Paths
         MyWindow.ExportDataToolStripMenuItem.Visible = False
         MyWindow.ReloadDataFromFileToolStripMenuItem.Visible = False
 
-        ArrayType = 11
+        ArrayType = ArrayTypes.AT_PATHS
     End Sub
 
     Public Overrides Function DisplayPlane()

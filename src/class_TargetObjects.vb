@@ -47,7 +47,7 @@ Public MustInherit Class class_TargetObjects
     Public Shared TargetListPointer As Integer
 
     ''' <summary>
-    ''' The constructors split on a literal "|", so this must stay the same character.
+    ''' Separates the fields of a saved object line; the constructors split on it.
     ''' </summary>
     Public Const PropSep As String = "|"
 
@@ -87,9 +87,9 @@ Public Function ChangeProperties(ByVal dgrid As DataGridView)
         Center_Z = .Rows(5).Cells(1).Value
         ' The grid shows degrees but the field stores radians, e.g. 90 becomes about 1.5708. Val
         ' reads only the leading number, so text gives 0.
-        Phi = Math.PI / 180 * Val(.Rows(6).Cells(1).Value)
-        Theta = Math.PI / 180 * Val(.Rows(7).Cells(1).Value)
-        Psi = Math.PI / 180 * Val(.Rows(8).Cells(1).Value)
+        Phi = cDeg2rad * Val(.Rows(6).Cells(1).Value)
+        Theta = cDeg2rad * Val(.Rows(7).Cells(1).Value)
+        Psi = cDeg2rad * Val(.Rows(8).Cells(1).Value)
     End With
 
     ' Subclasses read their rows counted from the end of the grid, so their rows must be the last
@@ -309,7 +309,7 @@ Public Sub New(ByRef Properties As String)
 
     If Len(Properties) > 0 Then
         Dim propstring() As String
-        propstring = Split(Properties, "|")
+        propstring = Split(Properties, PropSep)
 
 
         If propstring.Count < 11 Then
@@ -410,15 +410,15 @@ End Sub
 ''' </summary>
 Public Shared Function GetTypeName(ByVal TypeNumber As Integer) As String
     Select Case TypeNumber
-        Case 0
+        Case TargetObjectTypes.TO_BLOCK
             Return "Block"
-        Case 1
+        Case TargetObjectTypes.TO_CYLINDER
             Return "Cylinder"
-        Case 2
+        Case TargetObjectTypes.TO_SPHERE
             Return "Sphere"
-        Case 3
+        Case TargetObjectTypes.TO_TRIPRISM
             Return "Triangular_Prism"
-        Case 4
+        Case TargetObjectTypes.TO_REGPRISM
             Return "Regular_Prism"
         Case Else
             Return "undefined"

@@ -3,7 +3,7 @@ Public Class class_spec_geom_NANOPARTICLE
     Public Sub New()
         MyBase.New()
         Extension = "np"
-        MyGeomIndex = 2
+        MyGeomIndex = SpecialGeometries.Nanoparticle
         HeadLabel.Text = "Nanoparticle properties:"
         ControlTabPage.Text = "Nanoparticle"
         NoteField.Text = "Notes: none"

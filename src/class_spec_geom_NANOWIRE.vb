@@ -3,7 +3,7 @@ Public Class class_spec_geom_NANOWIRE
     Public Sub New()
         MyBase.New()
         Extension = "nw"
-        MyGeomIndex = 1
+        MyGeomIndex = SpecialGeometries.Nanowire
         HeadLabel.Text = "Nanowire properties:"
         ControlTabPage.Text = "Nanowire"
         NoteField.Text = "Notes: " & vbNewLine & _

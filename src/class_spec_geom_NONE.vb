@@ -7,7 +7,7 @@ Public Class class_spec_geom_NONE
     Public Sub New()
         MyBase.New()
         Extension = ""
-        MyGeomIndex = 0
+        MyGeomIndex = SpecialGeometries.Standard
         HeadLabel.Text = "--"
         ControlTabPage.Text = "--"
         frmTargetStructure.tabGeometries.TabPages.Remove(ControlTabPage)

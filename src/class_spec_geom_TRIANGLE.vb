@@ -9,7 +9,7 @@ Public Class class_spec_geom_TRIANGLE
 
     Public Sub New()
         Extension = "tr"
-        MyGeomIndex = 3 ' important to know our index
+        MyGeomIndex = SpecialGeometries.TriangleFilter ' important to know our index
         HeadLabel.Text = "Triangular filter:"
         ControlTabPage.Text = "Triangle Filter"
         NoteField.Text = "Notes:" & vbCrLf & _

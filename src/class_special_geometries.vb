@@ -41,23 +41,23 @@ Public MustInherit Class class_special_geometries
         ' directory.
         Dim strfile As String = Settings.iradinaWorkingDirectory & "\iradina_"
 
-        SelectedGeometry = 0
-        SpecialGeometryExists(0) = True
-        SpecialGeometryObject(0) = New class_spec_geom_NONE()
-        SpecialGeometryExists(0) = True
-        TheSpecialGeometry = SpecialGeometryObject(0)
+        SelectedGeometry = SpecialGeometries.Standard
+        SpecialGeometryExists(SpecialGeometries.Standard) = True
+        SpecialGeometryObject(SpecialGeometries.Standard) = New class_spec_geom_NONE()
+        SpecialGeometryExists(SpecialGeometries.Standard) = True
+        TheSpecialGeometry = SpecialGeometryObject(SpecialGeometries.Standard)
 
         If My.Computer.FileSystem.FileExists(strfile & "nw.exe") = True Then
-            SpecialGeometryObject(1) = New class_spec_geom_NANOWIRE()
-            SpecialGeometryExists(1) = True
+            SpecialGeometryObject(SpecialGeometries.Nanowire) = New class_spec_geom_NANOWIRE()
+            SpecialGeometryExists(SpecialGeometries.Nanowire) = True
         End If
         If My.Computer.FileSystem.FileExists(strfile & "np.exe") = True Then
-            SpecialGeometryObject(2) = New class_spec_geom_NANOPARTICLE()
-            SpecialGeometryExists(2) = True
+            SpecialGeometryObject(SpecialGeometries.Nanoparticle) = New class_spec_geom_NANOPARTICLE()
+            SpecialGeometryExists(SpecialGeometries.Nanoparticle) = True
         End If
         If My.Computer.FileSystem.FileExists(strfile & "tr.exe") = True Then
-            SpecialGeometryObject(3) = New class_spec_geom_TRIANGLE()
-            SpecialGeometryExists(3) = True
+            SpecialGeometryObject(SpecialGeometries.TriangleFilter) = New class_spec_geom_TRIANGLE()
+            SpecialGeometryExists(SpecialGeometries.TriangleFilter) = True
         End If
 
     End Sub
@@ -85,21 +85,21 @@ Public MustInherit Class class_special_geometries
         Dim strExt As String = LCase(strExtension)
 
         If strExt = "" Then
-            SpecialGeometryObject(0).SelectAndActivateMe()
+            SpecialGeometryObject(SpecialGeometries.Standard).SelectAndActivateMe()
             retvalue = 0
         ElseIf strExt = "nw" Then
-            If SpecialGeometryExists(1) = True Then
-                SpecialGeometryObject(1).SelectAndActivateMe()
+            If SpecialGeometryExists(SpecialGeometries.Nanowire) = True Then
+                SpecialGeometryObject(SpecialGeometries.Nanowire).SelectAndActivateMe()
                 retvalue = 0
             End If
         ElseIf strExt = "np" Then
-            If SpecialGeometryExists(2) = True Then
-                SpecialGeometryObject(2).SelectAndActivateMe()
+            If SpecialGeometryExists(SpecialGeometries.Nanoparticle) = True Then
+                SpecialGeometryObject(SpecialGeometries.Nanoparticle).SelectAndActivateMe()
                 retvalue = 0
             End If
         ElseIf strExt = "tr" Then
-            If SpecialGeometryExists(3) = True Then
-                SpecialGeometryObject(3).SelectAndActivateMe()
+            If SpecialGeometryExists(SpecialGeometries.TriangleFilter) = True Then
+                SpecialGeometryObject(SpecialGeometries.TriangleFilter).SelectAndActivateMe()
                 retvalue = 0
             End If
         End If
@@ -153,7 +153,7 @@ Public MustInherit Class class_special_geometries
         ' settings.
         SelectedGeometry = MyGeomIndex
         TheSpecialGeometry = Me
-        If MyGeomIndex = 0 Then
+        If MyGeomIndex = SpecialGeometries.Standard Then
             TargetStructure.SpecialGeometry = False
         Else
             TargetStructure.SpecialGeometry = True
@@ -167,7 +167,7 @@ Public MustInherit Class class_special_geometries
         SelectedGeometry = MyGeomIndex
         TheSpecialGeometry = Me
         frmTargetStructure.tabGeometries.SelectTab(ControlTabPage)
-        If MyGeomIndex = 0 Then
+        If MyGeomIndex = SpecialGeometries.Standard Then
             TargetStructure.SpecialGeometry = False
         Else
             TargetStructure.SpecialGeometry = True

@@ -17,8 +17,8 @@ Public Class frmIonBeam
     End Sub
 
     Private Sub txtIonZ_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIonZ.KeyUp
-        ' Key code 13 is Enter, so Z is applied only when the user confirms it.
-        If e.KeyCode = 13 Then
+        ' Z is applied only when the user confirms it with Enter.
+        If e.KeyCode = Keys.Enter Then
             Dim Z As Integer
             Z = Val(txtIonZ.Text)
 
@@ -130,9 +130,9 @@ Public Class frmIonBeam
         Dim i As Double
         Dim j As Double
         Dim k As Double
-        i = Math.Sin(Math.PI / 180 * Val(txtPolarAngle.Text)) * Math.Cos(Math.PI / 180 * Val(txtAzimutalAngle.Text))
-        j = Math.Sin(Math.PI / 180 * Val(txtPolarAngle.Text)) * Math.Sin(Math.PI / 180 * Val(txtAzimutalAngle.Text))
-        k = Math.Cos(Math.PI / 180 * Val(txtPolarAngle.Text))
+        i = Math.Sin(cDeg2rad * Val(txtPolarAngle.Text)) * Math.Cos(cDeg2rad * Val(txtAzimutalAngle.Text))
+        j = Math.Sin(cDeg2rad * Val(txtPolarAngle.Text)) * Math.Sin(cDeg2rad * Val(txtAzimutalAngle.Text))
+        k = Math.Cos(cDeg2rad * Val(txtPolarAngle.Text))
 
 
         With dgridCosines

@@ -236,13 +236,13 @@ UpdateOutputTextField_Quit:
     End Sub
 
     ''' <summary>
-    ''' Any value other than 0 or 1 leaves the image unchanged.
+    ''' Any value other than Coffee or Tea leaves the image unchanged.
     ''' </summary>
-    Sub ShowDrink(ByVal i As Integer)
-        Select Case i
-            Case 0
+    Sub ShowDrink(ByVal Drink As Integer)
+        Select Case Drink
+            Case Drinks.Coffee
                 Me.PictureBoxDrink.Image = My.Resources.Kaffeetasse
-            Case 1
+            Case Drinks.Tea
                 Me.PictureBoxDrink.Image = My.Resources.Teetasse
         End Select
     End Sub

@@ -12,10 +12,10 @@ Public Class frmObjectBasedTarget
         radSingleCell.Checked = True
 
         ' The key list in this tip must match the cases handled in lstObjectList_KeyUp.
-        ToolTipText.SetToolTip(Me.lstObjectList, "The selected object can be moved" & Chr(13) & Chr(10) & "by pressing the following keys:" & Chr(13) & Chr(10) & _
-                               "x y z: translation" & Chr(13) & Chr(10) & _
-                               "a b c: rotation" & Chr(13) & Chr(10) & _
-                               "Shift key reverses direction." & Chr(13) & Chr(10) & "u: up" & Chr(13) & Chr(10) & "d: down")
+        ToolTipText.SetToolTip(Me.lstObjectList, "The selected object can be moved" & vbCrLf & "by pressing the following keys:" & vbCrLf & _
+                               "x y z: translation" & vbCrLf & _
+                               "a b c: rotation" & vbCrLf & _
+                               "Shift key reverses direction." & vbCrLf & "u: up" & vbCrLf & "d: down")
 
     End Sub
     ''' <summary>

@@ -170,9 +170,7 @@ Public Class frmResultDisplayToolBox
         ' CheckedChanged fires for the button being cleared as well as the one being set. Testing
         ' Checked means only the newly selected plane is applied, once.
         If radXY.Checked Then
-            ' The plane codes 2, 1 and 0 for X-Y, X-Z and Y-Z must match what SelectedPlane
-            ' expects.
-            ResultArrayPointer.SelectedPlane = 2
+            ResultArrayPointer.SelectedPlane = class_ResultArray.PlaneNames.XY
             ResultArrayPointer.DisplayDataInToolBox(True)
             ResultArrayPointer.DoAutoRedraw()
         End If
@@ -183,7 +181,7 @@ Public Class frmResultDisplayToolBox
             Exit Sub
         End If
         If radXZ.Checked Then
-            ResultArrayPointer.SelectedPlane = 1
+            ResultArrayPointer.SelectedPlane = class_ResultArray.PlaneNames.XZ
             ResultArrayPointer.DisplayDataInToolBox(True)
             ResultArrayPointer.DoAutoRedraw()
         End If
@@ -194,7 +192,7 @@ Public Class frmResultDisplayToolBox
             Exit Sub
         End If
         If radYZ.Checked Then
-            ResultArrayPointer.SelectedPlane = 0
+            ResultArrayPointer.SelectedPlane = class_ResultArray.PlaneNames.YZ
             ResultArrayPointer.DisplayDataInToolBox(True)
             ResultArrayPointer.DoAutoRedraw()
         End If

@@ -132,7 +132,7 @@ Handle:
     Public Sub UpdateArrayLists()
         Dim list() As String
         Dim i As Integer
-        list = class_ResultArray.GetArrayList(0)
+        list = class_ResultArray.GetArrayList(class_ResultArray.DataTypes.DT_Normal)
         cmbArrayA.Items.Clear()
         cmbArrayB.Items.Clear()
         For i = 0 To list.Count - 1

@@ -146,7 +146,7 @@ Public MustInherit Class class_dynamic
         DynamicAlgorithmDescriptions(Dynamic_Algorithms.DYNAL_iso_relax) = "Update of composition and densities, relax cell densities by isotropic relaxation and cell redistribution"
 
         ' Create list of objects
-        SelectedAlgorithm = 0
+        SelectedAlgorithm = Dynamic_Algorithms.DYNAL_none
 
         ' Each New runs the base constructor, which resets dynamic_ion_step, dynamic_store_step
         ' and dynamic_proj_factor to 100, 1 and 1.

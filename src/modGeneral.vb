@@ -323,7 +323,7 @@ Module modGeneral
     Public Sub UpdateInfoDialog()
         ' shows the actual version numbers from program
         With frmInfo
-            .lblVersion.Text = "This is iraUI." & vbCrLf & "(c) by J. Doe 2023" & vbCrLf & "Institute for Solid State Physics, Example University" & vbCrLf & vbCrLf & "Version: " & GUI_Version & ", Aug 10th, 2023" & vbCrLf & vbCrLf & vbCrLf
+            .lblVersion.Text = "This is iraUI." & vbCrLf & "(c) by J. Doe 2023" & vbCrLf & "Institute for Solid State Physics, Example University" & vbCrLf & vbCrLf & "Version: " & GUI_Version & ", " & GUI_VersionDate & vbCrLf & vbCrLf & vbCrLf
         End With
     End Sub
 

@@ -323,7 +323,7 @@ ErrHandler_WriteMaterials:
         ' Divides by Avogadro's number and multiplies by the fraction-weighted mean mass. Example:
         ' pure Si with mass 28.0855 at 4.99E22 at/ccm gives 28.0855 * 4.99E22 / 6.022E23 = 2.327
         ' g/ccm.
-        Mat.DensityGpCCM = Tmp * Mat.DensityAtpCCM / 6.02214179E+23
+        Mat.DensityGpCCM = Tmp * Mat.DensityAtpCCM / CONST_NA
         MatCalculateGramsPerCCM = 0
     End Function
 
@@ -337,7 +337,7 @@ ErrHandler_WriteMaterials:
         Next
         ' This is the inverse of MatCalculateGramsPerCCM. With no elements or zero masses Tmp is
         ' 0, and the result is infinity or NaN.
-        Mat.DensityAtpCCM = Mat.DensityGpCCM / Tmp * 6.02214179E+23
+        Mat.DensityAtpCCM = Mat.DensityGpCCM / Tmp * CONST_NA
         MatCalculateAtPerCCM = 0
     End Function
 

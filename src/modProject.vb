@@ -153,7 +153,7 @@ Module modProject
             ' is read.
             class_TargetObjects.ClearAllObjects()
             frmObjectBasedTarget.lstObjectList.Items.Clear()
-            class_special_geometries.SelectedGeometry = 0
+            class_special_geometries.SelectedGeometry = SpecialGeometries.Standard
             frmTargetStructure.tabGeometries.SelectedTab = frmTargetStructure.tabGeometryStandard
             frmResultLoader.ClearMe() 'to make sure that outdated results are not confused with the current calculation
 
@@ -642,7 +642,7 @@ L0:
 
         If CheckExistingFiles(ErrorText) = False Then ErrorFound = False
 
-        If class_special_geometries.SelectedGeometry = 1 Then
+        If class_special_geometries.SelectedGeometry = SpecialGeometries.Nanowire Then
             If MatInTargetCounter < 2 Then
                 ErrorFound = False
                 ErrorText = ErrorText & "You must define at least two materials for the nanowire geometry!" & vbCrLf & vbCrLf
@@ -680,10 +680,8 @@ L0:
         'Check individual settings for dynamic algorithms, if applicable
         If class_dynamic.DYNAMIC Then
             If frmSimPars.chkUseDynamic.Checked Then
-                If class_dynamic.SelectedAlgorithm = 3 Then 'dynamic x_relax applied
-                    ' Index 3 of ListOfDynamicAlgorithms is cast to class_dynamic_x_relax,
-                    ' matching the SelectedAlgorithm = 3 test above.
-                    Dim MyDynam As class_dynamic_x_relax = CType(CObj(class_dynamic.ListOfDynamicAlgorithms(3)), class_dynamic_x_relax)
+                If class_dynamic.SelectedAlgorithm = class_dynamic.Dynamic_Algorithms.DYNAL_x_relax Then 'dynamic x_relax applied
+                    Dim MyDynam As class_dynamic_x_relax = CType(class_dynamic.ListOfDynamicAlgorithms(class_dynamic.Dynamic_Algorithms.DYNAL_x_relax), class_dynamic_x_relax)
                     If MyDynam.Dynamic_fixed_x_pos >= TargetStructure.CellCountX Then
                         ErrorFound = False
                         ErrorText = ErrorText & "The fixed x position for the dynamic x_relax must be smaller than the number of cells in x direction!" & vbCrLf & vbCrLf

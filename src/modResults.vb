@@ -314,7 +314,7 @@ ErrorHandler:
         DGResDisplay.Rows(1).Height = RowHeight
         typeIndex = 2
         'ion sums:
-        DGResDisplay.Rows.Add(4)
+        DGResDisplay.Rows.Add(TYPE_COUNTER)
         DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(0).Value = "Sum"
         DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(1).Value = "all"
         DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(2).Value = "Interstitials"
@@ -340,7 +340,7 @@ ErrorHandler:
             If MaterialsinTarget(matIndex).IsVacuum = False Then
                 For elemIndex = 0 To MaterialsinTarget(matIndex).ElementCount - 1
 
-                    DGResDisplay.Rows.Add(4)
+                    DGResDisplay.Rows.Add(TYPE_COUNTER)
 
                     DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(0).Value = MaterialsinTarget(matIndex).Name
                     DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(1).Value = PSE_ZtoSymbol(MaterialsinTarget(matIndex).Elements(elemIndex).Z)
@@ -365,8 +365,8 @@ ErrorHandler:
         Next
 
         '#### Create rows for helper arrays
-        DGResDisplay.Rows.Add(TYPE_COUNTER)
-        For eIndex = 0 To TYPE_COUNTER - 1
+        DGResDisplay.Rows.Add(AdditionalTempArrayCount)
+        For eIndex = 0 To AdditionalTempArrayCount - 1
             DGResDisplay.Rows.Item(typeIndex + eIndex).Cells(0).Value = "Temp " & CStr(eIndex)
         Next
         DGResDisplay = Nothing

@@ -93,7 +93,7 @@ Friend Module ProgramHost
         Forms.frmRunIradina.chkPauseFinish.Checked = False
         Forms.frmIonBeam.chkMultipleEnergies.Checked = False
         Forms.frmSimPars.chkUseDynamic.Checked = False
-        class_special_geometries.SpecialGeometryObject(0).TabPageEnterHandler(Nothing, EventArgs.Empty)
+        class_special_geometries.SpecialGeometryObject(SpecialGeometries.Standard).TabPageEnterHandler(Nothing, EventArgs.Empty)
     End Sub
 
     ''' <summary>What a user answers: agree to the licence, start a new project, OK to boxes.</summary>

@@ -336,7 +336,7 @@ Public Class ResultTests
                  Assert.Equal(0, SaveProject(Project))
                  Assert.Equal(1.0E+14 / (4 * 2 * 3 * 2) * 50, class_dynamic.FluencePerStep, 1.0)
                  ' step 3, loaded as the loader does, is titled with the fluence of the two steps before it
-                 Dim a As class_ResultArray_DynamicComposition = class_ResultArray.CreateAndLoadNewResultArray(b & ".composition.00003", 4, False, "all", "all", "Composition", "5")
+                 Dim a As class_ResultArray_DynamicComposition = class_ResultArray.CreateAndLoadNewResultArray(b & ".composition.00003", class_ResultArray.DataTypes.DT_DynamicComposition, False, "all", "all", "Composition", "5")
                  Assert.Contains("Fl: " & (2 * class_dynamic.FluencePerStep).ToString("g3") & " ", a.MyWindow.Text)
                  Dim col = Function(n As Integer, c As Integer) File.ReadAllLines(b & ".composition." & n.ToString("00000")).Select(Function(l) Val(l.Split(" "c)(c))).ToArray()
                  Raise(a.MyWindow, "OnKeyUp", New KeyEventArgs(Keys.Home))
@@ -388,7 +388,7 @@ Public Class ResultTests
                      .cmdShowPlane.PerformClick()
                      Assert.NotNull(.picBoxResults.Image)
                      ' D = vacancies - 5, then D = log(D) starts at log(1) = 0; log scale and energy sum show the vacancies
-                     v = FileValues(b & ".vac.sum") : Dim d = .dGridFields.Rows.Count - 4
+                     v = FileValues(b & ".vac.sum") : Dim d = .dGridFields.Rows.Count - AdditionalTempArrayCount
                      .tabResult.SelectedTab = .TabPage3 : .dGridEnergy.CurrentCell = .dGridEnergy.Rows(0).Cells(0)
                      .dGridFields.CurrentCell = .dGridFields.Rows(4).Cells(0) : .cmdSelectArray1.PerformClick()
                      .dGridFields.CurrentCell = .dGridFields.Rows(d).Cells(0) : .cmdSelectArrayD.PerformClick()

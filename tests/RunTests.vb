@@ -11,7 +11,7 @@ Public Class RunTests
                  Settings.RunIradinaInSeparateTerminal = False
                  Settings.AutoLoadResults = False
                  Settings.IradinaOutputFilter = 0
-                 Settings.Drink = 0
+                 Settings.Drink = Drinks.Coffee
                  Forms.frmIradinaStatus.lblStatus.Text = ""
                  PlainRunOptions()
                  ClearAllMaterials()

@@ -119,7 +119,7 @@ Public Class SimParsTests
                            PlainRunOptions()
                            f.chkUseDynamic.Checked = True
                            f.chkCombineSameElements.Checked = False
-                           f.cmbSelectDynamicAlgorithm.SelectedIndex = 1
+                           f.cmbSelectDynamicAlgorithm.SelectedIndex = class_dynamic.Dynamic_Algorithms.DYNAL_simple
                            ClearAllMaterials()
                            AddNewTargetMaterial("Si")
                            CopyMaterial(MatDataBase(0), MaterialsInTarget(0))
@@ -154,7 +154,7 @@ Public Class SimParsTests
         Dim r = OnUI(Function()
                          Dim f = Forms.frmSimPars, g = f.dGridDynamicParameters
                          f.chkUseDynamic.Checked = True
-                         f.cmbSelectDynamicAlgorithm.SelectedIndex = 3
+                         f.cmbSelectDynamicAlgorithm.SelectedIndex = class_dynamic.Dynamic_Algorithms.DYNAL_x_relax
                          Dim texts As New List(Of String)
                          For Each x In {TargetStructure.CellCountX, TargetStructure.CellCountX - 1}
                              g.Rows(g.Rows.Count - 2).Cells(1).Value = CStr(x)
@@ -190,7 +190,7 @@ Public Class SimParsTests
                          f.FillValues()
                          Dim usable = Combos.Take(5).All(Function(c) c.SelectedIndex >= 0) AndAlso Texts.All(Function(t) IsNumeric(t.Text)) _
                                       AndAlso Not f.chkUseDynamic.Checked AndAlso Not f.chkStoreEnergyDeposit.Checked _
-                                      AndAlso f.cmbSelectDynamicAlgorithm.SelectedIndex = 0
+                                      AndAlso f.cmbSelectDynamicAlgorithm.SelectedIndex = class_dynamic.Dynamic_Algorithms.DYNAL_none
                          ' A stored index one past the list leaves the selection as it is.
                          f.cmbTransportType.SelectedIndex = 1
                          Dim cf = CType(Project.ConfigFile.Clone(), String())

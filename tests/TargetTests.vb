@@ -62,7 +62,7 @@ Public Class TargetTests
         AddNewTargetMaterial("A")
         AddNewTargetMaterial("B")
         RefreshMaterialList()
-        class_special_geometries.SpecialGeometryObject(0).TabPageEnterHandler(Nothing, EventArgs.Empty)
+        class_special_geometries.SpecialGeometryObject(SpecialGeometries.Standard).TabPageEnterHandler(Nothing, EventArgs.Empty)
         TargetStructure.CellCountX = nx : TargetStructure.CellCountY = ny : TargetStructure.CellCountZ = nz
         TargetStructure.CellSizeX = 10 : TargetStructure.CellSizeY = 10 : TargetStructure.CellSizeZ = 10
         CorrectCellDimensions()
@@ -417,34 +417,34 @@ Public Class TargetTests
     Public Sub SpecialGeometrySavedWithItsFileAndReselectedOnOpen()
         OnUI(Sub()
                  Dim geo = class_special_geometries.SpecialGeometryObject
-                 Assert.True(class_special_geometries.SpecialGeometryExists(1) AndAlso class_special_geometries.SpecialGeometryExists(2) AndAlso class_special_geometries.SpecialGeometryExists(3))
+                 Assert.True(class_special_geometries.SpecialGeometryExists(SpecialGeometries.Nanowire) AndAlso class_special_geometries.SpecialGeometryExists(SpecialGeometries.Nanoparticle) AndAlso class_special_geometries.SpecialGeometryExists(SpecialGeometries.TriangleFilter))
                  TwoMaterialsAndGrid(8, 8, 8)
                  ' The user enters the nanowire tab and changes its diameter.
-                 Forms.frmTargetStructure.tabGeometries.SelectTab(geo(1).ControlTabPage)
-                 geo(1).TabPageEnterHandler(geo(1).ControlTabPage, EventArgs.Empty)
+                 Forms.frmTargetStructure.tabGeometries.SelectTab(geo(SpecialGeometries.Nanowire).ControlTabPage)
+                 geo(SpecialGeometries.Nanowire).TabPageEnterHandler(geo(SpecialGeometries.Nanowire).ControlTabPage, EventArgs.Empty)
                  Assert.True(TargetStructure.SpecialGeometry)
-                 geo(1).dGrid.Rows(0).Cells(1).Value = "60"
+                 geo(SpecialGeometries.Nanowire).dGrid.Rows(0).Cells(1).Value = "60"
                  Dim order = Forms.frmTargetStructure.tabGeometries.TabPages.Cast(Of TabPage).ToArray
                  Dim d = SaveAndOpen()
                  ' Its page is shown, the tabs in their order.
                  Assert.Equal(order, Forms.frmTargetStructure.tabGeometries.TabPages.Cast(Of TabPage).ToArray)
-                 Assert.Same(geo(1).ControlTabPage, Forms.frmTargetStructure.tabGeometries.SelectedTab)
+                 Assert.Same(geo(SpecialGeometries.Nanowire).ControlTabPage, Forms.frmTargetStructure.tabGeometries.SelectedTab)
                  Assert.Contains("NW_diameter=60", File.ReadAllText(Path.Combine(WorkDir, "nw_structure.in")))
                  Dim s As String = File.ReadAllText(Path.Combine(d, "p_struct.in"))
                  Assert.Contains("special_geometry=1", s)
                  Assert.Contains("GUI_SG_NW_diameter=60", s)
-                 Assert.Same(geo(1), class_special_geometries.TheSpecialGeometry)
+                 Assert.Same(geo(SpecialGeometries.Nanowire), class_special_geometries.TheSpecialGeometry)
                  Assert.True(TargetStructure.SpecialGeometry)
-                 Assert.Equal("60", CStr(geo(1).dGrid.Rows(0).Cells(1).Value))
+                 Assert.Equal("60", CStr(geo(SpecialGeometries.Nanowire).dGrid.Rows(0).Cells(1).Value))
                  ' The nanoparticle has its own index; back on the standard tab the flag is cleared.
-                 geo(2).TabPageEnterHandler(geo(2).ControlTabPage, EventArgs.Empty)
-                 Assert.Equal(2, class_special_geometries.SelectedGeometry)
+                 geo(SpecialGeometries.Nanoparticle).TabPageEnterHandler(geo(SpecialGeometries.Nanoparticle).ControlTabPage, EventArgs.Empty)
+                 Assert.Equal(Of Integer)(SpecialGeometries.Nanoparticle, class_special_geometries.SelectedGeometry)
                  Forms.frmTargetStructure.tabGeometries.SelectedTab = Forms.frmTargetStructure.tabGeometryStandard
-                 geo(0).TabPageEnterHandler(Nothing, EventArgs.Empty)
+                 geo(SpecialGeometries.Standard).TabPageEnterHandler(Nothing, EventArgs.Empty)
                  Assert.False(TargetStructure.SpecialGeometry)
                  d = SaveAndOpen()
                  Assert.Contains("special_geometry=0", File.ReadAllText(Path.Combine(d, "p_struct.in")))
-                 Assert.Same(geo(0), class_special_geometries.TheSpecialGeometry)
+                 Assert.Same(geo(SpecialGeometries.Standard), class_special_geometries.TheSpecialGeometry)
              End Sub)
     End Sub
 End Class
