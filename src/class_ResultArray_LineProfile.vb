@@ -204,8 +204,7 @@ err_Renamed:
         'OK, display values at postion X,Y
         On Error GoTo err_Renamed
 
-        Dim outstr As String = ""
-        strTarget = outstr
+        strTarget = ""
 
 err_Renamed:
     End Sub
@@ -370,20 +369,16 @@ err_Renamed:
     End Sub
 
     Public Sub HandleAddLineDataMenuClick(ByVal Sender As Object, ByVal e As System.EventArgs)
-        Dim sItem As String
         Dim index As Integer
-        sItem = Sender.ToString
-        index = Val(sItem)
+        index = Val(Sender.ToString)
         AddAProfile(index)
     End Sub
 
     Public Sub HandleRemoveLineDataMenuClick(ByVal Sender As Object, ByVal e As System.EventArgs)
         Dim loopcount As Integer = 0
-        Dim TestBool As Boolean
 
         Do While loopcount < NextFreeProfile
-            TestBool = Object.ReferenceEquals(Sender, Profiles(loopcount).ContextMenuItem)
-            If TestBool Then
+            If Object.ReferenceEquals(Sender, Profiles(loopcount).ContextMenuItem) Then
                 RemoveAProfile(loopcount)
                 ' Jumping past the end stops the loop after the first match, because the removal
                 ' has shifted the remaining entries.
@@ -394,10 +389,8 @@ err_Renamed:
     End Sub
 
     Public Sub HandleShowLineInPlotMenuClick(ByVal Sender As Object, ByVal e As System.EventArgs)
-        Dim sItem As String
         Dim index As Integer
-        sItem = Sender.ToString
-        index = Val(sItem)
+        index = Val(Sender.ToString)
 
         'OK, check if plane matches current line plane, if not ask user which one to use!
         With class_ResultArray.ListOfResultArrays(index)

@@ -50,9 +50,7 @@ Public Class class_dynamic_xprio_relax
     Public Overrides Sub ReadAdditionalConfigFileSettings()
         MyBase.ReadAdditionalConfigFileSettings()
 
-        Dim X1 As String
-        X1 = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
         ' CInt rounds half to even: 0.5 reads back as 0, 1.5 as 2.
-        Dynamic_sputtered_only = CInt(Val(X1))
+        Dynamic_sputtered_only = CInt(Val(GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)))
     End Sub
 End Class

@@ -53,20 +53,15 @@ Public Class class_spec_geom_TRIANGLE
             .Rows(9).Cells(1).ReadOnly = True
             .Rows(9).Cells(1).Value = "-- not selected"
             ' make fields smaller
-            Dim iFirst As Integer = 0
-            Dim iLast As Integer
-            iLast = .Rows.Count - 1
             ' The rows are new after Clear, so the 0.8 scaling is applied once per fill and does
             ' not add up.
-            For i As Integer = iFirst To iLast
+            For i As Integer = 0 To .Rows.Count - 1
                 .Rows(i).Height = 0.8 * .Rows(i).Height
             Next
         End With
     End Sub
 
     Public Overrides Sub dGridCellClickHandler(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
-        Dim Index As Integer
-        Index = 0
         If e.ColumnIndex = 1 Then
             Select Case e.RowIndex
                 Case 2 ' Material of the filter substrate

@@ -8,8 +8,7 @@ Public Class frmFirstStart
         ' Any read failure ends the whole application via End.
         On Error GoTo ErroneousApproach
         ' Relative to the current working directory.
-        Dim txt As String = My.Computer.FileSystem.ReadAllText("eula.txt")
-        Me.txtLicense.Text = txt
+        Me.txtLicense.Text = My.Computer.FileSystem.ReadAllText("eula.txt")
         Me.txtLicense.Select(0, 0)
         Exit Sub
 ErroneousApproach:

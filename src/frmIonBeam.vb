@@ -4,9 +4,7 @@ Public Class frmIonBeam
         ' Preselects the current Z in the element picker. Val gives 0 for non-numeric text.
         frmPSE.SetProtonNumer(Val(txtIonZ.Text))
 
-        Dim res As DialogResult
-        res = frmPSE.ShowDialog()
-        If res = Windows.Forms.DialogResult.OK Then
+        If frmPSE.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim Z As Integer
             Z = frmPSE.SelectedZ
             txtIonZ.Text = Z

@@ -23,9 +23,7 @@ Public Class frmMaterials
         ' The new material is always the last entry, at MatInTargetCounter - 1, so a cancelled
         ' editor removes exactly that entry.
         DisplayMaterialData(MaterialsInTarget(MatInTargetCounter - 1))
-        Dim Result As DialogResult
-        Result = frmMaterialEditor.ShowDialog()
-        If Result = Windows.Forms.DialogResult.OK Then
+        If frmMaterialEditor.ShowDialog() = Windows.Forms.DialogResult.OK Then
             AcceptNewMaterialData(MaterialsInTarget(MatInTargetCounter - 1))
         Else
             DeleteMaterial(MatInTargetCounter - 1)
@@ -44,11 +42,9 @@ Public Class frmMaterials
 
 
     Private Sub cmdEditMaterial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEditMaterial.Click
-        Dim Result As DialogResult
         If listMaterials.SelectedIndex >= 0 Then
             DisplayMaterialData(MaterialsInTarget(listMaterials.SelectedIndex))
-            Result = frmMaterialEditor.ShowDialog()
-            If Result = Windows.Forms.DialogResult.OK Then
+            If frmMaterialEditor.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 AcceptNewMaterialData(MaterialsInTarget(listMaterials.SelectedIndex))
                 RefreshMaterialList()
             End If

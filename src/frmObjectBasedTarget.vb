@@ -267,13 +267,11 @@ Public Class frmObjectBasedTarget
     End Sub
 
     Private Sub cmdLoadStructureFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLoadStructureFile.Click
-        Dim Filename As String
         ' Confirmation comes first because loading replaces the current structure.
         If MsgBox("When opening another structure file all the current information will be lost! Do you want to continue?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
             With New OpenFileDialog()
                 If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                Filename = .FileName
-                Call LoadStructureFile(Filename)
+                Call LoadStructureFile(.FileName)
                 End If
                 .Dispose()
             End With
@@ -481,7 +479,7 @@ Public Class frmObjectBasedTarget
         For ScanIndex = 0 To MatInTargetCounter - 1
             ' If several materials are vacuum, the last one found is used.
             If MaterialsInTarget(ScanIndex).IsVacuum Then
-                CType(class_TargetObjects.ListOfTargetObjects(class_TargetObjects.TargetListPointer - 1), TargetObjectBlock).ObjectMaterial = ScanIndex
+                class_TargetObjects.ListOfTargetObjects(class_TargetObjects.TargetListPointer - 1).ObjectMaterial = ScanIndex
             End If
         Next
         UpdateList()

@@ -232,10 +232,10 @@ Public Class frmResultArrayDisplay
             g.DrawImage(tempImage, 0, 0)
             ' The frame is drawn as four separate lines from ClickPos1 to the pointer, so it
             ' follows a drag in any direction, including up or to the left.
-            g.DrawLine(Pens.Red, ClickPos1.X, ClickPos1.Y, ClickPos1.X, CType(e.Location, Point).Y) '/
-            g.DrawLine(Pens.Red, ClickPos1.X, ClickPos1.Y, CType(e.Location, Point).X, ClickPos1.Y) '-
-            g.DrawLine(Pens.Red, CType(e.Location, Point).X, ClickPos1.Y, CType(e.Location, Point).X, CType(e.Location, Point).Y)
-            g.DrawLine(Pens.Red, ClickPos1.X, CType(e.Location, Point).Y, CType(e.Location, Point).X, CType(e.Location, Point).Y)
+            g.DrawLine(Pens.Red, ClickPos1.X, ClickPos1.Y, ClickPos1.X, e.Location.Y) '/
+            g.DrawLine(Pens.Red, ClickPos1.X, ClickPos1.Y, e.Location.X, ClickPos1.Y) '-
+            g.DrawLine(Pens.Red, e.Location.X, ClickPos1.Y, e.Location.X, e.Location.Y)
+            g.DrawLine(Pens.Red, ClickPos1.X, e.Location.Y, e.Location.X, e.Location.Y)
             'draw image
             picDisplay.Image = tempBMP
         End If
@@ -318,19 +318,19 @@ Public Class frmResultArrayDisplay
     Private Sub picDisplay_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles picDisplay.MouseDown
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         If ClickState = ClickStates.ZoomInit Then
-            ClickPos1.X = CType(e.Location, Point).X
-            ClickPos1.Y = CType(e.Location, Point).Y
+            ClickPos1.X = e.Location.X
+            ClickPos1.Y = e.Location.Y
             SetClickState(ClickStates.ZoomStarted)
             ' The overlay buffer matches the client area at drag start. Zoom-out needs no overlay,
             ' so it gets no buffer.
             tempBMP = New Bitmap(picDisplay.ClientSize.Width, picDisplay.ClientSize.Height)
         ElseIf ClickState = ClickStates.ZoomOutInit Then
-            ClickPos1.X = CType(e.Location, Point).X
-            ClickPos1.Y = CType(e.Location, Point).Y
+            ClickPos1.X = e.Location.X
+            ClickPos1.Y = e.Location.Y
             SetClickState(ClickStates.ZoomOutStart)
         ElseIf ClickState = ClickStates.LineProfileInit Then
-            ClickPos1.X = CType(e.Location, Point).X
-            ClickPos1.Y = CType(e.Location, Point).Y
+            ClickPos1.X = e.Location.X
+            ClickPos1.Y = e.Location.Y
             SetClickState(ClickStates.LineProfileStarted)
             tempBMP = New Bitmap(picDisplay.ClientSize.Width, picDisplay.ClientSize.Height)
         End If

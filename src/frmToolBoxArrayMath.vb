@@ -95,10 +95,8 @@ Handle:
 
 
     Private Sub dGridEnergy_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dGridEnergy.CellEndEdit
-        Dim s As String
         ' All weights are saved after every edit, under the key UpdateEnergies reads.
-        s = CreateEnergyFactorString(dGridEnergy)
-        SetConfigSetting("GUI_MultipleEnergyFactors", s, Project.ConfigFile)
+        SetConfigSetting("GUI_MultipleEnergyFactors", CreateEnergyFactorString(dGridEnergy), Project.ConfigFile)
     End Sub
 
     Private Sub openEnergyAdder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles openEnergyAdder.Click

@@ -351,8 +351,7 @@ Module modGeneral
         If DebugText.Length > 1 Then
             ' if last char of string is a line feed, add a time stamp
             If DebugText(DebugText.Length - 1) = ControlChars.Lf Then
-                Dim timestamp As Date = Now
-                strMsg = timestamp.ToString("yyyy-MM-dd HH:mm:ss") & ": " & strMsg
+                strMsg = Now.ToString("yyyy-MM-dd HH:mm:ss") & ": " & strMsg
             End If
         End If
         If AppendNewLine Then
@@ -406,8 +405,7 @@ Module modGeneral
     Public Function GetDecimalSeparator() As String
         ' The current culture formats 1.2 as "1.2" or "1,2", so the second character is the
         ' separator.
-        Dim str As String = (1.2).ToString
-        Return Mid$(str, 2, 1)
+        Return Mid$((1.2).ToString, 2, 1)
     End Function
 
     Public Function GetDirectoryFromFileName(ByVal strFileName As String)

@@ -542,7 +542,7 @@ L0:
     End If
 
     Dim LineText As String
-    LineText = String.Copy(outLine.Data.ToString())
+    LineText = outLine.Data
     DebugMessageDetail("Data are read.", True)
 
     'Add constraint for maximum length.

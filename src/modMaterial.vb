@@ -502,7 +502,6 @@ ErrHandler_WriteMaterials:
     ' --------------------------------------------------------------------------------------------
     Sub DisplayMaterialData(ByRef Mat As Material)
         Dim i As Integer
-        Dim sV As String
         Call DebugMessage("Display material data for no. " & Mat.ToString, True)
 
         With frmMaterialEditor

@@ -445,7 +445,7 @@ ErrorHandler:
                     xPoint.Y = CSng(TargetStructure.CellSizeZ * i)
                     For j = 0 To TargetStructure.CellCountY - 1
                         xPoint.X = CSng(TargetStructure.CellSizeY * j)
-                        rData = CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j, i)))
+                        rData = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j, i))
                         ' One pen is reused, and only its color changes per cell.
                         color_REC.Color = ColorMap.DataValueToColor(rData)
 
@@ -466,7 +466,7 @@ ErrorHandler:
                     xPoint.Y = CSng(TargetStructure.CellSizeZ * i)
                     For j = 0 To TargetStructure.CellCountX - 1
                         xPoint.X = CSng(TargetStructure.CellSizeX * j)
-                        rData = CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, ResultSelectedThirdIndex, i)))
+                        rData = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, ResultSelectedThirdIndex, i))
                         color_REC.Color = ColorMap.DataValueToColor(rData)
                         TargetCoordSystem.DrawRect(xPoint, xSize, color_REC)
                     Next
@@ -486,7 +486,7 @@ ErrorHandler:
                     xPoint.Y = CSng(TargetStructure.CellSizeY * i)
                     For j = 0 To TargetStructure.CellCountX - 1
                         xPoint.X = CSng(TargetStructure.CellSizeX * j)
-                        rData = CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, i, ResultSelectedThirdIndex)))
+                        rData = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, i, ResultSelectedThirdIndex))
                         color_REC.Color = ColorMap.DataValueToColor(rData)
                         TargetCoordSystem.DrawRect(xPoint, xSize, color_REC)
                     Next
@@ -765,7 +765,6 @@ errHandler:
     Public Sub ArrayMathCalculate(ByVal OpIndex As Integer)
         'The Mathematical Functions are executed on the 3 DDAnalysis-Arrays according to the matrix ArrayMathXXX
         'operand indexes in ArrayMathABD: 0 = A, 1 = B, 3 = D
-        Dim x As Integer
         ' Val reads only a leading number with '.' as the decimal point. Empty or non-numeric text
         ' gives C = 0.
         Dim dValue As Double = Val(frmAnalyzeResults.txtNumber.Text)
@@ -846,7 +845,7 @@ errHandler:
         If MinY > 0 Then MinY = 0 'allow factor scale so that 0 is always visible in gdi
 
         'calc scaling vector
-        Yfactor = CDbl(ResultImage.BMP.Height / (MaxY - MinY))
+        Yfactor = ResultImage.BMP.Height / (MaxY - MinY)
 
         ' If MaxY equals MinY, Yfactor is infinite and the CInt conversions below overflow, which
         ' ends in errHandler.
@@ -868,7 +867,7 @@ errHandler:
         Select Case ResultSelectedPlane
             Case 0
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountX Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
-                Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountY)
+                Xfactor = ResultImage.BMP.Width / TargetStructure.CellCountY
                 ' Converts the clicked position into a row index along the plane's vertical axis.
                 ' Subtracting 0.5 and then CInt's round-half-to-even picks the cell containing the
                 ' position. Example: cell size 2 and LinePos 4.9 give CInt(1.95) = 2, the cell
@@ -882,28 +881,28 @@ errHandler:
                 ' ends at count - 2.
                 For j = 0 To TargetStructure.CellCountY - 2
                     ResultImage.bGraphics.DrawLine(LineColorRed, CInt((0.5 + j) * Xfactor), _
-                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j, i)))))), CInt((1.5 + j) * Xfactor), _
-                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j + 1, i)))))))
+                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j, i))))), CInt((1.5 + j) * Xfactor), _
+                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j + 1, i))))))
                 Next
             Case 1
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
-                Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountX)
+                Xfactor = ResultImage.BMP.Width / TargetStructure.CellCountX
                 i = CInt(LinePos / TargetStructure.CellSizeZ - 0.5)
                 ResultSelectedLine = i ' store the line index for next use!
                 For j = 0 To TargetStructure.CellCountX - 2
                     ResultImage.bGraphics.DrawLine(LineColorRed, CInt((0.5 + j) * Xfactor), _
-                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, ResultSelectedThirdIndex, i)))))), CInt((1.5 + j) * Xfactor), _
-                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j + 1, ResultSelectedThirdIndex, i)))))))
+                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, ResultSelectedThirdIndex, i))))), CInt((1.5 + j) * Xfactor), _
+                            CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j + 1, ResultSelectedThirdIndex, i))))))
                 Next
             Case 2
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then LineColorRed.Dispose() : LineColorGreen.Dispose() : Return -1
-                Xfactor = CDbl(ResultImage.BMP.Width / TargetStructure.CellCountX)
+                Xfactor = ResultImage.BMP.Width / TargetStructure.CellCountX
                 i = CInt(LinePos / TargetStructure.CellSizeY - 0.5)
                 ResultSelectedLine = i ' store the line index for next use!
                 For j = 0 To TargetStructure.CellCountX - 2
                     ResultImage.bGraphics.DrawLine(LineColorRed, CInt((0.5 + j) * Xfactor), _
-                        CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, i, ResultSelectedThirdIndex)))))), CInt((1.5 + j) * Xfactor), _
-                        CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j + 1, i, ResultSelectedThirdIndex)))))))
+                        CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, i, ResultSelectedThirdIndex))))), CInt((1.5 + j) * Xfactor), _
+                        CInt(ResultImage.BMP.Height - (Yfactor * (-MinY + ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j + 1, i, ResultSelectedThirdIndex))))))
                 Next
         End Select
 
@@ -962,9 +961,8 @@ errHandler:
         Application.DoEvents()
 
         'Create & write in file
-        Dim strOutFile As System.IO.File
         ' WriteAllText replaces any existing file.
-        strOutFile.WriteAllText(fName, PlaneCoor)
+        System.IO.File.WriteAllText(fName, PlaneCoor)
         DebugMessage(" export successful", True)
         ExportPlane = 0
         Exit Function
@@ -1006,8 +1004,7 @@ errHandler:
                 Next
         End Select
         'create and write in file
-        Dim strOutFile As System.IO.File
-        strOutFile.WriteAllText(fName, Results)
+        System.IO.File.WriteAllText(fName, Results)
         ExportLineProfile = 0
         Exit Function
 errHandler:
@@ -1038,8 +1035,7 @@ errHandler:
             Next
         Next
 
-        Dim OutFile As System.IO.File
-        OutFile.WriteAllText(fName, Results3D)
+        System.IO.File.WriteAllText(fName, Results3D)
 
         Export3DArray = 0
         Exit Function
@@ -1080,7 +1076,7 @@ errHandler:
 
                 ' The third coordinate shown above is the slice's lower edge, index times cell
                 ' size.
-                DataValue = CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, screen_x, screen_y)))
+                DataValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, screen_x, screen_y))
             Case 1
 
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then Return
@@ -1093,7 +1089,7 @@ errHandler:
                 coor_str = coor_str & vbCrLf & "Z: " & InfoPoint.Y.ToString("g3") & " nm"
 
 
-                DataValue = CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(screen_x, ResultSelectedThirdIndex, screen_y)))
+                DataValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(screen_x, ResultSelectedThirdIndex, screen_y))
             Case 2
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then Return
                 screen_x = CInt(InfoPoint.X / TargetStructure.CellSizeX - 0.5)
@@ -1104,7 +1100,7 @@ errHandler:
                 coor_str = coor_str & vbCrLf & "Y: " & InfoPoint.Y.ToString("g3") & " nm"
                 coor_str = coor_str & vbCrLf & "Z: " & (ResultSelectedThirdIndex * TargetStructure.CellSizeZ).ToString("g3") & " nm"
 
-                DataValue = CDbl(ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(screen_x, screen_y, ResultSelectedThirdIndex)))
+                DataValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(screen_x, screen_y, ResultSelectedThirdIndex))
         End Select
 
         ' Values are per cm³ per implanted ion/cm².

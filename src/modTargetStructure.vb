@@ -716,8 +716,7 @@ write_err:
         Dim BoxPen As New Pen(Color.Black)
         Dim BoxPen2 As New Pen(Color.LightGray)
         Dim i As Integer
-        Dim k, z As Double
-        Dim MX, MY, MZ As Integer
+        Dim k As Double
 
         If DisplayMoreInfo Then
 
@@ -766,7 +765,6 @@ write_err:
         Dim MyPen As Pen
         Dim x, y, z As Integer
         Dim x1, y1, z1 As Double
-        Dim Count23, Count3 As Integer
 
         If DrawSimBox Then DrawSimulationBox(Canv, DrawGrid, False)
 
@@ -1067,8 +1065,7 @@ write_err:
         ' One cm² is 1e14 nm², so this is the fluence in ions per cm² that one ion adds over the
         ' y-z face, divided by the x-component of the direction. Example: a 100 nm × 100 nm face
         ' with ion_vx = 1 gives 1e10. An ion_vx of 0 gives Infinity.
-        Dim returnValue As Double = 1.0 * 10 ^ 14 / (ion_vx * YSize * ZSize)
-        Return returnValue
+        Return 1.0 * 10 ^ 14 / (ion_vx * YSize * ZSize)
     End Function
 
     Sub DisplayTargetGridStructure()
@@ -1090,8 +1087,7 @@ write_err:
         Dim BoxPen As New Pen(Color.Black)
         Dim BoxPen2 As New Pen(Color.Gray)
         Dim i As Integer
-        Dim k, z As Double
-        Dim MX, MYsize, MZ As Integer
+        Dim k As Double
         Dim myCoordList(3, 2) As Double
         Dim ScalingFactor As Double = 1.0
 

@@ -30,10 +30,10 @@ Public Class ResultTests
                  LoadProject(Project)
              End Sub)
         For Each en In e
-            Dim c = cfg, runText = text
+            Dim c = cfg
             If e.Length > 1 Then
                 c = cfg & "E" & en
-                File.WriteAllText(c, runText.Replace("ionE0=" & Val(e(0)) * 1000, "ionE0=" & Val(en) * 1000).Replace("OutputFileBaseName=" & b, "OutputFileBaseName=" & b & "E" & en))
+                File.WriteAllText(c, text.Replace("ionE0=" & Val(e(0)) * 1000, "ionE0=" & Val(en) * 1000).Replace("OutputFileBaseName=" & b, "OutputFileBaseName=" & b & "E" & en))
             End If
             If exe = "diradina.exe" Then Stub("iradina.exe", "-c " & c & " -conv ira_elem_input.temp") : c = "ira_elem_input.temp"
             Stub(exe, "-c " & c)
@@ -160,7 +160,7 @@ Public Class ResultTests
 
     <Fact>
     Public Sub ToolboxLogScaleAltZoomOutRenameAndProperties()
-        Dim b = MakeRun("toolbox", "5")
+        MakeRun("toolbox", "5")
         OnUI(Sub()
                  Dim a As class_ResultArray_NormalData = LoadRow("TOOLBOX1.vac.sum")
                  Forms.frmResultDisplayToolBox.chkLogScale.Checked = True
@@ -227,7 +227,7 @@ Public Class ResultTests
 
     <Fact>
     Public Sub ArrayMathGivesTheArithmeticAndDrawsLargeValues()
-        Dim b = MakeRun("math", "5")
+        MakeRun("math", "5")
         OnUI(Sub()
                  Dim a1 As class_ResultArray_NormalData = LoadRow("MATH1.vac.sum")
                  Dim a2 As class_ResultArray_NormalData = LoadRow("MATH1.ions.total")
@@ -301,7 +301,7 @@ Public Class ResultTests
 
     <Fact>
     Public Sub IonPathsAreDrawnInColoursOfTheirEnergy()
-        Dim b = MakeRun("paths", "5", "store_ion_paths=1" & vbLf & "store_path_limit=20" & vbLf)
+        MakeRun("paths", "5", "store_ion_paths=1" & vbLf & "store_path_limit=20" & vbLf)
         OnUI(Sub()
                  Dim a = LoadRow("PATHS1.ionpaths")
                  Assert.IsType(Of class_ResultArray_Paths)(a)
@@ -360,8 +360,7 @@ Public Class ResultTests
                  ' multi-element RGB: red channel from the second listed element
                  a.CM_ElementRGBMenuStrips(0, 1).PerformClick()
                  a.CM_Element_MenuStrips(1).PerformClick()
-                 Dim red = CellColor(a, 9, 0).R
-                 Assert.Equal(CInt(255 * col(2, 2)(108) * col(2, 4)(108) / a.DataMax), CInt(red))
+                 Assert.Equal(CInt(255 * col(2, 2)(108) * col(2, 4)(108) / a.DataMax), CInt(CellColor(a, 9, 0).R))
                  a.MyWindow.Close()
              End Sub)
     End Sub
