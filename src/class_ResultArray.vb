@@ -399,7 +399,7 @@ THEEND:
     ''' strings.
     ''' </summary>
     Public Shared Function DissectFileName(ByVal Filename As String, ByRef typeString As String, ByRef Material As String, ByRef Element As String, ByRef Energy As String, Optional ByVal ExternalProject As Boolean = False) As Integer
-        On Error GoTo HATTAKATT
+        On Error GoTo errHandler
         Dim foundNumber As Boolean
         Dim j As Integer
         Dim tmp As String
@@ -530,7 +530,7 @@ THEEND:
             j -= 1
         Loop
         Return DataType
-HATTAKATT:
+errHandler:
         Return -1
     End Function
     Public Shared Function GetArrayTypeByName(ByVal strName As String, Optional ByVal DefaultType As Integer = ArrayTypes.AT_IONS) As Integer
@@ -727,14 +727,14 @@ HATTAKATT:
         Dim Indices(Project.EnergiesCount - 1) As Integer
         Dim Sum As class_ResultArray_NormalData
         With frmResultLoader
-            Dim matIndex As Integer
+            Dim SelectedRow As Integer
             Dim Files(Project.EnergiesCount - 1) As String
-            matIndex = .GetRowOfIndex(SelectedArrayIndex)
+            SelectedRow = .GetRowOfIndex(SelectedArrayIndex)
             With .dGridAvailableFiles
                 For i = 0 To .Rows.Count - 1
-                    If .Rows(i).Cells("Arraytype").Value = .Rows(matIndex).Cells("Arraytype").Value Then
-                        If .Rows(i).Cells("Material").Value = .Rows(matIndex).Cells("Material").Value Then
-                            If .Rows(i).Cells("Element").Value = .Rows(matIndex).Cells("Element").Value Then
+                    If .Rows(i).Cells("Arraytype").Value = .Rows(SelectedRow).Cells("Arraytype").Value Then
+                        If .Rows(i).Cells("Material").Value = .Rows(SelectedRow).Cells("Material").Value Then
+                            If .Rows(i).Cells("Element").Value = .Rows(SelectedRow).Cells("Element").Value Then
                                 ' Files are placed by energy slot, not by row order. A slot with
                                 ' no matching row keeps index 0 and no file name.
                                 Indices(FindEnergyFromMultiple(.Rows(i).Cells("Energy").Value)) = .Rows(i).Cells("Index").Value
@@ -755,16 +755,16 @@ HATTAKATT:
             ' new one is built from the first energy's file.
             If Not UseLastEnergySumArray Or IsNothing(LastCreatedEnergySumArray) Then
                 Sum = CreateAndLoadNewResultArray(Files(0), .ListOfTypes(Indices(0)), False, _
-                                                  .dGridAvailableFiles.Rows(matIndex).Cells("Material").Value, _
-                                                  .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value, _
-                                                  .dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value, "sum")
+                                                  .dGridAvailableFiles.Rows(SelectedRow).Cells("Material").Value, _
+                                                  .dGridAvailableFiles.Rows(SelectedRow).Cells("Element").Value, _
+                                                  .dGridAvailableFiles.Rows(SelectedRow).Cells("Arraytype").Value, "sum")
                 Sum.FileName = ""
             Else
                 Sum = LastCreatedEnergySumArray
                 ' A reused sum takes the type and name of what it now holds.
-                Sum.ArrayType = GetArrayTypeByName(.dGridAvailableFiles.Rows(matIndex).Cells("Arraytype").Value)
-                Sum.MaterialName = .dGridAvailableFiles.Rows(matIndex).Cells("Material").Value
-                Sum.ElementName = .dGridAvailableFiles.Rows(matIndex).Cells("Element").Value
+                Sum.ArrayType = GetArrayTypeByName(.dGridAvailableFiles.Rows(SelectedRow).Cells("Arraytype").Value)
+                Sum.MaterialName = .dGridAvailableFiles.Rows(SelectedRow).Cells("Material").Value
+                Sum.ElementName = .dGridAvailableFiles.Rows(SelectedRow).Cells("Element").Value
                 Sum.CreateArrayName()
             End If
             Sum.MyWindow.Text = Sum.ArrayName
@@ -805,7 +805,7 @@ EH:
     ''' Non-positive input returns 0 instead of an infinite or NaN logarithm, so 0 and 1 both map to
     ''' 0.
     ''' </summary>
-    Public Shared Function SaveLog10(ByVal Val As Double) As Double
+    Public Shared Function SafeLog10(ByVal Val As Double) As Double
         If Val > 0.0 Then
             Return Math.Log10(Val)
         Else

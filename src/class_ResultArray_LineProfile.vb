@@ -64,7 +64,7 @@ Public Class class_ResultArray_LineProfile
             EndPoint(loopcount) = EndP(loopcount)
         Next
         ' Line length, used for the position column of the export.
-        WidthInNm = VectorGetDistcane(StartP, EndP)
+        WidthInNm = VectorGetDistance(StartP, EndP)
     End Sub
 
     Public Overrides Sub LoadArray(ByVal strFileName As String, Optional ByVal DataTypeNumber As Integer = 0, Optional ByVal KeepOldData As Boolean = False, Optional ByVal AddingFactor As Double = 1, Optional ByVal SkipLoadFile As Boolean = False)
@@ -98,10 +98,10 @@ Public Class class_ResultArray_LineProfile
         Dim NewValue As Double
         'OK, first clear old data
         'Clear Display
-        On Error GoTo err_Renamed
+        On Error GoTo errHandler
 
         ResultImage.DrawRect(ResultImage.Origin, ResultImage.MaxPoint, Pens.White)
-        If UseLogScale Then ResultImage.MaxPoint.Y = SaveLog10(DataMax) Else ResultImage.MaxPoint.Y = DataMax
+        If UseLogScale Then ResultImage.MaxPoint.Y = SafeLog10(DataMax) Else ResultImage.MaxPoint.Y = DataMax
         ResultImage.CreateCoordScaling()
 
         ' Each profile is a polyline with x = sample index, matching the X range set in
@@ -109,12 +109,12 @@ Public Class class_ResultArray_LineProfile
         For loopcount = 0 To NextFreeProfile - 1
             LastPoint.X = 0
             NewValue = Profiles(loopcount).Data(0)
-            If UseLogScale Then NewValue = SaveLog10(NewValue)
+            If UseLogScale Then NewValue = SafeLog10(NewValue)
             LastPoint.Y = NewValue
             For loopindex = 1 To NumberOfPoints - 1
                 ThisPoint.X = LastPoint.X + 1
                 NewValue = Profiles(loopcount).Data(loopindex)
-                If UseLogScale Then NewValue = SaveLog10(NewValue)
+                If UseLogScale Then NewValue = SafeLog10(NewValue)
                 ThisPoint.Y = NewValue
                 ResultImage.DrawLine(LastPoint, ThisPoint, Profiles(loopcount).myPen)
                 LastPoint.X = ThisPoint.X
@@ -126,7 +126,7 @@ Public Class class_ResultArray_LineProfile
 
         Return 0
 
-err_Renamed:
+errHandler:
         On Error Resume Next
         DebugMessage("failed!", True, False)
         frmMain.Cursor = Cursors.Default
@@ -202,11 +202,11 @@ err_Renamed:
 
     Public Overrides Sub ShowPointInfo(ByRef InfoPoint As System.Drawing.PointF, ByRef strTarget As String)
         'OK, display values at postion X,Y
-        On Error GoTo err_Renamed
+        On Error GoTo errHandler
 
         strTarget = ""
 
-err_Renamed:
+errHandler:
     End Sub
 
 
@@ -267,7 +267,7 @@ err_Renamed:
     End Sub
 
     Public Sub AddAProfile(ByVal SourceArrayIndex As Integer)
-        On Error GoTo err_Renamed
+        On Error GoTo errHandler
         'add a profile
         If TypeOf (class_ResultArray.ListOfResultArrays(SourceArrayIndex)) Is class_ResultArray_NormalData = False Then
             DebugMessage("Error: line profiles can only be created from data arrays. " & SourceArrayIndex & " is none.", True, False)
@@ -283,7 +283,7 @@ err_Renamed:
         ' Colours cycle every LineColorCount profiles. CurrentColorIndex is not reduced on
         ' removal, so a new profile does not reuse the colour just freed.
         Profiles(NextFreeProfile).myPen = New Pen(LineColor(CurrentColorIndex Mod LineColorCount), 2)
-        ' The data is loaded before the count is raised. An error jumps to err_Renamed with the
+        ' The data is loaded before the count is raised. An error jumps to errHandler with the
         ' count unchanged, so the slot is reused.
         LoadDataToAProfile(NextFreeProfile)
         NextFreeProfile += 1
@@ -293,18 +293,18 @@ err_Renamed:
         DisplayDataInToolBox(False)
         DoAutoRedraw()
         Exit Sub
-err_Renamed:
+errHandler:
         MsgBox("Error while sampling the line profile from array " & SourceArrayIndex & ".", MsgBoxStyle.Critical)
     End Sub
 
     Public Sub RemoveAProfile(ByVal ProfileIndex As Integer)
         'delete unwanted profile
         If ProfileIndex = NextFreeArray - 1 Then Profiles(ProfileIndex) = Nothing
-        Dim loopconut As Integer
+        Dim loopcount As Integer
         ' Later profiles shift down one place, keeping their order and colours, and the last slot
         ' is then cleared.
-        For loopconut = ProfileIndex To NextFreeProfile - 2
-            Profiles(loopconut) = Profiles(loopconut + 1)
+        For loopcount = ProfileIndex To NextFreeProfile - 2
+            Profiles(loopcount) = Profiles(loopcount + 1)
         Next
         Profiles(NextFreeProfile - 1) = Nothing
         NextFreeProfile -= 1

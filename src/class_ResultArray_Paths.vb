@@ -43,7 +43,7 @@ Public Class class_ResultArray_Paths
 
         DebugMessage("Loading path file ... " & FileName, False, False)
 
-        On Error GoTo err_Renamed
+        On Error GoTo errHandler
 
         If My.Computer.FileSystem.FileExists(FileName) = False Then
             DebugMessage("Error! Data file " & FileName & " does not exist!", True, False)
@@ -148,7 +148,7 @@ Public Class class_ResultArray_Paths
 
 ' Any failure, e.g. a file that cannot be read, ends here: the reader is closed, the cursor
 ' restored and -1 returned.
-err_Renamed:
+errHandler:
         On Error Resume Next
 
         DebugMessage("failed!", True, False)
@@ -193,7 +193,7 @@ err_Renamed:
 
     Public Overrides Sub ShowPointInfo(ByRef InfoPoint As System.Drawing.PointF, ByRef strTarget As String)
         'OK, display values at postion X,Y
-        On Error GoTo err_Renamed
+        On Error GoTo errHandler
 
         Dim CoordA As Integer, CoordB As Integer
         Dim outstr As String = ""
@@ -238,7 +238,7 @@ err_Renamed:
         'show data
         strTarget = outstr
 
-err_Renamed:
+errHandler:
     End Sub
 
     Public Overrides Sub DisplayDataInToolBox(Optional ByVal DoNotCallMyBaseFunction As Boolean = False)

@@ -10,7 +10,7 @@ Public Class class_SegmentedColorMap
     Public ColorBytes(,) As Byte
 
     Public Const ColorHistogramBins As Integer = 256
-    Public ColorHistrogramBinWidth As Double
+    Public ColorHistogramBinWidth As Double
     ''' <summary>
     ''' 256 bins, indices 0 to 255, matching the factor 255 used for bin indices.
     ''' </summary>

@@ -73,16 +73,16 @@ Public Class frmColorMapEditor
             Exit Sub
         End If
         Dim mCD As New ColorDialog
-        Dim mDataGridView As DataGridViewCell = Me.dGridValColors.Rows(e.RowIndex).Cells(e.ColumnIndex)
+        Dim mCell As DataGridViewCell = Me.dGridValColors.Rows(e.RowIndex).Cells(e.ColumnIndex)
 
-        mCD.Color = mDataGridView.Style.BackColor
+        mCD.Color = mCell.Style.BackColor
 
         If mCD.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            mDataGridView.Style.BackColor = mCD.Color
+            mCell.Style.BackColor = mCD.Color
             ' Hex of ToArgb keeps the alpha byte, so opaque red is stored as "FFFF0000".
             ' CellEndEdit parses this back with HexNumber to the negative Integer -65536, which
             ' FromArgb accepts.
-            mDataGridView.Value = Hex(mCD.Color.ToArgb)
+            mCell.Value = Hex(mCD.Color.ToArgb)
         End If
 
     End Sub
@@ -92,10 +92,10 @@ Public Class frmColorMapEditor
             Exit Sub
         End If
         Try
-            Dim mDataGridView As DataGridViewCell = Me.dGridValColors.Rows(e.RowIndex).Cells(e.ColumnIndex)
+            Dim mCell As DataGridViewCell = Me.dGridValColors.Rows(e.RowIndex).Cells(e.ColumnIndex)
             ' An empty or non-hex cell throws here. The error is logged and the cell keeps its
             ' previous back color.
-            mDataGridView.Style.BackColor = System.Drawing.Color.FromArgb(Integer.Parse(mDataGridView.Value.ToString, Globalization.NumberStyles.HexNumber))
+            mCell.Style.BackColor = System.Drawing.Color.FromArgb(Integer.Parse(mCell.Value.ToString, Globalization.NumberStyles.HexNumber))
         Catch ex As Exception
             DebugMessage("Error: cannot detect color: " & ex.Message, True, False)
         End Try

@@ -1,6 +1,6 @@
 Public Class frmFirstStart
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
 
     End Sub
 

@@ -2,7 +2,7 @@ Public Class frmIonBeam
 
     Private Sub cmdSelectIon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelectIon.Click
         ' Preselects the current Z in the element picker. Val gives 0 for non-numeric text.
-        frmPSE.SetProtonNumer(Val(txtIonZ.Text))
+        frmPSE.SetProtonNumber(Val(txtIonZ.Text))
 
         If frmPSE.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim Z As Integer
@@ -98,7 +98,7 @@ Public Class frmIonBeam
 
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMultipleEnergies.CheckedChanged
+    Private Sub chkMultipleEnergies_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMultipleEnergies.CheckedChanged
         txtIonEnergy.Enabled = Not (chkMultipleEnergies.Checked)
         txtMultipleEnergies.Enabled = chkMultipleEnergies.Checked
 
@@ -167,19 +167,19 @@ Public Class frmIonBeam
 
     End Sub
 
-    Private Sub txtAngleToY_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAzimutalAngle.KeyUp
+    Private Sub txtAzimutalAngle_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAzimutalAngle.KeyUp
 
     End Sub
 
-    Private Sub txtAngleToY_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAzimutalAngle.TextChanged
+    Private Sub txtAzimutalAngle_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAzimutalAngle.TextChanged
 
     End Sub
 
-    Private Sub txtAngleToZ_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPolarAngle.KeyUp
+    Private Sub txtPolarAngle_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPolarAngle.KeyUp
 
     End Sub
 
-    Private Sub txtAngleToZ_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPolarAngle.TextChanged
+    Private Sub txtPolarAngle_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPolarAngle.TextChanged
 
     End Sub
 

@@ -222,7 +222,7 @@ UpdateOutputTextField_Quit:
         End If
     End Sub
 
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxDrink.Click
+    Private Sub PictureBoxDrink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxDrink.Click
 
     End Sub
 

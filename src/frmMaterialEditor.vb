@@ -16,7 +16,7 @@ Public Class frmMaterialEditor
         If e.ColumnIndex < 3 And e.RowIndex >= 0 Then
             ' The picker opens on the row's current element. Z is kept as text, so it is read back
             ' with CInt.
-            frmPSE.SetProtonNumer(CInt(dgridElements.Rows(e.RowIndex).Cells("Z").Value))
+            frmPSE.SetProtonNumber(CInt(dgridElements.Rows(e.RowIndex).Cells("Z").Value))
             If frmPSE.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 dgridElements.Rows(e.RowIndex).Cells("Z").Value = CStr(frmPSE.SelectedZ)
                 dgridElements.Rows(e.RowIndex).Cells("Element").Value = PSE_ZtoName(frmPSE.SelectedZ)

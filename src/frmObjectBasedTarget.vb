@@ -352,8 +352,8 @@ Public Class frmObjectBasedTarget
     ''' <summary>
     ''' The new object is selected as the last list entry.
     ''' </summary>
-    Public Sub CallAddAnObject(ByVal Index As class_TargetObjects.TargetObjectTypes)
-        class_TargetObjects.AddObject(Index, "")
+    Public Sub CallAddAnObject(ByVal ObjType As class_TargetObjects.TargetObjectTypes)
+        class_TargetObjects.AddObject(ObjType, "")
         UpdateList()
         lstObjectList.SelectedIndex = lstObjectList.Items.Count - 1
     End Sub

@@ -27,7 +27,7 @@ Public Class frmPSE
     End Sub
 
     Private Sub cmbName_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbName.SelectedIndexChanged
-        Call SetProtonNumer(cmbName.SelectedIndex + 1)
+        Call SetProtonNumber(cmbName.SelectedIndex + 1)
     End Sub
 
     Private Sub cmbSymbol_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbSymbol.KeyUp
@@ -41,7 +41,7 @@ Public Class frmPSE
 
     End Sub
     Private Sub cmbSymbol_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSymbol.SelectedIndexChanged
-        Call SetProtonNumer(cmbSymbol.SelectedIndex + 1)
+        Call SetProtonNumber(cmbSymbol.SelectedIndex + 1)
     End Sub
 
     Private Sub cmbProtons_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbProtons.KeyUp
@@ -54,9 +54,9 @@ Public Class frmPSE
         End If
     End Sub
     Private Sub cmbProtons_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbProtons.SelectedIndexChanged
-        Call SetProtonNumer(cmbProtons.SelectedIndex + 1)
+        Call SetProtonNumber(cmbProtons.SelectedIndex + 1)
     End Sub
-    Sub SetProtonNumer(ByVal Z As Integer)
+    Sub SetProtonNumber(ByVal Z As Integer)
         ' Any error below is skipped and the next step still runs, so one failing step leaves the
         ' earlier selections in place.
         On Error Resume Next
@@ -88,7 +88,7 @@ Public Class frmPSE
 
     Private Sub dGridPSE_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dGridPSE.CellClick
         ' The symbol combo picks the item matching this text, which then syncs the other choices
-        ' through SetProtonNumer.
+        ' through SetProtonNumber.
         cmbSymbol.Text = dGridPSE.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
     End Sub
 

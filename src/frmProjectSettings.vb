@@ -33,7 +33,7 @@ Public Class frmProjectSettings
         Me.Hide()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowseOutputDir.Click
+    Private Sub cmdBrowseOutputDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowseOutputDir.Click
         Dim dlg As New FolderBrowserDialog
         Dim s As String
         s = txtOutputBaseName.Text

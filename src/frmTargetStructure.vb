@@ -42,7 +42,7 @@ Public Class frmTargetStructure
     End Sub
 
 
-    Private Sub dgridCellCount_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgridCells.CellContentClick
+    Private Sub dgridCells_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgridCells.CellContentClick
 
     End Sub
 

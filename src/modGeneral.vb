@@ -13,7 +13,7 @@ Module modGeneral
     Public TempDirectory As String
     Public GUI_Version As String = "1.1.3.0"
     Public Const GUI_VersionDate As String = "Aug 10th, 2023"
-    Public Const GUI_VerionComment As String = ""
+    Public Const GUI_VersionComment As String = ""
     Public Const CatchErrors As Boolean = True
     Public Const UseTheTimer As Boolean = True
     ''' <summary>
@@ -415,12 +415,12 @@ Module modGeneral
         Dim i As Integer
 
         i = Len(strFileName)
-        Dim cMage As String
+        Dim strChar As String
         ' This scans from the end for the last "\" or "/". "C:\a\b.txt" gives "C:\a", and a name
         ' without a separator gives "".
         While (i > 0)
-            cMage = Mid(strFileName, i, 1)
-            If cMage = "\" Or cMage = "/" Then
+            strChar = Mid(strFileName, i, 1)
+            If strChar = "\" Or strChar = "/" Then
                 strBack = Mid(strFileName, 1, i - 1)
                 i = 0
             End If
@@ -436,12 +436,12 @@ Module modGeneral
         Dim i As Integer
 
         i = Len(strFileName)
-        Dim cMage As String
+        Dim strChar As String
         ' A name without any separator returns "" rather than the input. "C:\a\b.txt" gives
         ' "b.txt", and a trailing separator gives "".
         While (i > 0)
-            cMage = Mid(strFileName, i, 1)
-            If cMage = "\" Or cMage = "/" Then
+            strChar = Mid(strFileName, i, 1)
+            If strChar = "\" Or strChar = "/" Then
                 strBack = Mid(strFileName, i + 1)
                 i = 0
             End If
@@ -476,10 +476,10 @@ Module modGeneral
     End Sub
 
     Public Function FontFromString(Input As String) As Font
-        Dim lmFont As New FontConverter()
+        Dim fc As New FontConverter()
         ' The input must be in the form FontToString produces; any other string makes the
         ' converter throw.
-        FontFromString = DirectCast(lmFont.ConvertFromString(Input), Font)
+        FontFromString = DirectCast(fc.ConvertFromString(Input), Font)
     End Function
 
     Public Function FontToString(Input As Font) As String

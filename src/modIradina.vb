@@ -596,9 +596,9 @@ L0:
     REM writing storage file: .\out\ir_he-1000eVBat_NL.rec REM
     REM ... 9 of 3000 ions completed: REM
     REM program terminated successfully.      cleaning up REM
-    Static oioi As Long = 0
+    Static OutputLineCount As Long = 0
     ' It is wrapped before the increment so that += 1 cannot overflow.
-    If oioi = Long.MaxValue Then oioi = 1
+    If OutputLineCount = Long.MaxValue Then OutputLineCount = 1
 
     Dim LowLine As String
     Dim ErrorSplit As Boolean = False
@@ -607,9 +607,9 @@ L0:
 
     ' This counter is never reset between runs, so only the first two lines since program start
     ' are hidden, not the first two lines of each run.
-    oioi += 1
+    OutputLineCount += 1
     ' Remove first 2 lines
-    If oioi < 3 Then
+    If OutputLineCount < 3 Then
       OutLine = ""
       AnalyzeOutPutFromIradina = True
     End If

@@ -555,15 +555,15 @@ Module modProject
     Sub CreateMultipleEnergyArray()
         On Error Resume Next
         ''creates array for multiple energies and related hints
-        Dim HElpStr() As String
+        Dim HelpStr() As String
         DebugMessage("Preparing array for multiple energies ... ", False)
         If frmIonBeam.chkMultipleEnergies.Checked = True Then
-            HElpStr = Split(frmIonBeam.txtMultipleEnergies.Text, ",")
+            HelpStr = Split(frmIonBeam.txtMultipleEnergies.Text, ",")
             ' One entry per comma-separated piece, so "100,200,500" gives three energies.
-            Project.EnergiesCount = Enumerable.Count(HElpStr)
+            Project.EnergiesCount = Enumerable.Count(HelpStr)
             ReDim Project.Energies(0 To Project.EnergiesCount - 1)
             ReDim Project.EnergiesExist(0 To Project.EnergiesCount - 1)
-            ConvertArrayStringToDouble(HElpStr, Project.Energies, Project.EnergiesCount)
+            ConvertArrayStringToDouble(HelpStr, Project.Energies, Project.EnergiesCount)
             DebugMessage("created for " & Project.EnergiesCount & " energies.", True)
         Else
             ' Single-energy mode keeps the dialog value, in the same units as the text box.
@@ -606,45 +606,45 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' ErrorFound stays True only if every check passes. Each failing check sets it False and
+    ''' ParametersOK stays True only if every check passes. Each failing check sets it False and
     ''' appends its message plus a blank line to ErrorText. All checks run rather than stopping at
     ''' the first failure.
     ''' </summary>
     Function ParameterSafetyCheck(ByRef Pr As AProject, Optional ByRef ErrorText As String = "") As Boolean
         'checks Parameter for plausibility
         DebugMessage("Checking parameters", True)
-        Dim ErrorFound As Boolean = True
+        Dim ParametersOK As Boolean = True
         Dim sim_type, flight_type, transport_type As Integer
         Dim MyString As String
         If Val(GetConfigSetting("ion_vx", Pr.ConfigFile)) < 0.0001 Then
-            ErrorFound = False
+            ParametersOK = False
             ErrorText = ErrorText & "Ion velocity in x direction is very small! It should be significantly larger than 0. Otherwise computation times may become extremely large or infinite." & vbCrLf & vbCrLf
         End If
 
         ' The limit of 96 characters includes the directory.
         If Len(Pr.FileName) > 96 Then
-            ErrorFound = False
+            ParametersOK = False
             ErrorText = ErrorText & "Project filename has > 96 characters (including directory). This may cause trouble in windows systems." & vbCrLf & vbCrLf
         End If
 
         If GetConfigSetting("detailed_sputtering", Pr.ConfigFile) = "1" Then
             If GetConfigSetting("transport_type", Pr.ConfigFile) <> "0" Then
-                ErrorFound = False
+                ParametersOK = False
                 ErrorText = ErrorText & "You chose to calculate detailed sputtering, but selected transport mode 1. For reasonable results, it is recommended to select transport type 0 in this case!" & vbCrLf & vbCrLf
             End If
         End If
 
         MyString = GetDirectoryFromFileName(GetConfigSetting("OutputFileBasename", Pr.ConfigFile))
         If My.Computer.FileSystem.DirectoryExists(MyString) = False Then
-            ErrorFound = False
+            ParametersOK = False
             ErrorText = ErrorText & "The selected output directory does not exist. (" & MyString & ")" & vbCrLf & "Please correct it under File->Project properties." & vbCrLf & vbCrLf
         End If
 
-        If CheckExistingFiles(ErrorText) = False Then ErrorFound = False
+        If CheckExistingFiles(ErrorText) = False Then ParametersOK = False
 
         If class_special_geometries.SelectedGeometry = SpecialGeometries.Nanowire Then
             If MatInTargetCounter < 2 Then
-                ErrorFound = False
+                ParametersOK = False
                 ErrorText = ErrorText & "You must define at least two materials for the nanowire geometry!" & vbCrLf & vbCrLf
             End If
         End If
@@ -656,23 +656,23 @@ L0:
         ' transport type 1 and flight length type 3.
         If sim_type > 3 Then
             If transport_type = 0 Then
-                ErrorFound = False
+                ParametersOK = False
                 ErrorText = ErrorText & "Kinchin Pease quick calculation of damage can only be used with transport_type=1 (Fast transport)!" & vbCrLf & vbCrLf
             End If
             If flight_type <> 3 Then
-                ErrorFound = False
+                ParametersOK = False
                 ErrorText = ErrorText & "Kinchin Pease quick calculation should be used with SRIM like free flight path (no. 3)!" & vbCrLf & vbCrLf
             End If
         End If
 
         If transport_type = 0 And flight_type > 2 Then
-            ErrorFound = False
+            ParametersOK = False
             ErrorText = ErrorText & "Transport type 0 (Full steps) cannot be used together with flight length type 3 (SRIM like)" & vbCrLf & vbCrLf
         End If
 
         If TargetStructure.SpecialGeometry Then
             If frmSimPars.chkUseDynamic.Checked Then
-                ErrorFound = False
+                ParametersOK = False
                 ErrorText = ErrorText & "The dynamic iradina version and special geometries should not be used together! This will not work as expected." & vbCrLf & vbCrLf
             End If
         End If
@@ -683,19 +683,19 @@ L0:
                 If class_dynamic.SelectedAlgorithm = class_dynamic.Dynamic_Algorithms.DYNAL_x_relax Then 'dynamic x_relax applied
                     Dim MyDynam As class_dynamic_x_relax = CType(class_dynamic.ListOfDynamicAlgorithms(class_dynamic.Dynamic_Algorithms.DYNAL_x_relax), class_dynamic_x_relax)
                     If MyDynam.Dynamic_fixed_x_pos >= TargetStructure.CellCountX Then
-                        ErrorFound = False
+                        ParametersOK = False
                         ErrorText = ErrorText & "The fixed x position for the dynamic x_relax must be smaller than the number of cells in x direction!" & vbCrLf & vbCrLf
                     End If
                 End If
             End If
         End If
 
-        If ErrorFound Then
+        If ParametersOK Then
             DebugMessage("ok", True)
         Else
             DebugMessage("Problems occured", True)
         End If
-        Return ErrorFound
+        Return ParametersOK
     End Function
 
     Function CheckOutputFilesExist() As Boolean

@@ -163,9 +163,9 @@ ErrorHandler:
             If IsSum Then
                 OutfileString = OutfileString & "sum"
             Else
-                OutfileString = OutfileString & "z" & MaterialsinTarget(Mat).Elements(Elem).Z.ToString
+                OutfileString = OutfileString & "z" & MaterialsInTarget(Mat).Elements(Elem).Z.ToString
                 ' Mass is written with three decimals and '.', as the simulator names its files.
-                OutfileString = OutfileString & ".m" & MaterialsinTarget(Mat).Elements(Elem).Mass.ToString("f3", Globalization.CultureInfo.InvariantCulture)
+                OutfileString = OutfileString & ".m" & MaterialsInTarget(Mat).Elements(Elem).Mass.ToString("f3", Globalization.CultureInfo.InvariantCulture)
                 OutfileString = OutfileString & ".mat" & CStr(Mat)
                 OutfileString = OutfileString & ".elem" & CStr(Elem)
             End If
@@ -335,27 +335,27 @@ ErrorHandler:
         typeIndex += TYPE_COUNTER
         'Add rows for each element
         For matIndex = 0 To MatInTargetCounter - 1
-            MaterialsinTarget(matIndex).SumFirstIndex = typeIndex
+            MaterialsInTarget(matIndex).SumFirstIndex = typeIndex
 
-            If MaterialsinTarget(matIndex).IsVacuum = False Then
-                For elemIndex = 0 To MaterialsinTarget(matIndex).ElementCount - 1
+            If MaterialsInTarget(matIndex).IsVacuum = False Then
+                For elemIndex = 0 To MaterialsInTarget(matIndex).ElementCount - 1
 
                     DGResDisplay.Rows.Add(TYPE_COUNTER)
 
-                    DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(0).Value = MaterialsinTarget(matIndex).Name
-                    DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(1).Value = PSE_ZtoSymbol(MaterialsinTarget(matIndex).Elements(elemIndex).Z)
+                    DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(0).Value = MaterialsInTarget(matIndex).Name
+                    DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(1).Value = PSE_ZtoSymbol(MaterialsInTarget(matIndex).Elements(elemIndex).Z)
                     DGResDisplay.Rows.Item(typeIndex + RA_INTS).Cells(2).Value = "Interstitials"
                     DGResDisplay.Rows.Item(typeIndex + RA_INTS).Height = RowHeight
-                    DGResDisplay.Rows.Item(typeIndex + RA_REPL).Cells(0).Value = MaterialsinTarget(matIndex).Name
-                    DGResDisplay.Rows.Item(typeIndex + RA_REPL).Cells(1).Value = PSE_ZtoSymbol(MaterialsinTarget(matIndex).Elements(elemIndex).Z)
+                    DGResDisplay.Rows.Item(typeIndex + RA_REPL).Cells(0).Value = MaterialsInTarget(matIndex).Name
+                    DGResDisplay.Rows.Item(typeIndex + RA_REPL).Cells(1).Value = PSE_ZtoSymbol(MaterialsInTarget(matIndex).Elements(elemIndex).Z)
                     DGResDisplay.Rows.Item(typeIndex + RA_REPL).Cells(2).Value = "Replacements"
                     DGResDisplay.Rows.Item(typeIndex + RA_REPL).Height = RowHeight
-                    DGResDisplay.Rows.Item(typeIndex + RA_VACS).Cells(0).Value = MaterialsinTarget(matIndex).Name
-                    DGResDisplay.Rows.Item(typeIndex + RA_VACS).Cells(1).Value = PSE_ZtoSymbol(MaterialsinTarget(matIndex).Elements(elemIndex).Z)
+                    DGResDisplay.Rows.Item(typeIndex + RA_VACS).Cells(0).Value = MaterialsInTarget(matIndex).Name
+                    DGResDisplay.Rows.Item(typeIndex + RA_VACS).Cells(1).Value = PSE_ZtoSymbol(MaterialsInTarget(matIndex).Elements(elemIndex).Z)
                     DGResDisplay.Rows.Item(typeIndex + RA_VACS).Cells(2).Value = "Vacancies"
                     DGResDisplay.Rows.Item(typeIndex + RA_VACS).Height = RowHeight
-                    DGResDisplay.Rows.Item(typeIndex + RA_DISP).Cells(0).Value = MaterialsinTarget(matIndex).Name
-                    DGResDisplay.Rows.Item(typeIndex + RA_DISP).Cells(1).Value = PSE_ZtoSymbol(MaterialsinTarget(matIndex).Elements(elemIndex).Z)
+                    DGResDisplay.Rows.Item(typeIndex + RA_DISP).Cells(0).Value = MaterialsInTarget(matIndex).Name
+                    DGResDisplay.Rows.Item(typeIndex + RA_DISP).Cells(1).Value = PSE_ZtoSymbol(MaterialsInTarget(matIndex).Elements(elemIndex).Z)
                     DGResDisplay.Rows.Item(typeIndex + RA_DISP).Cells(2).Value = "Displacements"
                     DGResDisplay.Rows.Item(typeIndex + RA_DISP).Height = RowHeight
                     typeIndex += TYPE_COUNTER
@@ -925,7 +925,7 @@ errHandler:
         'writes the values of the selected plane tab separated into the file fName
 
         DebugMessage("Exporting plane... ", True)
-        Dim CheckResultArray As Double
+        Dim CellValue As Double
         Dim PlaneCoor As String = ""
         On Error GoTo errHandler
         Dim i As Integer, j As Integer
@@ -936,24 +936,24 @@ errHandler:
                 ' nm. Rows are written outer and columns inner.
                 For i = 0 To TargetStructure.CellCountZ - 1
                     For j = 0 To TargetStructure.CellCountY - 1
-                        CheckResultArray = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j, i))
-                        PlaneCoor = PlaneCoor & j & vbTab & i & vbTab & CStr(CheckResultArray) & vbCrLf
+                        CellValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(ResultSelectedThirdIndex, j, i))
+                        PlaneCoor = PlaneCoor & j & vbTab & i & vbTab & CStr(CellValue) & vbCrLf
                     Next
                 Next
             Case 1
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountY Then Return -1
                 For i = 0 To TargetStructure.CellCountZ - 1
                     For j = 0 To TargetStructure.CellCountX - 1
-                        CheckResultArray = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, ResultSelectedThirdIndex, i))
-                        PlaneCoor = PlaneCoor & j & vbTab & i & vbTab & CStr(CheckResultArray) & vbCrLf
+                        CellValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, ResultSelectedThirdIndex, i))
+                        PlaneCoor = PlaneCoor & j & vbTab & i & vbTab & CStr(CellValue) & vbCrLf
                     Next
                 Next
             Case 2
                 If ResultSelectedThirdIndex >= TargetStructure.CellCountZ Then Return -1
                 For i = 0 To TargetStructure.CellCountY - 1
                     For j = 0 To TargetStructure.CellCountX - 1
-                        CheckResultArray = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, i, ResultSelectedThirdIndex))
-                        PlaneCoor = PlaneCoor & j & vbTab & i & vbTab & CStr(CheckResultArray) & vbCrLf
+                        CellValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(j, i, ResultSelectedThirdIndex))
+                        PlaneCoor = PlaneCoor & j & vbTab & i & vbTab & CStr(CellValue) & vbCrLf
                     Next
                 Next
         End Select
@@ -1020,7 +1020,7 @@ errHandler:
 
         Dim i As Integer, j As Integer, k As Integer
 
-        Dim CheckResultArray As Double
+        Dim CellValue As Double
         Dim Results3D As String = ""
 
         ' Lines are "x<TAB>y<TAB>z<TAB>value", with Z varying fastest, the same as the storage
@@ -1028,9 +1028,9 @@ errHandler:
         For i = 0 To TargetStructure.CellCountX - 1
             For j = 0 To TargetStructure.CellCountY - 1
                 For k = 0 To TargetStructure.CellCountZ - 1
-                    CheckResultArray = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(i, j, k))
+                    CellValue = ResultArray(FieldIndex, EnergyIndex, XYZ_to_Index(i, j, k))
 
-                    Results3D = Results3D & CStr(i) & vbTab & CStr(j) & vbTab & CStr(k) & vbTab & CStr(CheckResultArray) & vbCrLf
+                    Results3D = Results3D & CStr(i) & vbTab & CStr(j) & vbTab & CStr(k) & vbTab & CStr(CellValue) & vbCrLf
                 Next
             Next
         Next

@@ -20,7 +20,7 @@ Module modVectors
     '===================================================================
     ' Calculate Distance between two Vectors
     '===================================================================
-    Public Function VectorGetDistcane(ByRef V1() As Double, ByRef V2() As Double)
+    Public Function VectorGetDistance(ByRef V1() As Double, ByRef V2() As Double)
         ' Example: (1,1,1) to (4,5,1) is a distance of 5.
         Return Math.Sqrt(Math.Pow(V1(0) - V2(0), 2) + Math.Pow(V1(1) - V2(1), 2) + Math.Pow(V1(2) - V2(2), 2))
 

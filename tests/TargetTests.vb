@@ -131,7 +131,7 @@ Public Class TargetTests
                  WhenShown(Of frmPSE)(Sub(p)
                                           p.cmbProtons.SelectedIndex = 7
                                           symbolAfterCombo = p.cmbSymbol.Text
-                                          p.SetProtonNumer(0)
+                                          p.SetProtonNumber(0)
                                           zAfterInvalid = p.SelectedZ
                                           Dim pos = Elements(26).Position
                                           Raise(p, "dGridPSE_CellDoubleClick", p.dGridPSE, New DataGridViewCellEventArgs(pos.X, pos.Y))
@@ -157,7 +157,7 @@ Public Class TargetTests
                                                      ed.txtDensity.Text = "2.33"
                                                      ed.lblColor.BackColor = Drawing.Color.FromArgb(255, 10, 20, 30)
                                                      WhenShown(Of frmPSE)(Sub(p)
-                                                                              p.SetProtonNumer(14)
+                                                                              p.SetProtonNumber(14)
                                                                               p.cmdOK.PerformClick()
                                                                           End Sub)
                                                      ed.cmdAddElement.PerformClick()
