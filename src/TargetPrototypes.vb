@@ -230,22 +230,21 @@ Public Class TargetObjectTriPrism
     End Sub
 
     Public Overrides Sub DrawYourself(ByVal Canv As My3DCanvasDrawing)
-        ' X1 is the apex's y and Y1 its x, so the calls pass them as (Y1, X1).
-        Dim X1 As Double = SideLength * Math.Sin(Alpha * Math.PI / 180)
-        Dim Y1 As Double = SideLength * Math.Cos(Alpha * Math.PI / 180)
+        Dim Y1 As Double = SideLength * Math.Sin(Alpha * Math.PI / 180)
+        Dim X1 As Double = SideLength * Math.Cos(Alpha * Math.PI / 180)
 
         ' This draws the triangle at Z = 0, Height/2 and Height, and the three lines below join
         ' the corners.
         For i As Integer = 0 To 2
             Dim Z_ As Double = Height * i / 2
             DrawLineFromObjectSystem(0, 0, Z_, BaseLength, 0, Z_, Canv)
-            DrawLineFromObjectSystem(0, 0, Z_, Y1, X1, Z_, Canv)
-            DrawLineFromObjectSystem(Y1, X1, Z_, BaseLength, 0, Z_, Canv)
+            DrawLineFromObjectSystem(0, 0, Z_, X1, Y1, Z_, Canv)
+            DrawLineFromObjectSystem(X1, Y1, Z_, BaseLength, 0, Z_, Canv)
         Next i
 
         DrawLineFromObjectSystem(0, 0, 0, 0, 0, Height, Canv)
         DrawLineFromObjectSystem(BaseLength, 0, 0, BaseLength, 0, Height, Canv)
-        DrawLineFromObjectSystem(Y1, X1, 0, Y1, X1, Height, Canv)
+        DrawLineFromObjectSystem(X1, Y1, 0, X1, Y1, Height, Canv)
     End Sub
 
 End Class

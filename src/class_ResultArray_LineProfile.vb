@@ -148,10 +148,10 @@ errHandler:
 
 
     Public Overrides Function ExportLineProfile(ByVal fName As String)
-        Dim objReader As System.IO.FileStream
+        Dim fsWrite As System.IO.FileStream
         Dim sWrite As System.IO.StreamWriter
-        objReader = New System.IO.FileStream(fName, IO.FileMode.Create, IO.FileAccess.Write)
-        sWrite = New System.IO.StreamWriter(objReader)
+        fsWrite = New System.IO.FileStream(fName, IO.FileMode.Create, IO.FileAccess.Write)
+        sWrite = New System.IO.StreamWriter(fsWrite)
 
         Dim loopcount As Integer
         Dim strW As String
@@ -192,7 +192,7 @@ errHandler:
         Next
 
         sWrite.Close()
-        objReader.Close()
+        fsWrite.Close()
         Return 0
     End Function
 

@@ -403,7 +403,7 @@ Catch_DrawErr:
                     If SelectedThirdIndex >= Cell_Count(0) Then Return -1
                     ' Points are placed at cell centres, (i + 0.5)*Width/count. Each segment joins
                     ' cell i to i + 1, so the loop ends at count - 2.
-                    Dim ThirdIndexScaleFactor As Double = .Width / CDbl(Cell_Count(1))
+                    Dim PixelsPerCell As Double = .Width / CDbl(Cell_Count(1))
 
                     'grade Schichtindex berechnen und prüfen (ob vorhanden) ..
                     LineY = LinePos / Cell_Size(2) - 0.5
@@ -420,11 +420,11 @@ Catch_DrawErr:
                             If tempY0 > 0 Then tempY0 = Math.Log10(tempY0) Else tempY0 = 0
                             If tempY1 > 0 Then tempY1 = Math.Log10(tempY1) Else tempY1 = 0
                         End If
-                        ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Ypos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Ypos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
+                        ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Ypos) * PixelsPerCell), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Ypos) * PixelsPerCell), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
                     Next
                 Case PlaneNames.XZ
                     If SelectedThirdIndex >= Cell_Count(1) Then Return -1
-                    Dim ThirdIndexScaleFactor As Double = .Width / CDbl(Cell_Count(0))
+                    Dim PixelsPerCell As Double = .Width / CDbl(Cell_Count(0))
 
                     LineY = LinePos / Cell_Size(2) - 0.5
                     SelectedLine = LineY
@@ -436,12 +436,12 @@ Catch_DrawErr:
                             If tempY0 > 0 Then tempY0 = Math.Log10(tempY0) Else tempY0 = 0
                             If tempY1 > 0 Then tempY1 = Math.Log10(tempY1) Else tempY1 = 0
                         End If
-                        ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Xpos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Xpos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
+                        ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Xpos) * PixelsPerCell), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Xpos) * PixelsPerCell), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
                     Next
                 Case PlaneNames.XY
                     If SelectedThirdIndex >= Cell_Count(2) Then Return -1
 
-                    Dim ThirdIndexScaleFactor As Double = .Width / CDbl(Cell_Count(0))
+                    Dim PixelsPerCell As Double = .Width / CDbl(Cell_Count(0))
 
                     LineY = LinePos / Cell_Size(1) - 0.5
                     SelectedLine = LineY
@@ -454,7 +454,7 @@ Catch_DrawErr:
                                 If tempY0 > 0 Then tempY0 = Math.Log10(tempY0) Else tempY0 = 0
                                 If tempY1 > 0 Then tempY1 = Math.Log10(tempY1) Else tempY1 = 0
                             End If
-                            ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Xpos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Xpos) * ThirdIndexScaleFactor), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
+                            ResultImage.bGraphics.DrawLine(tempPenMain, CInt((0.5 + Xpos) * PixelsPerCell), CInt(.Height - RangeScaleFactor * (-MinVal + tempY0)), CInt((1.5 + Xpos) * PixelsPerCell), CInt(.Height - RangeScaleFactor * (-MinVal + tempY1)))
                         Next
                     End If
             End Select

@@ -232,12 +232,12 @@ Public Class class_SegmentedColorMap
         Return 0
     End Function
 
-    Public Function CreateColorFromComponents(ByRef Dest() As Byte) As Color
+    Public Function CreateColorFromComponents(ByRef Components() As Byte) As Color
         Dim i As Integer
 
         ' R * 65536 + G * 256 + B minus 16777216 is the 32-bit value with alpha 255. For
         ' example, black gives -16777216, which is &HFF000000. The fourth byte is ignored.
-        i = &H10000 * Dest(0) + &H100 * Dest(1) + Dest(2) - &H1000000
+        i = &H10000 * Components(0) + &H100 * Components(1) + Components(2) - &H1000000
         Return Color.FromArgb(i)
 
     End Function
@@ -299,19 +299,19 @@ Public Class class_SegmentedColorMap
         Dim penScale As Pen = New Pen(Color.Black, 1.0)
         Dim LastY As Double = 0
         Dim penHistogram As Pen = New Pen(Color.Green)
-        Dim HistColumn As Integer = PicBox.BMP.Height
+        Dim HistHeight As Integer = PicBox.BMP.Height
         ' Paths fill no histogram; an empty one gives a flat line instead of NaN.
-        Dim Scaling As Double = HistColumn / Math.Max(Me.ColorHistogram.Max, 1)
+        Dim Scaling As Double = HistHeight / Math.Max(Me.ColorHistogram.Max, 1)
         Dim tmpY As Double
         ' The loop includes i = Width, so f reaches 1 and the bin reaches 255.
         For i = 0 To PicBox.BMP.Width
             f = i / PicBox.BMP.Width ' fraction 0 <= f < 1
             Col = Me.DataMin + (f * (Me.DataWidth))
             penScale.Color = Me.GetColor(Col)
-            PicBox.bGraphics.DrawLine(penScale, i, 0, i, HistColumn)
+            PicBox.bGraphics.DrawLine(penScale, i, 0, i, HistHeight)
             ' Scaled so the largest bin reaches the top. For example, height 100, maximum
             ' count 50 and count 25 give y 50.
-            tmpY = HistColumn - Me.ColorHistogram(CInt(f * 255.0)) * Scaling
+            tmpY = HistHeight - Me.ColorHistogram(CInt(f * 255.0)) * Scaling
             If DrawHistogram And i > 0 Then PicBox.bGraphics.DrawLine(penHistogram, i - 1, CInt(LastY), i, CInt(tmpY))
             LastY = tmpY
         Next

@@ -93,26 +93,26 @@ Public Class class_dynamic_iso_relax
     Public Overrides Sub ReadAdditionalConfigFileSettings()
         MyBase.ReadAdditionalConfigFileSettings()
 
-        Dim X1 As String
+        Dim strValue As String
 
-        X1 = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
-        Dynamic_sputtered_only = CInt(Val(X1))
+        strValue = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
+        Dynamic_sputtered_only = CInt(Val(strValue))
 
-        X1 = GetConfigSetting("dynamic_fixed_cell_coords", Project.ConfigFile)
+        strValue = GetConfigSetting("dynamic_fixed_cell_coords", Project.ConfigFile)
         ' Each Len check keeps the field initializer when the setting is missing or empty. For
         ' example, the cutoff stays 10 and the minimum stress stays -0.95.
-        If Len(X1) > 0 Then Dynamic_fixed_cell_coord = X1
+        If Len(strValue) > 0 Then Dynamic_fixed_cell_coord = strValue
 
-        X1 = GetConfigSetting("dynamic_multirelax", Project.ConfigFile)
-        If Len(X1) > 0 Then Dynamic_multirelax = Val(X1)
+        strValue = GetConfigSetting("dynamic_multirelax", Project.ConfigFile)
+        If Len(strValue) > 0 Then Dynamic_multirelax = Val(strValue)
 
-        X1 = GetConfigSetting("dynamic_shiftexert_cutoff", Project.ConfigFile)
-        If Len(X1) > 0 Then Dynamic_cutoff = Val(X1)
+        strValue = GetConfigSetting("dynamic_shiftexert_cutoff", Project.ConfigFile)
+        If Len(strValue) > 0 Then Dynamic_cutoff = Val(strValue)
 
-        X1 = GetConfigSetting("dynamic_store_intermediate_fields", Project.ConfigFile)
-        If Len(X1) > 0 Then Dynamic_store_intermediate_fields = Val(X1)
+        strValue = GetConfigSetting("dynamic_store_intermediate_fields", Project.ConfigFile)
+        If Len(strValue) > 0 Then Dynamic_store_intermediate_fields = Val(strValue)
 
-        X1 = GetConfigSetting("dynamic_iso_cell_density_min_stress", Project.ConfigFile)
-        If Len(X1) > 0 Then Dynamic_iso_cell_density_min_stress = Val(X1)
+        strValue = GetConfigSetting("dynamic_iso_cell_density_min_stress", Project.ConfigFile)
+        If Len(strValue) > 0 Then Dynamic_iso_cell_density_min_stress = Val(strValue)
     End Sub
 End Class

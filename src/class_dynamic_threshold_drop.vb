@@ -65,14 +65,14 @@ Public Class class_dynamic_threshold_drop
     Public Overrides Sub ReadAdditionalConfigFileSettings()
         MyBase.ReadAdditionalConfigFileSettings()
 
-        Dim X1 As String
+        Dim strValue As String
 
-        X1 = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
+        strValue = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
         ' Val reads only the leading number, so text such as "abc" gives 0.
-        Dynamic_sputtered_only = Val(X1)
+        Dynamic_sputtered_only = Val(strValue)
 
-        X1 = GetConfigSetting("dynamic_threshold", Project.ConfigFile)
-        Threshold_Density = Val(X1)
+        strValue = GetConfigSetting("dynamic_threshold", Project.ConfigFile)
+        Threshold_Density = Val(strValue)
     End Sub
 
 

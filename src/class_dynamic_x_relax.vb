@@ -60,13 +60,13 @@ Public Class class_dynamic_x_relax
     Public Overrides Sub ReadAdditionalConfigFileSettings()
         MyBase.ReadAdditionalConfigFileSettings()
 
-        Dim X1 As String
+        Dim strValue As String
 
-        X1 = GetConfigSetting("dynamic_fixed_x_pos", Project.ConfigFile)
-        Dynamic_fixed_x_pos = Val(X1)
-        X1 = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
+        strValue = GetConfigSetting("dynamic_fixed_x_pos", Project.ConfigFile)
+        Dynamic_fixed_x_pos = Val(strValue)
+        strValue = GetConfigSetting("dynamic_sputtered_only", Project.ConfigFile)
         ' CInt rounds half to even, so a stored 2.5 reads back as 2.
-        Dynamic_sputtered_only = CInt(Val(X1))
+        Dynamic_sputtered_only = CInt(Val(strValue))
     End Sub
 
 End Class

@@ -39,13 +39,13 @@ Public Class frmWelcome
 
         lblGUI_Version.Text = "iraUI version " & GUI_Version
 
-        Dim dummystr As String
+        Dim LastFileName As String
 
-        dummystr = GetSetting("iraUI", "project", "lastfilename", "")
+        LastFileName = GetSetting("iraUI", "project", "lastfilename", "")
         ' With no stored last file name there is nothing to reopen, so the button is disabled
         ' instead of returning 2.
-        If Len(dummystr) > 0 Then
-            lblLastName.Text = dummystr
+        If Len(LastFileName) > 0 Then
+            lblLastName.Text = LastFileName
         Else
             cmdLast.Enabled = False
         End If
