@@ -121,8 +121,8 @@ Public Class class_ResultArray_DynamicComposition
                     ElementDensity = Val(strSplit(2)) * Val(strSplit(3 + SelectedElementIndex))
                 Case ArrayTypes.AT_MULTICOMPOSITION
                     ElementDensity = Val(strSplit(2))
-                    ' In AT_MULTICOMPOSITION, DataArray keeps the column 2 value and only the three RGB
-                    ' products go into DataArrayVec.
+                    ' In AT_MULTICOMPOSITION, DataArray keeps the column 2 value and only the three
+                    ' RGB products go into DataArrayVec.
                     RGBDensity(0) = ElementDensity * Val(strSplit(3 + ElementsRGB(0)))
                     RGBDensity(1) = ElementDensity * Val(strSplit(3 + ElementsRGB(1)))
                     RGBDensity(2) = ElementDensity * Val(strSplit(3 + ElementsRGB(2)))

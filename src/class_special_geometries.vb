@@ -44,7 +44,6 @@ Public MustInherit Class class_special_geometries
         SelectedGeometry = SpecialGeometries.Standard
         SpecialGeometryExists(SpecialGeometries.Standard) = True
         SpecialGeometryObject(SpecialGeometries.Standard) = New class_spec_geom_NONE()
-        SpecialGeometryExists(SpecialGeometries.Standard) = True
         TheSpecialGeometry = SpecialGeometryObject(SpecialGeometries.Standard)
 
         If My.Computer.FileSystem.FileExists(strfile & "nw.exe") = True Then
